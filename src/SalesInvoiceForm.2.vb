@@ -1,0 +1,4 @@
+Partial Public Class SalesInvoiceForm
+    Inherits System.Windows.Forms.Form
+
+End Class

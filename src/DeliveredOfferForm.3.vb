@@ -65,7 +65,7 @@ Partial Public Class DeliveredOfferForm
         DateTimeForm.Show()
     End Sub
 
-    Private Sub btnfiilisevktarih_Click(sender As Object, e As EventArgs) Handles btnfiilisevktarih.Click
+    Private Sub btnfiilisevktarih_Click(sender As Object, e As EventArgs) Handles ActualShipDateButton.Click
         DateTimeForm.secim.Text = "verilenteklifteslimtarihi"
         DateTimeForm.Show()
     End Sub

@@ -118,33 +118,33 @@ Partial Public Class DeliveredOfferForm
             sql = "select * from tbl_siparisdetay where siparisbaslik_id=" & CInt(txt_int_siparis_id.Text) & ""
             _mainTable = _database.oku_tabloya(sql)
             _quoteDetailRow = _mainTable.Rows(0)
-            frmhrksiparisalinan.txt_int_siparis_id.Text = _quoteDetailRow("siparisbaslik_id").ToString
+            ReceivedOrderForm.txt_int_siparis_id.Text = _quoteDetailRow("siparisbaslik_id").ToString
             sql = "select * from tbl_siparisbaslik where siparisbaslik_id=" & _quoteDetailRow("siparisbaslik_id").ToString & ""
             _mainTable = _database.oku_tabloya(sql)
             _quoteDetailRow = _mainTable.Rows(0)
-            frmhrksiparisalinan.txt_nva_faturano.Text = CType(_quoteDetailRow("siparisno"), String)
+            ReceivedOrderForm.txt_nva_faturano.Text = CType(_quoteDetailRow("siparisno"), String)
             ' Only a header whose status is "Sip." disables btnstokekle on the order screen.
             ' Any other status leaves it as it was.
             If _quoteDetailRow("durumu") = "Sip." Then
-                frmhrksiparisalinan.btnstokekle.Enabled = False
+                ReceivedOrderForm.btnstokekle.Enabled = False
             End If
-            frmhrksiparisalinan.msk_dat_faturatarihi.Text = CType(_quoteDetailRow("siparistarihi"), String)
+            ReceivedOrderForm.msk_dat_faturatarihi.Text = CType(_quoteDetailRow("siparistarihi"), String)
             ' A single-digit day gives 9 characters, so a leading zero is added. For example,
             ' "5.03.2024" becomes "05.03.2024" to fill the date mask.
-            If frmhrksiparisalinan.msk_dat_faturatarihi.Text.Length = 9 Then
-                frmhrksiparisalinan.msk_dat_faturatarihi.Text = "0" & frmhrksiparisalinan.msk_dat_faturatarihi.Text
+            If ReceivedOrderForm.msk_dat_faturatarihi.Text.Length = 9 Then
+                ReceivedOrderForm.msk_dat_faturatarihi.Text = "0" & ReceivedOrderForm.msk_dat_faturatarihi.Text
             End If
-            frmhrksiparisalinan.msk_dat_faturasaati.Text = _quoteDetailRow("siparissaati").ToString
-            frmhrksiparisalinan.msk_dat_gecerliliktarihi.Text = CType(_quoteDetailRow("gecerliliktarihi"), String)
-            _database.tarihduzelt(frmhrksiparisalinan.msk_dat_gecerliliktarihi)
-            frmhrksiparisalinan.txt_nva_durumu.Text = CType(_quoteDetailRow("durumu"), String)
-            frmhrksiparisalinan.txt_nva_aciklama.Text = CType(_quoteDetailRow("aciklama"), String)
-            frmhrksiparisalinan.txt_int_toplammiktar.Text = CType(_quoteDetailRow("toplammiktar"), String)
-            frmhrksiparisalinan.txt_mny_toplamtutar.Text = CType(_quoteDetailRow("toplamtutar"), String)
-            frmhrksiparisalinan.txt_mny_toplamiskonto.Text = CType(_quoteDetailRow("toplamiskonto"), String)
-            frmhrksiparisalinan.txt_mny_toplamaratoplam.Text = CType(_quoteDetailRow("toplamaratoplam"), String)
-            frmhrksiparisalinan.txt_mny_toplamkdvtutari.Text = CType(_quoteDetailRow("toplamkdvtutari"), String)
-            frmhrksiparisalinan.txt_mny_geneltoplam.Text = CType(_quoteDetailRow("geneltoplam"), String)
+            ReceivedOrderForm.msk_dat_faturasaati.Text = _quoteDetailRow("siparissaati").ToString
+            ReceivedOrderForm.msk_dat_gecerliliktarihi.Text = CType(_quoteDetailRow("gecerliliktarihi"), String)
+            _database.tarihduzelt(ReceivedOrderForm.msk_dat_gecerliliktarihi)
+            ReceivedOrderForm.txt_nva_durumu.Text = CType(_quoteDetailRow("durumu"), String)
+            ReceivedOrderForm.txt_nva_aciklama.Text = CType(_quoteDetailRow("aciklama"), String)
+            ReceivedOrderForm.txt_int_toplammiktar.Text = CType(_quoteDetailRow("toplammiktar"), String)
+            ReceivedOrderForm.txt_mny_toplamtutar.Text = CType(_quoteDetailRow("toplamtutar"), String)
+            ReceivedOrderForm.txt_mny_toplamiskonto.Text = CType(_quoteDetailRow("toplamiskonto"), String)
+            ReceivedOrderForm.txt_mny_toplamaratoplam.Text = CType(_quoteDetailRow("toplamaratoplam"), String)
+            ReceivedOrderForm.txt_mny_toplamkdvtutari.Text = CType(_quoteDetailRow("toplamkdvtutari"), String)
+            ReceivedOrderForm.txt_mny_geneltoplam.Text = CType(_quoteDetailRow("geneltoplam"), String)
 
             Dim cmabaslık As New SqlCommand
             cmabaslık.Connection = _database.CreateConnectionFromSettings()
@@ -160,12 +160,12 @@ Partial Public Class DeliveredOfferForm
             ' Code after Close still runs. The values read below come from the _quoteDetailRow
             ' field, which still holds the order header row.
             Me.Close()
-            frmhrksiparisalinan.Show()
+            ReceivedOrderForm.Show()
             ' The warehouse, account and operation type are copied to the order screen after
             ' it is shown. They come from the order header row.
-            frmhrksiparisalinan.ddl_int_depocikis_id.SelectedValue = _quoteDetailRow("depocikis_id")
-            frmhrksiparisalinan.txt_int_cari_id.Text = CType(_quoteDetailRow("cari_id"), String)
-            frmhrksiparisalinan.ddl_int_faturaislemturu_id.SelectedValue = _quoteDetailRow("siparisislemturu_id")
+            ReceivedOrderForm.ddl_int_depocikis_id.SelectedValue = _quoteDetailRow("depocikis_id")
+            ReceivedOrderForm.txt_int_cari_id.Text = CType(_quoteDetailRow("cari_id"), String)
+            ReceivedOrderForm.ddl_int_faturaislemturu_id.SelectedValue = _quoteDetailRow("siparisislemturu_id")
         Catch ex As Exception
             lbluyari.Text = ex.Message.ToString
         End Try

@@ -59,7 +59,7 @@ Partial Public Class ExchangeRateForm
         My.Forms.DateTimeForm.Show()
     End Sub
 
-    Private Sub btnfiilisevktarih_Click(sender As Object, e As EventArgs) Handles btnfiilisevktarih.Click
+    Private Sub btnfiilisevktarih_Click(sender As Object, e As EventArgs) Handles ActualShipmentDateButton.Click
         My.Forms.DateTimeForm.secim.Text = "verilengecerliliktarihi"
         My.Forms.DateTimeForm.Show()
     End Sub

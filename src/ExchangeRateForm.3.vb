@@ -164,39 +164,39 @@ Partial Public Class ExchangeRateForm
             ' and this form stays open.
             _currentRow = _orderDetailTable.Rows(0)
 
-            frmhrkfaturaalis.txt_int_fatura_id.Text = _currentRow("fatura_id").ToString
+            PurchaseInvoiceForm.txt_int_fatura_id.Text = _currentRow("fatura_id").ToString
 
             sql = "select * from tbl_fatura where fatura_id=" & _currentRow("fatura_id").ToString
             _orderDetailTable = _database.oku_tabloya(sql)
             _currentRow = _orderDetailTable.Rows(0)
 
-            frmhrkfaturaalis.txt_nva_faturano.Text = _currentRow("faturano")
+            PurchaseInvoiceForm.txt_nva_faturano.Text = _currentRow("faturano")
 
             ' Or evaluates both comparisons. A header already marked "F" or "İrs." cannot take
             ' more stock lines in the invoice form.
             If _currentRow("faturalanmadurumu") = "F" Or _currentRow("faturalanmadurumu") = "İrs." Then
-                frmhrkfaturaalis.btnstokekle.Enabled = False
+                PurchaseInvoiceForm.btnstokekle.Enabled = False
 
             End If
 
-            frmhrkfaturaalis.msk_dat_faturatarihi.Text = _currentRow("faturatarihi")
-            _database.tarihduzelt(frmhrkfaturaalis.msk_dat_faturatarihi)
+            PurchaseInvoiceForm.msk_dat_faturatarihi.Text = _currentRow("faturatarihi")
+            _database.tarihduzelt(PurchaseInvoiceForm.msk_dat_faturatarihi)
 
-            frmhrkfaturaalis.msk_dat_faturasaati.Text = _currentRow("faturasaati").ToString
+            PurchaseInvoiceForm.msk_dat_faturasaati.Text = _currentRow("faturasaati").ToString
 
-            frmhrkfaturaalis.msk_dat_fiilisevktarihi.Text = _currentRow("sevktarihi")
-            _database.tarihduzelt(frmhrkfaturaalis.msk_dat_fiilisevktarihi)
+            PurchaseInvoiceForm.msk_dat_fiilisevktarihi.Text = _currentRow("sevktarihi")
+            _database.tarihduzelt(PurchaseInvoiceForm.msk_dat_fiilisevktarihi)
 
-            frmhrkfaturaalis.msk_dat_vadetarihi.Text = _currentRow("vadetarihi")
-            _database.tarihduzelt(frmhrkfaturaalis.msk_dat_vadetarihi)
+            PurchaseInvoiceForm.msk_dat_vadetarihi.Text = _currentRow("vadetarihi")
+            _database.tarihduzelt(PurchaseInvoiceForm.msk_dat_vadetarihi)
 
-            frmhrkfaturaalis.txt_nva_aciklama.Text = _currentRow("aciklama")
-            frmhrkfaturaalis.txt_int_toplammiktar.Text = _currentRow("toplammiktar")
-            frmhrkfaturaalis.txt_mny_toplamtutar.Text = _currentRow("toplamtutar")
-            frmhrkfaturaalis.txt_mny_toplamiskonto.Text = _currentRow("toplamiskonto")
-            frmhrkfaturaalis.txt_mny_toplamaratoplam.Text = _currentRow("toplamaratoplam")
-            frmhrkfaturaalis.txt_mny_toplamkdvtutari.Text = _currentRow("toplamkdvtutari")
-            frmhrkfaturaalis.txt_mny_geneltoplam.Text = _currentRow("geneltoplam")
+            PurchaseInvoiceForm.txt_nva_aciklama.Text = _currentRow("aciklama")
+            PurchaseInvoiceForm.txt_int_toplammiktar.Text = _currentRow("toplammiktar")
+            PurchaseInvoiceForm.txt_mny_toplamtutar.Text = _currentRow("toplamtutar")
+            PurchaseInvoiceForm.txt_mny_toplamiskonto.Text = _currentRow("toplamiskonto")
+            PurchaseInvoiceForm.txt_mny_toplamaratoplam.Text = _currentRow("toplamaratoplam")
+            PurchaseInvoiceForm.txt_mny_toplamkdvtutari.Text = _currentRow("toplamkdvtutari")
+            PurchaseInvoiceForm.txt_mny_geneltoplam.Text = _currentRow("geneltoplam")
 
             ' The order is marked "F" again here, so even opening an already saved invoice sets
             ' this status.
@@ -214,13 +214,13 @@ Partial Public Class ExchangeRateForm
 
             ' The combo boxes are set after Show, so their values are applied after the form's
             ' Load has run.
-            frmhrkfaturaalis.Show()
-            frmhrkfaturaalis.ddl_int_depogiris_id.SelectedValue = _currentRow("depogiris_id")
-            frmhrkfaturaalis.ddl_int_odeme.SelectedValue = _currentRow("odeme_id")
-            frmhrkfaturaalis.ddl_int_odemeturu.SelectedValue = _currentRow("odemeturu_id")
-            frmhrkfaturaalis.txt_int_cari_id.Text = _currentRow("cari_id")
-            frmhrkfaturaalis.ddl_int_faturaislemturu_id.SelectedValue = _currentRow("faturaislemturu_id")
-            frmhrkfaturaalis.ddl_int_hareket_id.SelectedValue = 2
+            PurchaseInvoiceForm.Show()
+            PurchaseInvoiceForm.ddl_int_depogiris_id.SelectedValue = _currentRow("depogiris_id")
+            PurchaseInvoiceForm.ddl_int_odeme.SelectedValue = _currentRow("odeme_id")
+            PurchaseInvoiceForm.ddl_int_odemeturu.SelectedValue = _currentRow("odemeturu_id")
+            PurchaseInvoiceForm.txt_int_cari_id.Text = _currentRow("cari_id")
+            PurchaseInvoiceForm.ddl_int_faturaislemturu_id.SelectedValue = _currentRow("faturaislemturu_id")
+            PurchaseInvoiceForm.ddl_int_hareket_id.SelectedValue = 2
 
             ' The form closes only when every step in this block succeeded. Otherwise it stays
             ' open with the message in lbluyari.

@@ -25,30 +25,30 @@ Partial Class ExchangeRateForm
             ' lbluyari.
             _currentRow = _orderDetailTable.Rows(0)
 
-            frmhrkfaturaalis.txt_int_siparis_id.Text = siparisbaslikid
-            frmhrkfaturaalis.txt_int_fatura_id.Text = faturaid
-            frmhrkfaturaalis.txt_nva_faturano.Text = frmhrkfaturaalis.faturanoolustur
-            frmhrkfaturaalis.msk_dat_faturatarihi.Text = _currentRow("siparistarihi")
-            _database.tarihduzelt(frmhrkfaturaalis.msk_dat_faturatarihi)
-            frmhrkfaturaalis.msk_dat_fiilisevktarihi.Text = Now.ToShortDateString
-            _database.tarihduzelt(frmhrkfaturaalis.msk_dat_fiilisevktarihi)
-            frmhrkfaturaalis.txt_int_cari_id.Text = _currentRow("cari_id")
-            frmhrkfaturaalis.txt_nva_aciklama.Text = _currentRow("aciklama")
+            PurchaseInvoiceForm.txt_int_siparis_id.Text = siparisbaslikid
+            PurchaseInvoiceForm.txt_int_fatura_id.Text = faturaid
+            PurchaseInvoiceForm.txt_nva_faturano.Text = PurchaseInvoiceForm.faturanoolustur
+            PurchaseInvoiceForm.msk_dat_faturatarihi.Text = _currentRow("siparistarihi")
+            _database.tarihduzelt(PurchaseInvoiceForm.msk_dat_faturatarihi)
+            PurchaseInvoiceForm.msk_dat_fiilisevktarihi.Text = Now.ToShortDateString
+            _database.tarihduzelt(PurchaseInvoiceForm.msk_dat_fiilisevktarihi)
+            PurchaseInvoiceForm.txt_int_cari_id.Text = _currentRow("cari_id")
+            PurchaseInvoiceForm.txt_nva_aciklama.Text = _currentRow("aciklama")
 
-            frmhrkfaturaalis.txt_int_toplammiktar.Text = _currentRow("toplammiktar")
+            PurchaseInvoiceForm.txt_int_toplammiktar.Text = _currentRow("toplammiktar")
 
-            frmhrkfaturaalis.txt_mny_toplamtutar.Text = _currentRow("toplamtutar")
+            PurchaseInvoiceForm.txt_mny_toplamtutar.Text = _currentRow("toplamtutar")
 
-            frmhrkfaturaalis.txt_mny_toplamiskonto.Text = _currentRow("toplamiskonto")
-            frmhrkfaturaalis.txt_mny_toplamaratoplam.Text = _currentRow("toplamaratoplam")
+            PurchaseInvoiceForm.txt_mny_toplamiskonto.Text = _currentRow("toplamiskonto")
+            PurchaseInvoiceForm.txt_mny_toplamaratoplam.Text = _currentRow("toplamaratoplam")
 
-            frmhrkfaturaalis.txt_mny_toplamkdvtutari.Text = _currentRow("toplamkdvtutari")
+            PurchaseInvoiceForm.txt_mny_toplamkdvtutari.Text = _currentRow("toplamkdvtutari")
 
-            frmhrkfaturaalis.txt_mny_geneltoplam.Text = _currentRow("geneltoplam")
+            PurchaseInvoiceForm.txt_mny_geneltoplam.Text = _currentRow("geneltoplam")
             ' Once the order is marked "F", adding stock lines on the invoice form is switched
             ' off.
             If _currentRow("durumu") = "F" Then
-                frmhrkfaturaalis.btnstokekle.Enabled = False
+                PurchaseInvoiceForm.btnstokekle.Enabled = False
             End If
             lbluyari.Text = ""
             ' İşleminizi gerçekleştirmek için bir SqlCommand kullanın
@@ -67,18 +67,18 @@ Partial Class ExchangeRateForm
             ' Bağlantıyı kapatın
             siparisyaz.Connection.Close()
 
-            frmhrkfaturaalis.txt_nva_durumu.Text = "S"
+            PurchaseInvoiceForm.txt_nva_durumu.Text = "S"
             Me.Close()
-            frmhrkfaturaalis.Show()
+            PurchaseInvoiceForm.Show()
 
 
             ' These selections are set after Show, so the invoice form's Load handler has already
             ' run before they are applied.
-            frmhrkfaturaalis.ddl_int_depogiris_id.SelectedValue = _currentRow("depogiris_id")
-            frmhrkfaturaalis.ddl_int_odeme.SelectedValue = _currentRow("odeme_id")
-            frmhrkfaturaalis.ddl_int_odemeturu.SelectedValue = _currentRow("odemeturu_id")
-            frmhrkfaturaalis.ddl_int_faturaislemturu_id.SelectedValue = 2
-            frmhrkfaturaalis.ddl_int_hareket_id.SelectedValue = 2
+            PurchaseInvoiceForm.ddl_int_depogiris_id.SelectedValue = _currentRow("depogiris_id")
+            PurchaseInvoiceForm.ddl_int_odeme.SelectedValue = _currentRow("odeme_id")
+            PurchaseInvoiceForm.ddl_int_odemeturu.SelectedValue = _currentRow("odemeturu_id")
+            PurchaseInvoiceForm.ddl_int_faturaislemturu_id.SelectedValue = 2
+            PurchaseInvoiceForm.ddl_int_hareket_id.SelectedValue = 2
 
         Catch ex As Exception
             lbluyari.Text = ex.Message

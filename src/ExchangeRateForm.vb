@@ -46,8 +46,8 @@ Partial Public Class ExchangeRateForm
     Friend WithEvents geneltutar As DataGridViewTextBoxColumn
     Friend WithEvents lbldoviz As Label
 
-    Dim _operations As operator1
-    Dim _database As veritabani
+    Dim _operations As New operator1
+    Dim _database As New veritabani
     ''' <summary>
     ''' In VB every name in a comma list takes the trailing As type, so all seven are DataTable.
     ''' None is created here, and each stays Nothing until it is assigned.

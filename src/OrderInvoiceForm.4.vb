@@ -136,34 +136,34 @@ Partial Public Class OrderInvoiceForm
             sql = "select * from tbl_siparisdetay where siparisbaslik_id=" & CInt(txt_int_siparis_id.Text).ToString(CultureInfo.InvariantCulture)
             _productTable = _database.oku_tabloya(sql)
             _currentRow = _productTable.Rows(0)
-            frmhrksiparisverilen.txt_int_siparis_id.Text = _currentRow("siparisbaslik_id").ToString
+            ExchangeRateForm.txt_int_siparis_id.Text = _currentRow("siparisbaslik_id").ToString
 
 
             sql = "select * from tbl_siparisbaslik where siparisbaslik_id=" & _currentRow("siparisbaslik_id").ToString
             _productTable = _database.oku_tabloya(sql)
             _currentRow = _productTable.Rows(0)
-            frmhrksiparisverilen.txt_nva_faturano.Text = _currentRow("siparisno")
+            ExchangeRateForm.txt_nva_faturano.Text = _currentRow("siparisno")
             If _currentRow("durumu") = "Sip." Then
-                frmhrksiparisverilen.btnstokekle.Enabled = False
+                ExchangeRateForm.btnstokekle.Enabled = False
             End If
-            frmhrksiparisverilen.msk_dat_faturatarihi.Text = _currentRow("siparistarihi")
+            ExchangeRateForm.msk_dat_faturatarihi.Text = _currentRow("siparistarihi")
 
             ' A one-digit day gives 9 characters instead of 10. The leading zero lines the text up
             ' with the mask.
-            If frmhrksiparisverilen.msk_dat_faturatarihi.Text.Length = 9 Then
-                frmhrksiparisverilen.msk_dat_faturatarihi.Text = "0" + frmhrksiparisverilen.msk_dat_faturatarihi.Text
+            If ExchangeRateForm.msk_dat_faturatarihi.Text.Length = 9 Then
+                ExchangeRateForm.msk_dat_faturatarihi.Text = "0" + ExchangeRateForm.msk_dat_faturatarihi.Text
             End If
-            frmhrksiparisverilen.msk_dat_faturasaati.Text = _currentRow("siparissaati").ToString
-            frmhrksiparisverilen.msk_dat_gecerliliktarihi.Text = _currentRow("gecerliliktarihi")
-            _database.tarihduzelt(frmhrksiparisverilen.msk_dat_gecerliliktarihi)
-            frmhrksiparisverilen.txt_nva_durumu.Text = _currentRow("durumu")
-            frmhrksiparisverilen.txt_nva_aciklama.Text = _currentRow("aciklama")
-            frmhrksiparisverilen.txt_int_toplammiktar.Text = _currentRow("toplammiktar")
-            frmhrksiparisverilen.txt_mny_toplamtutar.Text = _currentRow("toplamtutar")
-            frmhrksiparisverilen.txt_mny_toplamiskonto.Text = _currentRow("toplamiskonto")
-            frmhrksiparisverilen.txt_mny_toplamaratoplam.Text = _currentRow("toplamaratoplam")
-            frmhrksiparisverilen.txt_mny_toplamkdvtutari.Text = _currentRow("toplamkdvtutari")
-            frmhrksiparisverilen.txt_mny_geneltoplam.Text = _currentRow("geneltoplam")
+            ExchangeRateForm.msk_dat_faturasaati.Text = _currentRow("siparissaati").ToString
+            ExchangeRateForm.msk_dat_gecerliliktarihi.Text = _currentRow("gecerliliktarihi")
+            _database.tarihduzelt(ExchangeRateForm.msk_dat_gecerliliktarihi)
+            ExchangeRateForm.txt_nva_durumu.Text = _currentRow("durumu")
+            ExchangeRateForm.txt_nva_aciklama.Text = _currentRow("aciklama")
+            ExchangeRateForm.txt_int_toplammiktar.Text = _currentRow("toplammiktar")
+            ExchangeRateForm.txt_mny_toplamtutar.Text = _currentRow("toplamtutar")
+            ExchangeRateForm.txt_mny_toplamiskonto.Text = _currentRow("toplamiskonto")
+            ExchangeRateForm.txt_mny_toplamaratoplam.Text = _currentRow("toplamaratoplam")
+            ExchangeRateForm.txt_mny_toplamkdvtutari.Text = _currentRow("toplamkdvtutari")
+            ExchangeRateForm.txt_mny_geneltoplam.Text = _currentRow("geneltoplam")
 
             ' This runs on every call, including when the order already existed. The quote
             ' therefore ends up with status "Sip." on both paths.
@@ -177,12 +177,12 @@ Partial Public Class OrderInvoiceForm
             güncelle3.ExecuteNonQuery()
             güncelle3.Connection.Close()
             Me.Close()
-            frmhrksiparisverilen.Show()
+            ExchangeRateForm.Show()
             ' These lines run after Close. _currentRow still holds the order header row read
             ' above.
-            frmhrksiparisverilen.ddl_int_depogiris_id.SelectedValue = _currentRow("depogiris_id")
-            frmhrksiparisverilen.txt_int_cari_id.Text = _currentRow("cari_id")
-            frmhrksiparisverilen.ddl_int_faturaislemturu_id.SelectedValue = _currentRow("siparisislemturu_id")
+            ExchangeRateForm.ddl_int_depogiris_id.SelectedValue = _currentRow("depogiris_id")
+            ExchangeRateForm.txt_int_cari_id.Text = _currentRow("cari_id")
+            ExchangeRateForm.ddl_int_faturaislemturu_id.SelectedValue = _currentRow("siparisislemturu_id")
 
         Catch ex As Exception
             lbluyari.Text = ex.Message.ToString

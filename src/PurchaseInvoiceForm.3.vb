@@ -61,9 +61,9 @@ Partial Public Class PurchaseInvoiceForm
         DateTimeForm.Show()
     End Sub
 
-    Private Sub btnfiilisevktarih_Click(sender As System.Object, e As System.EventArgs) Handles btnfiilisevktarih.Click
-        ActualShipDateForm.secim.Text = "alisfaturasisevktarihi"
-        ActualShipDateForm.Show()
+    Private Sub btnfiilisevktarih_Click(sender As System.Object, e As System.EventArgs) Handles SelectShipmentDateButton.Click
+        DateTimeForm.secim.Text = "alisfaturasisevktarihi"
+        DateTimeForm.Show()
     End Sub
 
     Public Function faturanoolustur()

@@ -222,7 +222,7 @@ Partial Public Class PurchaseInvoiceForm
     Private Sub dgv_tbl_stokhareket_CellFormatting(sender As Object, e As DataGridViewCellFormattingEventArgs) Handles dgv_tbl_stokhareket.CellFormatting
 
     End Sub
-    Private Sub tptn_Click(sender As Object, e As EventArgs) Handles tptn.Click
+    Private Sub tptn_Click(sender As Object, e As EventArgs) Handles TotalMenuItem.Click
         Dim sql As String
         Try
             sql = "select * from view_stok where stok_id=" & CInt(txt_int_stok_id.Text)

@@ -56,7 +56,7 @@ Partial Public Class ReceivedOrderForm
         DateTimeForm.secim.Text = "alinansiparissiparistarihi"
         DateTimeForm.Show()
     End Sub
-    Private Sub btnfiilisevktarih_Click(sender As Object, e As EventArgs) Handles btnfiilisevktarih.Click
+    Private Sub btnfiilisevktarih_Click(sender As Object, e As EventArgs) Handles ActualShipDateButton.Click
         DateTimeForm.secim.Text = "alinansiparisgecerliliktarihi"
         DateTimeForm.Show()
     End Sub

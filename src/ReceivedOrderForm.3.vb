@@ -15,7 +15,7 @@ Partial Public Class ReceivedOrderForm
 
         ' The invoice screen is shown before anything is saved, so it stays open even when every
         ' step below fails, and it is then left unfilled.
-        frmhrkfaturasatis.Show()
+        SalesInvoiceForm.Show()
         ' faturaya kayıt işlemleri
         If txt_int_fatura_id.Text = -1 Then
 
@@ -149,35 +149,35 @@ Partial Public Class ReceivedOrderForm
             _itemTable = _database.oku_tabloya(sql)
             _itemRow = _itemTable.Rows(0)
 
-            frmhrkfaturasatis.txt_int_fatura_id.Text = _itemRow("fatura_id").ToString
+            SalesInvoiceForm.txt_int_fatura_id.Text = _itemRow("fatura_id").ToString
             sql = "select * from tbl_fatura where fatura_id=" + _itemRow("fatura_id").ToString
             _itemTable = _database.oku_tabloya(sql)
             _itemRow = _itemTable.Rows(0)
-            frmhrkfaturasatis.txt_nva_faturano.Text = _itemRow("faturano")
+            SalesInvoiceForm.txt_nva_faturano.Text = _itemRow("faturano")
             ' A header created above is saved as "Sip.", so stock can still be added to it. Only
             ' "F" or "İrs." lock the button.
             If _itemRow("faturalanmadurumu") = "F" Or _itemRow("faturalanmadurumu") = "İrs." Then
-                frmhrkfaturasatis.btnstokekle.Enabled = False
+                SalesInvoiceForm.btnstokekle.Enabled = False
             End If
-            frmhrkfaturasatis.msk_dat_faturatarihi.Text = _itemRow("faturatarihi")
+            SalesInvoiceForm.msk_dat_faturatarihi.Text = _itemRow("faturatarihi")
             ' A 9-character date text gets a leading "0" so that it reaches 10 characters.
-            If frmhrkfaturasatis.msk_dat_faturatarihi.Text.Length = 9 Then
-                frmhrkfaturasatis.msk_dat_faturatarihi.Text = "0" + frmhrkfaturasatis.msk_dat_faturatarihi.Text
+            If SalesInvoiceForm.msk_dat_faturatarihi.Text.Length = 9 Then
+                SalesInvoiceForm.msk_dat_faturatarihi.Text = "0" + SalesInvoiceForm.msk_dat_faturatarihi.Text
             End If
-            frmhrkfaturasatis.msk_dat_faturasaati.Text = _itemRow("faturasaati").ToString
-            frmhrkfaturasatis.msk_dat_vadetarihi.Text = _itemRow("vadetarihi")
-            _database.tarihduzelt(frmhrkfaturasatis.msk_dat_vadetarihi)
-            frmhrkfaturasatis.msk_dat_fiilisevktarihi.Text = _itemRow("sevktarihi")
-            _database.tarihduzelt(frmhrkfaturasatis.msk_dat_fiilisevktarihi)
+            SalesInvoiceForm.msk_dat_faturasaati.Text = _itemRow("faturasaati").ToString
+            SalesInvoiceForm.msk_dat_vadetarihi.Text = _itemRow("vadetarihi")
+            _database.tarihduzelt(SalesInvoiceForm.msk_dat_vadetarihi)
+            SalesInvoiceForm.msk_dat_fiilisevktarihi.Text = _itemRow("sevktarihi")
+            _database.tarihduzelt(SalesInvoiceForm.msk_dat_fiilisevktarihi)
 
 
-            frmhrkfaturasatis.txt_nva_aciklama.Text = _itemRow("aciklama")
-            frmhrkfaturasatis.txt_int_toplammiktar.Text = _itemRow("toplammiktar")
-            frmhrkfaturasatis.txt_mny_toplamtutar.Text = _itemRow("toplamtutar")
-            frmhrkfaturasatis.txt_mny_toplamiskonto.Text = _itemRow("toplamiskonto")
-            frmhrkfaturasatis.txt_mny_toplamaratoplam.Text = _itemRow("toplamaratoplam")
-            frmhrkfaturasatis.txt_mny_toplamkdvtutari.Text = _itemRow("toplamkdvtutari")
-            frmhrkfaturasatis.txt_mny_geneltoplam.Text = _itemRow("geneltoplam")
+            SalesInvoiceForm.txt_nva_aciklama.Text = _itemRow("aciklama")
+            SalesInvoiceForm.txt_int_toplammiktar.Text = _itemRow("toplammiktar")
+            SalesInvoiceForm.txt_mny_toplamtutar.Text = _itemRow("toplamtutar")
+            SalesInvoiceForm.txt_mny_toplamiskonto.Text = _itemRow("toplamiskonto")
+            SalesInvoiceForm.txt_mny_toplamaratoplam.Text = _itemRow("toplamaratoplam")
+            SalesInvoiceForm.txt_mny_toplamkdvtutari.Text = _itemRow("toplamkdvtutari")
+            SalesInvoiceForm.txt_mny_geneltoplam.Text = _itemRow("geneltoplam")
 
             ' The status is set to "F" here as well, so this also happens when the invoice already
             ' existed and the save block above was skipped.
@@ -191,13 +191,13 @@ Partial Public Class ReceivedOrderForm
             kmt_7.ExecuteNonQuery()
             kmt_7.Connection.Close()
 
-            frmhrkfaturasatis.ddl_int_depocikis_id.SelectedValue = _itemRow("depocikis_id")
-            frmhrkfaturasatis.ddl_int_odeme.SelectedValue = _itemRow("odeme_id")
-            frmhrkfaturasatis.ddl_int_odemeturu.SelectedValue = _itemRow("odemeturu_id")
-            frmhrkfaturasatis.txt_int_cari_id.Text = _itemRow("cari_id")
-            frmhrkfaturasatis.ddl_int_faturaislemturu_id.SelectedValue = _itemRow("faturaislemturu_id")
+            SalesInvoiceForm.ddl_int_depocikis_id.SelectedValue = _itemRow("depocikis_id")
+            SalesInvoiceForm.ddl_int_odeme.SelectedValue = _itemRow("odeme_id")
+            SalesInvoiceForm.ddl_int_odemeturu.SelectedValue = _itemRow("odemeturu_id")
+            SalesInvoiceForm.txt_int_cari_id.Text = _itemRow("cari_id")
+            SalesInvoiceForm.ddl_int_faturaislemturu_id.SelectedValue = _itemRow("faturaislemturu_id")
             ' This is the same hareket_id 3 that the copied movement rows carry.
-            frmhrkfaturasatis.ddl_int_hareket_id.SelectedValue = 3
+            SalesInvoiceForm.ddl_int_hareket_id.SelectedValue = 3
             Me.Close()
 
         Catch ex As Exception

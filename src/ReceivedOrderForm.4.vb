@@ -15,27 +15,27 @@ Partial Public Class ReceivedOrderForm
             ' Rows(0) throws if no header has this id. The Catch then shows the message in
             ' lbluyari and the invoice form is never opened.
             _itemRow = _itemTable.Rows(0)
-            frmhrkfaturasatis.txt_int_siparis_id.Text = siparisbaslikid
-            frmhrkfaturasatis.txt_int_fatura_id.Text = faturaid
-            frmhrkfaturasatis.txt_nva_faturano.Text = frmhrkfaturaalis.faturanoolustur()
-            frmhrkfaturasatis.msk_dat_faturatarihi.Text = _itemRow("siparistarihi")
+            SalesInvoiceForm.txt_int_siparis_id.Text = siparisbaslikid
+            SalesInvoiceForm.txt_int_fatura_id.Text = faturaid
+            SalesInvoiceForm.txt_nva_faturano.Text = PurchaseInvoiceForm.faturanoolustur()
+            SalesInvoiceForm.msk_dat_faturatarihi.Text = _itemRow("siparistarihi")
             ' A 9-character date gets a leading zero so the value fills the 10-character mask.
-            If frmhrkfaturasatis.msk_dat_faturatarihi.Text.Length = 9 Then frmhrkfaturasatis.msk_dat_faturatarihi.Text = "0" & frmhrkfaturasatis.msk_dat_faturatarihi.Text
-            frmhrkfaturasatis.msk_dat_faturasaati.Text = _itemRow("siparissaati").ToString()
-            frmhrkfaturasatis.msk_dat_fiilisevktarihi.Text = Now.ToShortDateString()
-            If frmhrkfaturasatis.msk_dat_fiilisevktarihi.Text.Length = 9 Then frmhrkfaturasatis.msk_dat_fiilisevktarihi.Text = "0" & frmhrkfaturasatis.msk_dat_fiilisevktarihi.Text
-            frmhrkfaturasatis.txt_int_cari_id.Text = _itemRow("cari_id")
-            frmhrkfaturasatis.txt_nva_aciklama.Text = _itemRow("aciklama")
-            frmhrkfaturasatis.txt_int_toplammiktar.Text = _itemRow("toplammiktar")
-            frmhrkfaturasatis.txt_mny_toplamtutar.Text = _itemRow("toplamtutar")
-            frmhrkfaturasatis.txt_mny_toplamiskonto.Text = _itemRow("toplamiskonto")
-            frmhrkfaturasatis.txt_mny_toplamaratoplam.Text = _itemRow("toplamaratoplam")
-            frmhrkfaturasatis.txt_mny_toplamkdvtutari.Text = _itemRow("toplamkdvtutari")
-            frmhrkfaturasatis.txt_mny_geneltoplam.Text = _itemRow("geneltoplam")
+            If SalesInvoiceForm.msk_dat_faturatarihi.Text.Length = 9 Then SalesInvoiceForm.msk_dat_faturatarihi.Text = "0" & SalesInvoiceForm.msk_dat_faturatarihi.Text
+            SalesInvoiceForm.msk_dat_faturasaati.Text = _itemRow("siparissaati").ToString()
+            SalesInvoiceForm.msk_dat_fiilisevktarihi.Text = Now.ToShortDateString()
+            If SalesInvoiceForm.msk_dat_fiilisevktarihi.Text.Length = 9 Then SalesInvoiceForm.msk_dat_fiilisevktarihi.Text = "0" & SalesInvoiceForm.msk_dat_fiilisevktarihi.Text
+            SalesInvoiceForm.txt_int_cari_id.Text = _itemRow("cari_id")
+            SalesInvoiceForm.txt_nva_aciklama.Text = _itemRow("aciklama")
+            SalesInvoiceForm.txt_int_toplammiktar.Text = _itemRow("toplammiktar")
+            SalesInvoiceForm.txt_mny_toplamtutar.Text = _itemRow("toplamtutar")
+            SalesInvoiceForm.txt_mny_toplamiskonto.Text = _itemRow("toplamiskonto")
+            SalesInvoiceForm.txt_mny_toplamaratoplam.Text = _itemRow("toplamaratoplam")
+            SalesInvoiceForm.txt_mny_toplamkdvtutari.Text = _itemRow("toplamkdvtutari")
+            SalesInvoiceForm.txt_mny_geneltoplam.Text = _itemRow("geneltoplam")
             ' This reads the status from before this call, so the add-stock button is disabled
             ' only if an earlier run already set "F" on this header.
             If _itemRow("durumu") = "F" Then
-                frmhrkfaturasatis.btnstokekle.Enabled = False
+                SalesInvoiceForm.btnstokekle.Enabled = False
             End If
 
             lbluyari.Text = ""
@@ -52,19 +52,19 @@ Partial Public Class ReceivedOrderForm
             cmd.Connection.Close()
             ' The order header is set to "F", while the invoice form starts with its own status
             ' "S".
-            frmhrkfaturasatis.txt_nva_durumu.Text = "S"
+            SalesInvoiceForm.txt_nva_durumu.Text = "S"
 
             ' This form is closed before the invoice form is shown. The combo values below are set
             ' only after Show, so they land after whatever the invoice form does when it loads.
             Me.Close()
-            frmhrkfaturasatis.Show()
+            SalesInvoiceForm.Show()
 
-            frmhrkfaturasatis.ddl_int_depocikis_id.SelectedValue = _itemRow("depocikis_id")
-            frmhrkfaturasatis.ddl_int_odeme.SelectedValue = _itemRow("odeme_id")
-            frmhrkfaturasatis.ddl_int_odemeturu.SelectedValue = _itemRow("odemeturu_id")
+            SalesInvoiceForm.ddl_int_depocikis_id.SelectedValue = _itemRow("depocikis_id")
+            SalesInvoiceForm.ddl_int_odeme.SelectedValue = _itemRow("odeme_id")
+            SalesInvoiceForm.ddl_int_odemeturu.SelectedValue = _itemRow("odemeturu_id")
 
-            frmhrkfaturasatis.ddl_int_faturaislemturu_id.SelectedValue = 3
-            frmhrkfaturasatis.ddl_int_hareket_id.SelectedValue = 3
+            SalesInvoiceForm.ddl_int_faturaislemturu_id.SelectedValue = 3
+            SalesInvoiceForm.ddl_int_hareket_id.SelectedValue = 3
         Catch ex As Exception
             lbluyari.Text = ex.Message
         End Try

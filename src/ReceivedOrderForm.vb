@@ -49,8 +49,8 @@ Partial Public Class ReceivedOrderForm
     Friend WithEvents geneltutar As DataGridViewTextBoxColumn
     Friend WithEvents lbldoviz As Label
 
-    Dim _operationHelper As operator1
-    Dim _database As veritabani
+    Dim _operationHelper As New operator1
+    Dim _database As New veritabani
     ''' <summary>
     ''' Fields declared with Dim are private to the class. Each table and row is Nothing until
     ''' assigned, so using a member of one before it is loaded raises NullReferenceException.

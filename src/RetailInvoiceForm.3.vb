@@ -64,9 +64,9 @@ Partial Public Class RetailInvoiceForm
         DateTimeForm.secim.Text = "hizlisatisfaturasifaturatarihi"
         DateTimeForm.Show()
     End Sub
-    Private Sub btnfiilisevktarih_Click(sender As System.Object, e As System.EventArgs) Handles ActualShipDateButton2.Click
-        ActualShipDateForm.secim.Text = "hizlisatisfaturasisevktarihi"
-        ActualShipDateForm.Show()
+    Private Sub btnfiilisevktarih_Click(sender As System.Object, e As System.EventArgs) Handles ActualShipDateButton.Click
+        DateTimeForm.secim.Text = "hizlisatisfaturasisevktarihi"
+        DateTimeForm.Show()
     End Sub
     ''' <summary>
     ''' Returns the next invoice number for invoices with faturaislemturu_id 3. On any error the

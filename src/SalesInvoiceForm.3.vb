@@ -76,8 +76,8 @@ Partial Public Class SalesInvoiceForm
 
 #Region "fisevktarishec"
     Private Sub btnfiilisevktarih_Click(sender As Object, e As EventArgs) Handles btnfiilisevktarih.Click
-        ActualShipDateForm.secim.Text = "satisfaturasisevktarihi"
-        ActualShipDateForm.Show()
+        DateTimeForm.secim.Text = "satisfaturasisevktarihi"
+        DateTimeForm.Show()
 
 
     End Sub

@@ -224,7 +224,7 @@ Partial Public Class SalesInvoiceForm
     ''' <summary>
     ''' Loads the wholesale price in the same way, with errors also swallowed.
     ''' </summary>
-    Private Sub tptn_Click(sender As Object, e As EventArgs) Handles tptn.Click
+    Private Sub tptn_Click(sender As Object, e As EventArgs) Handles WholesaleMenuItem.Click
         Try
             Dim sqlt As String = "select * from view_stok where stok_id=" & sayi(txt_int_stok_id.Text)
             dtmalzeme = vtb.oku_tabloya(sqlt)

@@ -130,12 +130,8 @@ Partial Public Class SalesInvoiceForm
     Friend WithEvents geneltutar As DataGridViewTextBoxColumn
     Friend WithEvents lbldoviz As Label
 
-    ''' <summary>
-    ''' Both fields start as Nothing and nothing in this block assigns them. Any member that uses
-    ''' them must run after they are set.
-    ''' </summary>
-    Private _currentOperator As operator1
-    Private vtb As veritabani
+    Private _currentOperator As New operator1
+    Private vtb As New veritabani
 
     ''' <summary>
     ''' Every handler of the form shares these tables and rows, and each is Nothing until first

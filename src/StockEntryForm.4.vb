@@ -424,7 +424,7 @@ Partial Public Class StockEntryForm
         Return indt
     End Function
 
-    Private Sub btnyeni_Click(sender As Object, e As EventArgs) Handles btnyeni.Click
+    Private Sub btnyeni_Click(sender As Object, e As EventArgs) Handles NewButton.Click
 
 
         temizle()

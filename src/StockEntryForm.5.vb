@@ -138,69 +138,69 @@ Partial Public Class StockEntryForm
             ' form stays open.
             fis_id = dgv_tbl_stokhareket.CurrentRow.Cells("fis_id").Value
             Dim fatura_id As Integer
-            frmhrkfaturaalis.Show()
+            PurchaseInvoiceForm.Show()
             If IsDBNull(dgv_tbl_stokhareket.CurrentRow.Cells("fatura_id").Value) Then
                 ' -1 tells the invoice form that no invoice row exists yet.
                 fatura_id = -1
-                frmhrkfaturaalis.msk_dat_faturatarihi.Text = Now.ToShortDateString
-                _database.tarihduzelt(frmhrkfaturaalis.msk_dat_faturatarihi)
-                frmhrkfaturaalis.msk_dat_faturasaati.Text = Now.ToLongTimeString
-                frmhrkfaturaalis.msk_dat_fiilisevktarihi.Text = Now.ToShortDateString
-                _database.tarihduzelt(frmhrkfaturaalis.msk_dat_fiilisevktarihi)
-                frmhrkfaturaalis.msk_dat_vadetarihi.Text = Now.ToShortDateString
-                _database.tarihduzelt(frmhrkfaturaalis.msk_dat_vadetarihi)
+                PurchaseInvoiceForm.msk_dat_faturatarihi.Text = Now.ToShortDateString
+                _database.tarihduzelt(PurchaseInvoiceForm.msk_dat_faturatarihi)
+                PurchaseInvoiceForm.msk_dat_faturasaati.Text = Now.ToLongTimeString
+                PurchaseInvoiceForm.msk_dat_fiilisevktarihi.Text = Now.ToShortDateString
+                _database.tarihduzelt(PurchaseInvoiceForm.msk_dat_fiilisevktarihi)
+                PurchaseInvoiceForm.msk_dat_vadetarihi.Text = Now.ToShortDateString
+                _database.tarihduzelt(PurchaseInvoiceForm.msk_dat_vadetarihi)
 
                 sql = "select * from tbl_fis where fis_id=" & fis_id.ToString
                 _dataTable = _database.oku_tabloya(sql)
                 _currentRow = _dataTable.Rows(0)
-                frmhrkfaturaalis.txt_int_fis_id.Text = fis_id
-                frmhrkfaturaalis.txt_int_fatura_id.Text = fatura_id
-                frmhrkfaturaalis.txt_nva_faturano.Text = frmhrkfaturaalis.faturanoolustur()
-                frmhrkfaturaalis.txt_int_cari_id.Text = _currentRow("cari_id")
-                frmhrkfaturaalis.txt_nva_aciklama.Text = _currentRow("aciklama")
-                frmhrkfaturaalis.txt_int_toplammiktar.Text = _currentRow("toplammiktar")
-                frmhrkfaturaalis.txt_mny_toplamtutar.Text = _currentRow("toplamtutar")
-                frmhrkfaturaalis.txt_mny_toplamiskonto.Text = _currentRow("toplamiskonto")
-                frmhrkfaturaalis.txt_mny_toplamaratoplam.Text = _currentRow("toplamaratoplam")
-                frmhrkfaturaalis.txt_mny_toplamkdvtutari.Text = _currentRow("toplamkdvtutari")
-                frmhrkfaturaalis.txt_mny_geneltoplam.Text = _currentRow("geneltoplam")
-                frmhrkfaturaalis.ddl_int_odeme.SelectedValue = 2
-                frmhrkfaturaalis.ddl_int_odemeturu.SelectedValue = 2
-                frmhrkfaturaalis.ddl_int_depogiris_id.SelectedValue = _currentRow("depogiris_id")
+                PurchaseInvoiceForm.txt_int_fis_id.Text = fis_id
+                PurchaseInvoiceForm.txt_int_fatura_id.Text = fatura_id
+                PurchaseInvoiceForm.txt_nva_faturano.Text = PurchaseInvoiceForm.faturanoolustur()
+                PurchaseInvoiceForm.txt_int_cari_id.Text = _currentRow("cari_id")
+                PurchaseInvoiceForm.txt_nva_aciklama.Text = _currentRow("aciklama")
+                PurchaseInvoiceForm.txt_int_toplammiktar.Text = _currentRow("toplammiktar")
+                PurchaseInvoiceForm.txt_mny_toplamtutar.Text = _currentRow("toplamtutar")
+                PurchaseInvoiceForm.txt_mny_toplamiskonto.Text = _currentRow("toplamiskonto")
+                PurchaseInvoiceForm.txt_mny_toplamaratoplam.Text = _currentRow("toplamaratoplam")
+                PurchaseInvoiceForm.txt_mny_toplamkdvtutari.Text = _currentRow("toplamkdvtutari")
+                PurchaseInvoiceForm.txt_mny_geneltoplam.Text = _currentRow("geneltoplam")
+                PurchaseInvoiceForm.ddl_int_odeme.SelectedValue = 2
+                PurchaseInvoiceForm.ddl_int_odemeturu.SelectedValue = 2
+                PurchaseInvoiceForm.ddl_int_depogiris_id.SelectedValue = _currentRow("depogiris_id")
             Else
                 fatura_id = dgv_tbl_stokhareket.CurrentRow.Cells("fatura_id").Value
                 sql = "select * from tbl_fatura where fatura_id=" & fatura_id.ToString
                 _dataTable = _database.oku_tabloya(sql)
                 _currentRow = _dataTable.Rows(0)
 
-                frmhrkfaturaalis.txt_int_fatura_id.Text = fatura_id
-                frmhrkfaturaalis.txt_int_fis_id.Text = fis_id
-                frmhrkfaturaalis.msk_dat_faturatarihi.Text = _currentRow("faturatarihi")
-                _database.tarihduzelt(frmhrkfaturaalis.msk_dat_faturatarihi)
-                frmhrkfaturaalis.msk_dat_faturasaati.Text = _currentRow("faturasaati").ToString
-                frmhrkfaturaalis.msk_dat_fiilisevktarihi.Text = _currentRow("sevktarihi")
-                _database.tarihduzelt(frmhrkfaturaalis.msk_dat_fiilisevktarihi)
-                frmhrkfaturaalis.msk_dat_vadetarihi.Text = _currentRow("vadetarihi")
-                _database.tarihduzelt(frmhrkfaturaalis.msk_dat_vadetarihi)
-                frmhrkfaturaalis.txt_nva_faturano.Text = _currentRow("faturano")
-                frmhrkfaturaalis.txt_int_cari_id.Text = _currentRow("cari_id")
-                frmhrkfaturaalis.txt_nva_aciklama.Text = _currentRow("aciklama")
-                frmhrkfaturaalis.txt_int_toplammiktar.Text = _currentRow("toplammiktar")
-                frmhrkfaturaalis.txt_mny_toplamtutar.Text = _currentRow("toplamtutar")
-                frmhrkfaturaalis.txt_mny_toplamiskonto.Text = _currentRow("toplamiskonto")
-                frmhrkfaturaalis.txt_mny_toplamaratoplam.Text = _currentRow("toplamaratoplam")
-                frmhrkfaturaalis.txt_mny_toplamkdvtutari.Text = _currentRow("toplamkdvtutari")
-                frmhrkfaturaalis.txt_mny_geneltoplam.Text = _currentRow("geneltoplam")
-                frmhrkfaturaalis.ddl_int_odeme.SelectedValue = _currentRow("odeme_id")
-                frmhrkfaturaalis.ddl_int_odemeturu.SelectedValue = _currentRow("odemeturu_id")
-                frmhrkfaturaalis.ddl_int_depogiris_id.SelectedValue = _currentRow("depogiris_id")
+                PurchaseInvoiceForm.txt_int_fatura_id.Text = fatura_id
+                PurchaseInvoiceForm.txt_int_fis_id.Text = fis_id
+                PurchaseInvoiceForm.msk_dat_faturatarihi.Text = _currentRow("faturatarihi")
+                _database.tarihduzelt(PurchaseInvoiceForm.msk_dat_faturatarihi)
+                PurchaseInvoiceForm.msk_dat_faturasaati.Text = _currentRow("faturasaati").ToString
+                PurchaseInvoiceForm.msk_dat_fiilisevktarihi.Text = _currentRow("sevktarihi")
+                _database.tarihduzelt(PurchaseInvoiceForm.msk_dat_fiilisevktarihi)
+                PurchaseInvoiceForm.msk_dat_vadetarihi.Text = _currentRow("vadetarihi")
+                _database.tarihduzelt(PurchaseInvoiceForm.msk_dat_vadetarihi)
+                PurchaseInvoiceForm.txt_nva_faturano.Text = _currentRow("faturano")
+                PurchaseInvoiceForm.txt_int_cari_id.Text = _currentRow("cari_id")
+                PurchaseInvoiceForm.txt_nva_aciklama.Text = _currentRow("aciklama")
+                PurchaseInvoiceForm.txt_int_toplammiktar.Text = _currentRow("toplammiktar")
+                PurchaseInvoiceForm.txt_mny_toplamtutar.Text = _currentRow("toplamtutar")
+                PurchaseInvoiceForm.txt_mny_toplamiskonto.Text = _currentRow("toplamiskonto")
+                PurchaseInvoiceForm.txt_mny_toplamaratoplam.Text = _currentRow("toplamaratoplam")
+                PurchaseInvoiceForm.txt_mny_toplamkdvtutari.Text = _currentRow("toplamkdvtutari")
+                PurchaseInvoiceForm.txt_mny_geneltoplam.Text = _currentRow("geneltoplam")
+                PurchaseInvoiceForm.ddl_int_odeme.SelectedValue = _currentRow("odeme_id")
+                PurchaseInvoiceForm.ddl_int_odemeturu.SelectedValue = _currentRow("odemeturu_id")
+                PurchaseInvoiceForm.ddl_int_depogiris_id.SelectedValue = _currentRow("depogiris_id")
             End If
-            frmhrkfaturaalis.ddl_int_faturaislemturu_id.SelectedValue = 2
-            frmhrkfaturaalis.ddl_int_hareket_id.SelectedValue = 2
+            PurchaseInvoiceForm.ddl_int_faturaislemturu_id.SelectedValue = 2
+            PurchaseInvoiceForm.ddl_int_hareket_id.SelectedValue = 2
             ' _currentRow comes from tbl_fis or tbl_fatura depending on the branch taken, and both
             ' tables are read for faturalanmadurumu. "F" blocks adding lines on the invoice form.
             If _currentRow("faturalanmadurumu") = "F" Then
-                frmhrkfaturaalis.btnstokekle.Enabled = False
+                PurchaseInvoiceForm.btnstokekle.Enabled = False
             End If
             lbluyari.Text = ""
             Dim cmd As SqlCommand
@@ -215,7 +215,7 @@ Partial Public Class StockEntryForm
             cmd.Connection.Open()
             cmd.ExecuteNonQuery()
             cmd.Connection.Close()
-            frmhrkfaturaalis.txt_nva_durumu.Text = "S"
+            PurchaseInvoiceForm.txt_nva_durumu.Text = "S"
             ' The form closes only after the status update succeeds. Any exception before this
             ' keeps it open with the message on lbluyari.
             Close()

@@ -154,12 +154,12 @@ Public Class StockEntryListForm
                 frmhrkstokacilis.Show()
                 Me.Close()
             Case "stokgiris"
-                frmhrkstokgiris.txt_int_stok_id.Text = urun_id
-                frmhrkstokgiris.Show()
+                StockEntryForm.txt_int_stok_id.Text = urun_id
+                StockEntryForm.Show()
                 Me.Close()
             Case "stokcikis"
-                frmhrkstokcikis.txt_int_stok_id.Text = urun_id
-                frmhrkstokcikis.Show()
+                StockExitForm.txt_int_stok_id.Text = urun_id
+                StockExitForm.Show()
                 Me.Close()
             Case "irsaliyegirisstokliste"
                 frmhrkirsaliyegiris.txt_int_stok_id.Text = urun_id
@@ -174,12 +174,12 @@ Public Class StockEntryListForm
                 frmhrkdepolararasiaktarimfisi.Show()
                 Me.Close()
             Case "alisfaturasistokliste"
-                frmhrkfaturaalis.txt_int_stok_id.Text = urun_id
-                frmhrkfaturaalis.Show()
+                PurchaseInvoiceForm.txt_int_stok_id.Text = urun_id
+                PurchaseInvoiceForm.Show()
                 Me.Close()
             Case "satisfaturasistokliste"
-                frmhrkfaturasatis.txt_int_stok_id.Text = urun_id
-                frmhrkfaturasatis.Show()
+                SalesInvoiceForm.txt_int_stok_id.Text = urun_id
+                SalesInvoiceForm.Show()
                 Me.Close()
             Case "alistaniadestokliste"
                 frmhrkiadealistan.txt_int_stok_id.Text = urun_id
@@ -190,24 +190,24 @@ Public Class StockEntryListForm
                 frmhrkiadesatistan.Show()
                 Me.Close()
             Case "alinansiparisstokliste"
-                frmhrksiparisalinan.txt_int_stok_id.Text = urun_id
-                frmhrksiparisalinan.Show()
+                ReceivedOrderForm.txt_int_stok_id.Text = urun_id
+                ReceivedOrderForm.Show()
                 Me.Close()
             Case "verilensiparisstokliste"
-                frmhrksiparisverilen.txt_int_stok_id.Text = urun_id
-                frmhrksiparisverilen.Show()
+                ExchangeRateForm.txt_int_stok_id.Text = urun_id
+                ExchangeRateForm.Show()
                 Me.Close()
             Case "verilenteklifstokliste"
-                frmhrkverilenteklif.txt_int_stok_id.Text = urun_id
-                frmhrkverilenteklif.Show()
+                DeliveredOfferForm.txt_int_stok_id.Text = urun_id
+                DeliveredOfferForm.Show()
                 Me.Close()
             Case "alinanteklifstokliste"
-                frmhrkteklifalinan.txt_int_stok_id.Text = urun_id
-                frmhrkteklifalinan.Show()
+                OrderInvoiceForm.txt_int_stok_id.Text = urun_id
+                OrderInvoiceForm.Show()
                 Me.Close()
             Case "hizlisatisfaturasistokliste"
-                frmhrkfaturaperakendesatis.txt_int_stok_id.Text = urun_id
-                frmhrkfaturaperakendesatis.Show()
+                RetailInvoiceForm.txt_int_stok_id.Text = urun_id
+                RetailInvoiceForm.Show()
                 Me.Close()
             Case "menu"
             Case "stokhareketrapor"
@@ -266,12 +266,12 @@ Public Class StockEntryListForm
                         frmhrkstokacilis.Show()
                         Me.Close()
                     Case "stokgiris"
-                        frmhrkstokgiris.txt_int_stok_id.Text = id
-                        frmhrkstokgiris.Show()
+                        StockEntryForm.txt_int_stok_id.Text = id
+                        StockEntryForm.Show()
                         Me.Close()
                     Case "stokcikis"
-                        frmhrkstokcikis.txt_int_stok_id.Text = id
-                        frmhrkstokcikis.Show()
+                        StockExitForm.txt_int_stok_id.Text = id
+                        StockExitForm.Show()
                         Me.Close()
                     Case "irsaliyegirisstokliste"
                         frmhrkirsaliyegiris.txt_int_stok_id.Text = id
@@ -286,12 +286,12 @@ Public Class StockEntryListForm
                         frmhrkdepolararasiaktarimfisi.Show()
                         Me.Close()
                     Case "alisfaturasistokliste"
-                        frmhrkfaturaalis.txt_int_stok_id.Text = id
-                        frmhrkfaturaalis.Show()
+                        PurchaseInvoiceForm.txt_int_stok_id.Text = id
+                        PurchaseInvoiceForm.Show()
                         Me.Close()
                     Case "satisfaturasistokliste"
-                        frmhrkfaturasatis.txt_int_stok_id.Text = id
-                        frmhrkfaturasatis.Show()
+                        SalesInvoiceForm.txt_int_stok_id.Text = id
+                        SalesInvoiceForm.Show()
                         Me.Close()
                     Case "alistaniadestokliste"
                         frmhrkiadealistan.txt_int_stok_id.Text = id
@@ -302,24 +302,24 @@ Public Class StockEntryListForm
                         frmhrkiadesatistan.Show()
                         Me.Close()
                     Case "alinansiparisstokliste"
-                        frmhrksiparisalinan.txt_int_stok_id.Text = id
-                        frmhrksiparisalinan.Show()
+                        ReceivedOrderForm.txt_int_stok_id.Text = id
+                        ReceivedOrderForm.Show()
                         Me.Close()
                     Case "verilensiparisstokliste"
-                        frmhrksiparisverilen.txt_int_stok_id.Text = id
-                        frmhrksiparisverilen.Show()
+                        ExchangeRateForm.txt_int_stok_id.Text = id
+                        ExchangeRateForm.Show()
                         Me.Close()
                     Case "verilenteklifstokliste"
-                        frmhrkverilenteklif.txt_int_stok_id.Text = id
-                        frmhrkverilenteklif.Show()
+                        DeliveredOfferForm.txt_int_stok_id.Text = id
+                        DeliveredOfferForm.Show()
                         Me.Close()
                     Case "alinanteklifstokliste"
-                        frmhrkteklifalinan.txt_int_stok_id.Text = id
-                        frmhrkteklifalinan.Show()
+                        OrderInvoiceForm.txt_int_stok_id.Text = id
+                        OrderInvoiceForm.Show()
                         Me.Close()
                     Case "hizlisatisfaturasistokliste"
-                        frmhrkfaturaperakendesatis.txt_int_stok_id.Text = id
-                        frmhrkfaturaperakendesatis.Show()
+                        RetailInvoiceForm.txt_int_stok_id.Text = id
+                        RetailInvoiceForm.Show()
                         Me.Close()
                     Case "menu"
                     Case "stokhareketrapor"

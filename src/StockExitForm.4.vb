@@ -495,7 +495,7 @@ Partial Public Class StockExitForm
     ''' <summary>
     ''' Clears the form and re-enables the voucher update and add-line buttons for a new entry.
     ''' </summary>
-    Private Sub btnyeni_Click(sender As Object, e As EventArgs) Handles btnyeni.Click
+    Private Sub btnyeni_Click(sender As Object, e As EventArgs) Handles NewButton.Click
         temizle()
         lbluyari.Text = ""
         btnfisguncelle.Enabled = True

@@ -141,46 +141,46 @@ Partial Public Class StockExitForm
 
             ' The invoice form is shown before any field is set, so its Load has already run when
             ' the values and combo selections below are assigned.
-            frmhrkfaturasatis.Show()
+            SalesInvoiceForm.Show()
 
             ' A null fatura_id on the grid row means no invoice exists yet. The invoice form is
             ' then filled from the slip with today's dates and fatura_id -1. Otherwise it is
             ' loaded from the saved invoice.
             If IsDBNull(dgv_tbl_stokhareket.CurrentRow.Cells("fatura_id").Value) Then
                 fatura_id = -1
-                frmhrkfaturasatis.msk_dat_faturatarihi.Text = Now.ToShortDateString
-                _database.tarihduzelt(frmhrkfaturasatis.msk_dat_faturatarihi)
+                SalesInvoiceForm.msk_dat_faturatarihi.Text = Now.ToShortDateString
+                _database.tarihduzelt(SalesInvoiceForm.msk_dat_faturatarihi)
 
-                frmhrkfaturasatis.msk_dat_faturasaati.Text = Now.ToLongTimeString
-                frmhrkfaturasatis.msk_dat_fiilisevktarihi.Text = Now.ToShortDateString
-                _database.tarihduzelt(frmhrkfaturasatis.msk_dat_fiilisevktarihi)
+                SalesInvoiceForm.msk_dat_faturasaati.Text = Now.ToLongTimeString
+                SalesInvoiceForm.msk_dat_fiilisevktarihi.Text = Now.ToShortDateString
+                _database.tarihduzelt(SalesInvoiceForm.msk_dat_fiilisevktarihi)
 
-                frmhrkfaturasatis.msk_dat_vadetarihi.Text = Now.ToShortDateString
-                _database.tarihduzelt(frmhrkfaturasatis.msk_dat_vadetarihi)
+                SalesInvoiceForm.msk_dat_vadetarihi.Text = Now.ToShortDateString
+                _database.tarihduzelt(SalesInvoiceForm.msk_dat_vadetarihi)
 
                 sql = "select * from tbl_fis where fis_id=" & fis_id.ToString
                 _stockTable = _database.oku_tabloya(sql)
                 _stockRow = _stockTable.Rows(0)
 
-                frmhrkfaturasatis.txt_int_fis_id.Text = fis_id
-                frmhrkfaturasatis.txt_int_fatura_id.Text = fatura_id
+                SalesInvoiceForm.txt_int_fis_id.Text = fis_id
+                SalesInvoiceForm.txt_int_fatura_id.Text = fatura_id
 
-                frmhrkfaturasatis.txt_nva_faturano.Text = frmhrkfaturasatis.faturanoolustur
-                frmhrkfaturasatis.txt_int_cari_id.Text = _stockRow("cari_id")
+                SalesInvoiceForm.txt_nva_faturano.Text = SalesInvoiceForm.faturanoolustur
+                SalesInvoiceForm.txt_int_cari_id.Text = _stockRow("cari_id")
 
-                frmhrkfaturasatis.txt_nva_aciklama.Text = _stockRow("aciklama")
+                SalesInvoiceForm.txt_nva_aciklama.Text = _stockRow("aciklama")
 
-                frmhrkfaturasatis.txt_int_toplammiktar.Text = _stockRow("toplammiktar")
-                frmhrkfaturasatis.txt_mny_toplamtutar.Text = _stockRow("toplamtutar")
-                frmhrkfaturasatis.txt_mny_toplamiskonto.Text = _stockRow("toplamiskonto")
-                frmhrkfaturasatis.txt_mny_toplamaratoplam.Text = _stockRow("toplamaratoplam")
-                frmhrkfaturasatis.txt_mny_toplamkdvtutari.Text = _stockRow("toplamkdvtutari")
-                frmhrkfaturasatis.txt_mny_geneltoplam.Text = _stockRow("geneltoplam")
+                SalesInvoiceForm.txt_int_toplammiktar.Text = _stockRow("toplammiktar")
+                SalesInvoiceForm.txt_mny_toplamtutar.Text = _stockRow("toplamtutar")
+                SalesInvoiceForm.txt_mny_toplamiskonto.Text = _stockRow("toplamiskonto")
+                SalesInvoiceForm.txt_mny_toplamaratoplam.Text = _stockRow("toplamaratoplam")
+                SalesInvoiceForm.txt_mny_toplamkdvtutari.Text = _stockRow("toplamkdvtutari")
+                SalesInvoiceForm.txt_mny_geneltoplam.Text = _stockRow("geneltoplam")
 
-                frmhrkfaturasatis.ddl_int_odeme.SelectedValue = 2
-                frmhrkfaturasatis.ddl_int_odemeturu.SelectedValue = 2
+                SalesInvoiceForm.ddl_int_odeme.SelectedValue = 2
+                SalesInvoiceForm.ddl_int_odemeturu.SelectedValue = 2
 
-                frmhrkfaturasatis.ddl_int_depocikis_id.SelectedValue = _stockRow("depocikis_id")
+                SalesInvoiceForm.ddl_int_depocikis_id.SelectedValue = _stockRow("depocikis_id")
 
             Else
                 fatura_id = dgv_tbl_stokhareket.CurrentRow.Cells("fatura_id").Value
@@ -188,42 +188,42 @@ Partial Public Class StockExitForm
                 _stockTable = _database.oku_tabloya(sql)
                 _stockRow = _stockTable.Rows(0)
 
-                frmhrkfaturasatis.txt_int_fatura_id.Text = fatura_id
-                frmhrkfaturasatis.txt_int_fis_id.Text = fis_id
-                frmhrkfaturasatis.msk_dat_faturatarihi.Text = _stockRow("faturatarihi")
-                _database.tarihduzelt(frmhrkfaturasatis.msk_dat_faturatarihi)
-                frmhrkfaturasatis.msk_dat_faturasaati.Text = _stockRow("faturasaati").ToString
-                frmhrkfaturasatis.msk_dat_fiilisevktarihi.Text = _stockRow("sevktarihi")
-                _database.tarihduzelt(frmhrkfaturasatis.msk_dat_fiilisevktarihi)
+                SalesInvoiceForm.txt_int_fatura_id.Text = fatura_id
+                SalesInvoiceForm.txt_int_fis_id.Text = fis_id
+                SalesInvoiceForm.msk_dat_faturatarihi.Text = _stockRow("faturatarihi")
+                _database.tarihduzelt(SalesInvoiceForm.msk_dat_faturatarihi)
+                SalesInvoiceForm.msk_dat_faturasaati.Text = _stockRow("faturasaati").ToString
+                SalesInvoiceForm.msk_dat_fiilisevktarihi.Text = _stockRow("sevktarihi")
+                _database.tarihduzelt(SalesInvoiceForm.msk_dat_fiilisevktarihi)
 
-                frmhrkfaturasatis.msk_dat_vadetarihi.Text = _stockRow("vadetarihi")
-                _database.tarihduzelt(frmhrkfaturasatis.msk_dat_vadetarihi)
-                frmhrkfaturasatis.txt_nva_faturano.Text = _stockRow("faturano")
-                frmhrkfaturasatis.txt_int_cari_id.Text = _stockRow("cari_id")
+                SalesInvoiceForm.msk_dat_vadetarihi.Text = _stockRow("vadetarihi")
+                _database.tarihduzelt(SalesInvoiceForm.msk_dat_vadetarihi)
+                SalesInvoiceForm.txt_nva_faturano.Text = _stockRow("faturano")
+                SalesInvoiceForm.txt_int_cari_id.Text = _stockRow("cari_id")
 
-                frmhrkfaturasatis.txt_nva_aciklama.Text = _stockRow("aciklama")
+                SalesInvoiceForm.txt_nva_aciklama.Text = _stockRow("aciklama")
 
-                frmhrkfaturasatis.txt_int_toplammiktar.Text = _stockRow("toplammiktar")
-                frmhrkfaturasatis.txt_mny_toplamtutar.Text = _stockRow("toplamtutar")
-                frmhrkfaturasatis.txt_mny_toplamiskonto.Text = _stockRow("toplamiskonto")
-                frmhrkfaturasatis.txt_mny_toplamaratoplam.Text = _stockRow("toplamaratoplam")
-                frmhrkfaturasatis.txt_mny_toplamkdvtutari.Text = _stockRow("toplamkdvtutari")
-                frmhrkfaturasatis.txt_mny_geneltoplam.Text = _stockRow("geneltoplam")
+                SalesInvoiceForm.txt_int_toplammiktar.Text = _stockRow("toplammiktar")
+                SalesInvoiceForm.txt_mny_toplamtutar.Text = _stockRow("toplamtutar")
+                SalesInvoiceForm.txt_mny_toplamiskonto.Text = _stockRow("toplamiskonto")
+                SalesInvoiceForm.txt_mny_toplamaratoplam.Text = _stockRow("toplamaratoplam")
+                SalesInvoiceForm.txt_mny_toplamkdvtutari.Text = _stockRow("toplamkdvtutari")
+                SalesInvoiceForm.txt_mny_geneltoplam.Text = _stockRow("geneltoplam")
 
-                frmhrkfaturasatis.ddl_int_odeme.SelectedValue = _stockRow("odeme_id")
-                frmhrkfaturasatis.ddl_int_odemeturu.SelectedValue = _stockRow("odemeturu_id")
+                SalesInvoiceForm.ddl_int_odeme.SelectedValue = _stockRow("odeme_id")
+                SalesInvoiceForm.ddl_int_odemeturu.SelectedValue = _stockRow("odemeturu_id")
 
-                frmhrkfaturasatis.ddl_int_depocikis_id.SelectedValue = _stockRow("depocikis_id")
+                SalesInvoiceForm.ddl_int_depocikis_id.SelectedValue = _stockRow("depocikis_id")
             End If
 
-            frmhrkfaturasatis.ddl_int_faturaislemturu_id.SelectedValue = 3
+            SalesInvoiceForm.ddl_int_faturaislemturu_id.SelectedValue = 3
 
-            frmhrkfaturasatis.ddl_int_hareket_id.SelectedValue = 3
+            SalesInvoiceForm.ddl_int_hareket_id.SelectedValue = 3
             ' _stockRow comes from tbl_fis on the new-invoice path and from tbl_fatura on the
             ' existing-invoice path, so both tables must carry faturalanmadurumu. If it is "F",
             ' the invoice form's add-item button is disabled.
             If _stockRow("faturalanmadurumu") = "F" Then
-                frmhrkfaturasatis.btnstokekle.Enabled = False
+                SalesInvoiceForm.btnstokekle.Enabled = False
 
             End If
             lbluyari.Text() = ""
@@ -244,7 +244,7 @@ Partial Public Class StockExitForm
             ksql.ExecuteNonQuery()
             ksql.Connection.Close()
 
-            frmhrkfaturasatis.txt_nva_durumu.Text = "S"
+            SalesInvoiceForm.txt_nva_durumu.Text = "S"
 
             Me.Close()
 

@@ -249,47 +249,47 @@ Partial Public Class frmhrkirsaliyecikis
         Try
 
             Dim yenieditablo As Integer = dgv_tbl_stokhareket.CurrentRow.Cells("irsaliye_id").Value
-            frmhrkfaturasatis.Show()
+            SalesInvoiceForm.Show()
             Dim yeniirsaliyeid As Integer
 
             ' If the line has no fatura_id, a new invoice is prepared. It gets id -1, today's
             ' dates, a fresh number, and totals copied from the note header.
             If IsDBNull(dgv_tbl_stokhareket.CurrentRow.Cells("fatura_id").Value) = True Then
                 yeniirsaliyeid = -1
-                frmhrkfaturasatis.msk_dat_faturatarihi.Text = Now.ToShortDateString
-                _database.tarihduzelt(frmhrkfaturasatis.msk_dat_faturatarihi)
+                SalesInvoiceForm.msk_dat_faturatarihi.Text = Now.ToShortDateString
+                _database.tarihduzelt(SalesInvoiceForm.msk_dat_faturatarihi)
 
 
-                frmhrkfaturasatis.msk_dat_faturasaati.Text = Now.ToLongTimeString
+                SalesInvoiceForm.msk_dat_faturasaati.Text = Now.ToLongTimeString
 
-                frmhrkfaturasatis.msk_dat_fiilisevktarihi.Text = Now.ToShortDateString
-                _database.tarihduzelt(frmhrkfaturasatis.msk_dat_fiilisevktarihi)
+                SalesInvoiceForm.msk_dat_fiilisevktarihi.Text = Now.ToShortDateString
+                _database.tarihduzelt(SalesInvoiceForm.msk_dat_fiilisevktarihi)
 
-                frmhrkfaturasatis.msk_dat_vadetarihi.Text = Now.ToShortDateString
-                _database.tarihduzelt(frmhrkfaturasatis.msk_dat_vadetarihi)
+                SalesInvoiceForm.msk_dat_vadetarihi.Text = Now.ToShortDateString
+                _database.tarihduzelt(SalesInvoiceForm.msk_dat_vadetarihi)
 
                 sql = "select * from tbl_irsaliye where irsaliye_id=" & yenieditablo.ToString
                 StockTable = _database.oku_tabloya(sql)
                 CurrentRow = StockTable.Rows(0)
 
-                frmhrkfaturasatis.txt_int_irsaliye_id.Text = yenieditablo
-                frmhrkfaturasatis.txt_int_fatura_id.Text = yeniirsaliyeid
-                frmhrkfaturasatis.txt_nva_faturano.Text = frmhrkfaturasatis.faturanoolustur()
-                frmhrkfaturasatis.txt_int_cari_id.Text = CurrentRow.Item("cari_id")
-                frmhrkfaturasatis.txt_nva_aciklama.Text = CurrentRow.Item("aciklama")
+                SalesInvoiceForm.txt_int_irsaliye_id.Text = yenieditablo
+                SalesInvoiceForm.txt_int_fatura_id.Text = yeniirsaliyeid
+                SalesInvoiceForm.txt_nva_faturano.Text = SalesInvoiceForm.faturanoolustur()
+                SalesInvoiceForm.txt_int_cari_id.Text = CurrentRow.Item("cari_id")
+                SalesInvoiceForm.txt_nva_aciklama.Text = CurrentRow.Item("aciklama")
 
-                frmhrkfaturasatis.txt_int_toplammiktar.Text = CurrentRow.Item("toplammiktar")
-                frmhrkfaturasatis.txt_mny_toplamtutar.Text = CurrentRow.Item("toplamtutar")
-                frmhrkfaturasatis.txt_mny_toplamiskonto.Text = CurrentRow.Item("toplamiskonto")
-                frmhrkfaturasatis.txt_mny_toplamaratoplam.Text = CurrentRow.Item("toplamaratoplam")
-                frmhrkfaturasatis.txt_mny_toplamkdvtutari.Text = CurrentRow.Item("toplamkdvtutari")
-                frmhrkfaturasatis.txt_mny_geneltoplam.Text = CurrentRow.Item("geneltoplam")
+                SalesInvoiceForm.txt_int_toplammiktar.Text = CurrentRow.Item("toplammiktar")
+                SalesInvoiceForm.txt_mny_toplamtutar.Text = CurrentRow.Item("toplamtutar")
+                SalesInvoiceForm.txt_mny_toplamiskonto.Text = CurrentRow.Item("toplamiskonto")
+                SalesInvoiceForm.txt_mny_toplamaratoplam.Text = CurrentRow.Item("toplamaratoplam")
+                SalesInvoiceForm.txt_mny_toplamkdvtutari.Text = CurrentRow.Item("toplamkdvtutari")
+                SalesInvoiceForm.txt_mny_geneltoplam.Text = CurrentRow.Item("geneltoplam")
                 ' Payment fields default to 2 for a new invoice. An existing invoice keeps its
                 ' stored values.
-                frmhrkfaturasatis.ddl_int_odeme.SelectedValue = 2
-                frmhrkfaturasatis.ddl_int_odemeturu.SelectedValue = 2
+                SalesInvoiceForm.ddl_int_odeme.SelectedValue = 2
+                SalesInvoiceForm.ddl_int_odemeturu.SelectedValue = 2
 
-                frmhrkfaturasatis.ddl_int_depocikis_id.SelectedValue = CurrentRow.Item("depocikis_id")
+                SalesInvoiceForm.ddl_int_depocikis_id.SelectedValue = CurrentRow.Item("depocikis_id")
 
 
             Else
@@ -300,45 +300,45 @@ Partial Public Class frmhrkirsaliyecikis
                 StockTable = _database.oku_tabloya(sql)
                 CurrentRow = StockTable.Rows(0)
 
-                frmhrkfaturasatis.txt_int_fatura_id.Text = yeniirsaliyeid
-                frmhrkfaturasatis.txt_int_irsaliye_id.Text = yenieditablo
-                frmhrkfaturasatis.msk_dat_faturatarihi.Text = CurrentRow.Item("faturatarihi")
-                _database.tarihduzelt(frmhrkfaturasatis.msk_dat_faturatarihi)
-                frmhrkfaturasatis.msk_dat_faturasaati.Text = CurrentRow.Item("faturasaati").ToString
+                SalesInvoiceForm.txt_int_fatura_id.Text = yeniirsaliyeid
+                SalesInvoiceForm.txt_int_irsaliye_id.Text = yenieditablo
+                SalesInvoiceForm.msk_dat_faturatarihi.Text = CurrentRow.Item("faturatarihi")
+                _database.tarihduzelt(SalesInvoiceForm.msk_dat_faturatarihi)
+                SalesInvoiceForm.msk_dat_faturasaati.Text = CurrentRow.Item("faturasaati").ToString
 
 
-                frmhrkfaturasatis.msk_dat_fiilisevktarihi.Text = CurrentRow.Item("sevktarihi")
-                _database.tarihduzelt(frmhrkfaturasatis.msk_dat_fiilisevktarihi)
+                SalesInvoiceForm.msk_dat_fiilisevktarihi.Text = CurrentRow.Item("sevktarihi")
+                _database.tarihduzelt(SalesInvoiceForm.msk_dat_fiilisevktarihi)
 
-                frmhrkfaturasatis.msk_dat_vadetarihi.Text = CurrentRow.Item("vadetarihi")
-                _database.tarihduzelt(frmhrkfaturasatis.msk_dat_vadetarihi)
+                SalesInvoiceForm.msk_dat_vadetarihi.Text = CurrentRow.Item("vadetarihi")
+                _database.tarihduzelt(SalesInvoiceForm.msk_dat_vadetarihi)
 
-                frmhrkfaturasatis.txt_nva_faturano.Text = CurrentRow.Item("faturano")
-                frmhrkfaturasatis.txt_int_cari_id.Text = CurrentRow.Item("cari_id")
-                frmhrkfaturasatis.txt_nva_aciklama.Text = CurrentRow.Item("aciklama")
+                SalesInvoiceForm.txt_nva_faturano.Text = CurrentRow.Item("faturano")
+                SalesInvoiceForm.txt_int_cari_id.Text = CurrentRow.Item("cari_id")
+                SalesInvoiceForm.txt_nva_aciklama.Text = CurrentRow.Item("aciklama")
 
-                frmhrkfaturasatis.txt_int_toplammiktar.Text = CurrentRow.Item("toplammiktar")
-                frmhrkfaturasatis.txt_mny_toplamtutar.Text = CurrentRow.Item("toplamtutar")
-                frmhrkfaturasatis.txt_mny_toplamiskonto.Text = CurrentRow.Item("toplamiskonto")
-                frmhrkfaturasatis.txt_mny_toplamaratoplam.Text = CurrentRow.Item("toplamaratoplam")
-                frmhrkfaturasatis.txt_mny_toplamkdvtutari.Text = CurrentRow.Item("toplamkdvtutari")
-                frmhrkfaturasatis.txt_mny_geneltoplam.Text = CurrentRow.Item("geneltoplam")
-                frmhrkfaturasatis.ddl_int_odeme.SelectedValue = CurrentRow.Item("odeme_id")
-                frmhrkfaturasatis.ddl_int_odemeturu.SelectedValue = CurrentRow.Item("odemeturu_id")
-                frmhrkfaturasatis.ddl_int_depocikis_id.SelectedValue = CurrentRow.Item("depocikis_id")
+                SalesInvoiceForm.txt_int_toplammiktar.Text = CurrentRow.Item("toplammiktar")
+                SalesInvoiceForm.txt_mny_toplamtutar.Text = CurrentRow.Item("toplamtutar")
+                SalesInvoiceForm.txt_mny_toplamiskonto.Text = CurrentRow.Item("toplamiskonto")
+                SalesInvoiceForm.txt_mny_toplamaratoplam.Text = CurrentRow.Item("toplamaratoplam")
+                SalesInvoiceForm.txt_mny_toplamkdvtutari.Text = CurrentRow.Item("toplamkdvtutari")
+                SalesInvoiceForm.txt_mny_geneltoplam.Text = CurrentRow.Item("geneltoplam")
+                SalesInvoiceForm.ddl_int_odeme.SelectedValue = CurrentRow.Item("odeme_id")
+                SalesInvoiceForm.ddl_int_odemeturu.SelectedValue = CurrentRow.Item("odemeturu_id")
+                SalesInvoiceForm.ddl_int_depocikis_id.SelectedValue = CurrentRow.Item("depocikis_id")
 
 
             End If
             ' CurrentRow is the note row or the invoice row, depending on the branch above. Status
             ' "F" blocks adding stock on the invoice form.
             If CurrentRow.Item("durumu") = "F" Then
-                frmhrkfaturasatis.btnstokekle.Enabled = False
+                SalesInvoiceForm.btnstokekle.Enabled = False
             End If
             lbluyari.Text = ""
 
-            frmhrkfaturasatis.txt_nva_durumu.Text = "İrs."
-            frmhrkfaturasatis.ddl_int_faturaislemturu_id.SelectedValue = 3
-            frmhrkfaturasatis.ddl_int_hareket_id.SelectedValue = 3
+            SalesInvoiceForm.txt_nva_durumu.Text = "İrs."
+            SalesInvoiceForm.ddl_int_faturaislemturu_id.SelectedValue = 3
+            SalesInvoiceForm.ddl_int_hareket_id.SelectedValue = 3
             ' Marks the note "F" in the database. The id is taken from this form's
             ' txt_int_irsaliye_id, not from the grid row. The connection is opened explicitly
             ' here, so it must be closed at this point, because Open on an open connection throws.

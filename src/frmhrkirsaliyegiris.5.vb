@@ -141,7 +141,7 @@ Partial Public Class frmhrkirsaliyegiris
             Dim irsaliyeID As Integer = dgv_tbl_stokhareket.CurrentRow.Cells("irsaliye_id").Value
             ' The invoice form is shown before any data is read. It stays open even if a later
             ' step throws, and the error goes only to this form's lbluyari.
-            frmhrkfaturaalis.Show()
+            PurchaseInvoiceForm.Show()
             Dim faturaid As Integer
 
 
@@ -150,75 +150,75 @@ Partial Public Class frmhrkirsaliyegiris
             ' invoice is loaded as it stands.
             If IsDBNull(dgv_tbl_stokhareket.CurrentRow.Cells("fatura_id").Value) Then
                 faturaid = -1
-                frmhrkfaturaalis.msk_dat_faturatarihi.Text = Now.ToShortDateString
-                _database.tarihduzelt(frmhrkfaturaalis.msk_dat_faturatarihi)
-                frmhrkfaturaalis.msk_dat_faturasaati.Text = Now.ToLongTimeString
-                frmhrkfaturaalis.msk_dat_fiilisevktarihi.Text = Now.ToShortDateString
-                _database.tarihduzelt(frmhrkfaturaalis.msk_dat_fiilisevktarihi)
-                frmhrkfaturaalis.msk_dat_vadetarihi.Text = Now.ToShortDateString
-                _database.tarihduzelt(frmhrkfaturaalis.msk_dat_vadetarihi)
+                PurchaseInvoiceForm.msk_dat_faturatarihi.Text = Now.ToShortDateString
+                _database.tarihduzelt(PurchaseInvoiceForm.msk_dat_faturatarihi)
+                PurchaseInvoiceForm.msk_dat_faturasaati.Text = Now.ToLongTimeString
+                PurchaseInvoiceForm.msk_dat_fiilisevktarihi.Text = Now.ToShortDateString
+                _database.tarihduzelt(PurchaseInvoiceForm.msk_dat_fiilisevktarihi)
+                PurchaseInvoiceForm.msk_dat_vadetarihi.Text = Now.ToShortDateString
+                _database.tarihduzelt(PurchaseInvoiceForm.msk_dat_vadetarihi)
 
                 sql = "select * from tbl_irsaliye where irsaliye_id=" & irsaliyeID.ToString
                 _itemTable = _database.oku_tabloya(sql)
                 _itemRow = _itemTable.Rows(0)
 
 
-                frmhrkfaturaalis.txt_int_irsaliye_id.Text = irsaliyeID
-                frmhrkfaturaalis.txt_int_fatura_id.Text = faturaid
-                frmhrkfaturaalis.txt_nva_faturano.Text = frmhrkfaturasatis.faturanoolustur()
-                frmhrkfaturaalis.txt_int_cari_id.Text = _itemRow("cari_id")
+                PurchaseInvoiceForm.txt_int_irsaliye_id.Text = irsaliyeID
+                PurchaseInvoiceForm.txt_int_fatura_id.Text = faturaid
+                PurchaseInvoiceForm.txt_nva_faturano.Text = SalesInvoiceForm.faturanoolustur()
+                PurchaseInvoiceForm.txt_int_cari_id.Text = _itemRow("cari_id")
 
-                frmhrkfaturaalis.txt_nva_aciklama.Text = _itemRow("aciklama")
-                frmhrkfaturaalis.txt_int_toplammiktar.Text = _itemRow("toplammiktar")
-                frmhrkfaturaalis.txt_mny_toplamtutar.Text = _itemRow("toplamtutar")
-                frmhrkfaturaalis.txt_mny_toplamiskonto.Text = _itemRow("toplamiskonto")
-                frmhrkfaturaalis.txt_mny_toplamaratoplam.Text = _itemRow("toplamaratoplam")
-                frmhrkfaturaalis.txt_mny_toplamkdvtutari.Text = _itemRow("toplamkdvtutari")
-                frmhrkfaturaalis.txt_mny_geneltoplam.Text = _itemRow("geneltoplam")
-                frmhrkfaturaalis.ddl_int_odeme.SelectedValue = 2
-                frmhrkfaturaalis.ddl_int_odemeturu.SelectedValue = 2
-                frmhrkfaturaalis.ddl_int_depogiris_id.SelectedValue = _itemRow("depogiris_id")
+                PurchaseInvoiceForm.txt_nva_aciklama.Text = _itemRow("aciklama")
+                PurchaseInvoiceForm.txt_int_toplammiktar.Text = _itemRow("toplammiktar")
+                PurchaseInvoiceForm.txt_mny_toplamtutar.Text = _itemRow("toplamtutar")
+                PurchaseInvoiceForm.txt_mny_toplamiskonto.Text = _itemRow("toplamiskonto")
+                PurchaseInvoiceForm.txt_mny_toplamaratoplam.Text = _itemRow("toplamaratoplam")
+                PurchaseInvoiceForm.txt_mny_toplamkdvtutari.Text = _itemRow("toplamkdvtutari")
+                PurchaseInvoiceForm.txt_mny_geneltoplam.Text = _itemRow("geneltoplam")
+                PurchaseInvoiceForm.ddl_int_odeme.SelectedValue = 2
+                PurchaseInvoiceForm.ddl_int_odemeturu.SelectedValue = 2
+                PurchaseInvoiceForm.ddl_int_depogiris_id.SelectedValue = _itemRow("depogiris_id")
             Else
                 faturaid = dgv_tbl_stokhareket.CurrentRow.Cells("fatura_id").Value
                 sql = "select * from tbl_fatura where fatura_id=" & faturaid.ToString
                 _itemTable = _database.oku_tabloya(sql)
                 _itemRow = _itemTable.Rows(0)
 
-                frmhrkfaturaalis.txt_int_fatura_id.Text = faturaid
-                frmhrkfaturaalis.txt_int_irsaliye_id.Text = irsaliyeID
-                frmhrkfaturaalis.msk_dat_faturatarihi.Text = _itemRow("faturatarihi")
-                _database.tarihduzelt(frmhrkfaturaalis.msk_dat_faturatarihi)
-                frmhrkfaturaalis.msk_dat_faturasaati.Text = _itemRow("faturasaati").ToString
-                frmhrkfaturaalis.msk_dat_fiilisevktarihi.Text = _itemRow("sevktarihi")
-                _database.tarihduzelt(frmhrkfaturaalis.msk_dat_fiilisevktarihi)
-                frmhrkfaturaalis.msk_dat_vadetarihi.Text = _itemRow("vadetarihi")
-                _database.tarihduzelt(frmhrkfaturaalis.msk_dat_vadetarihi)
-                frmhrkfaturaalis.txt_nva_faturano.Text = _itemRow("faturano")
-                frmhrkfaturaalis.txt_int_cari_id.Text = _itemRow("cari_id")
-                frmhrkfaturaalis.txt_nva_aciklama.Text = _itemRow("aciklama")
-                frmhrkfaturaalis.txt_int_toplammiktar.Text = _itemRow("toplammiktar")
-                frmhrkfaturaalis.txt_mny_toplamtutar.Text = _itemRow("toplamtutar")
-                frmhrkfaturaalis.txt_mny_toplamiskonto.Text = _itemRow("toplamiskonto")
-                frmhrkfaturaalis.txt_mny_toplamaratoplam.Text = _itemRow("toplamaratoplam")
-                frmhrkfaturaalis.txt_mny_toplamkdvtutari.Text = _itemRow("toplamkdvtutari")
-                frmhrkfaturaalis.txt_mny_geneltoplam.Text = _itemRow("geneltoplam")
-                frmhrkfaturaalis.ddl_int_odeme.SelectedValue = _itemRow("odeme_id")
+                PurchaseInvoiceForm.txt_int_fatura_id.Text = faturaid
+                PurchaseInvoiceForm.txt_int_irsaliye_id.Text = irsaliyeID
+                PurchaseInvoiceForm.msk_dat_faturatarihi.Text = _itemRow("faturatarihi")
+                _database.tarihduzelt(PurchaseInvoiceForm.msk_dat_faturatarihi)
+                PurchaseInvoiceForm.msk_dat_faturasaati.Text = _itemRow("faturasaati").ToString
+                PurchaseInvoiceForm.msk_dat_fiilisevktarihi.Text = _itemRow("sevktarihi")
+                _database.tarihduzelt(PurchaseInvoiceForm.msk_dat_fiilisevktarihi)
+                PurchaseInvoiceForm.msk_dat_vadetarihi.Text = _itemRow("vadetarihi")
+                _database.tarihduzelt(PurchaseInvoiceForm.msk_dat_vadetarihi)
+                PurchaseInvoiceForm.txt_nva_faturano.Text = _itemRow("faturano")
+                PurchaseInvoiceForm.txt_int_cari_id.Text = _itemRow("cari_id")
+                PurchaseInvoiceForm.txt_nva_aciklama.Text = _itemRow("aciklama")
+                PurchaseInvoiceForm.txt_int_toplammiktar.Text = _itemRow("toplammiktar")
+                PurchaseInvoiceForm.txt_mny_toplamtutar.Text = _itemRow("toplamtutar")
+                PurchaseInvoiceForm.txt_mny_toplamiskonto.Text = _itemRow("toplamiskonto")
+                PurchaseInvoiceForm.txt_mny_toplamaratoplam.Text = _itemRow("toplamaratoplam")
+                PurchaseInvoiceForm.txt_mny_toplamkdvtutari.Text = _itemRow("toplamkdvtutari")
+                PurchaseInvoiceForm.txt_mny_geneltoplam.Text = _itemRow("geneltoplam")
+                PurchaseInvoiceForm.ddl_int_odeme.SelectedValue = _itemRow("odeme_id")
 
-                frmhrkfaturaalis.ddl_int_odemeturu.SelectedValue = _itemRow("odemeturu_id")
-                frmhrkfaturaalis.ddl_int_depogiris_id.SelectedValue = _itemRow("depogiris_id")
+                PurchaseInvoiceForm.ddl_int_odemeturu.SelectedValue = _itemRow("odemeturu_id")
+                PurchaseInvoiceForm.ddl_int_depogiris_id.SelectedValue = _itemRow("depogiris_id")
 
             End If
 
             ' _itemRow is the waybill row in the first branch and the invoice row in the second,
             ' so this tests the status of whichever record was loaded.
             If _itemRow("durumu") = "F" Then
-                frmhrkfaturaalis.btnstokekle.Enabled = False
+                PurchaseInvoiceForm.btnstokekle.Enabled = False
             End If
 
             lbluyari.Text = ""
-            frmhrkfaturaalis.txt_nva_durumu.Text = "İrs."
-            frmhrkfaturaalis.ddl_int_faturaislemturu_id.SelectedValue = 2
-            frmhrkfaturaalis.ddl_int_hareket_id.SelectedValue = 2
+            PurchaseInvoiceForm.txt_nva_durumu.Text = "İrs."
+            PurchaseInvoiceForm.ddl_int_faturaislemturu_id.SelectedValue = 2
+            PurchaseInvoiceForm.ddl_int_hareket_id.SelectedValue = 2
             Dim kmt As New SqlCommand
             kmt.Connection = _database.bag
             kmt.CommandText = "set dateformat dmy update tbl_irsaliye set durumu=@durumu where irsaliye_id=@irsaliye_id"

@@ -322,7 +322,7 @@ Public Class frmlstiade
         frmhrkiadealistan.ddl_int_faturaislemturu_id.SelectedValue = 2
         frmhrkiadealistan.ddl_int_hareket_id.SelectedValue = 3
         frmhrkiadealistan.ddl_int_odeme.SelectedValue = 2 'odeme tipi secimi varsayilan acik fatura
-        frmhrkiadealistan.ddl_int_kdvdahilharic_id.SelectedValue = 2
+        frmhrkiadealistan.VatInclusionComboBox.SelectedValue = 2
         frmhrkiadealistan.ddl_int_depocikis_id.SelectedValue = 2
         frmhrkiadealistan.txt_int_miktar.Text = 1
         frmhrkiadealistan.ddl_int_odemeturu.SelectedValue = 2 'odeme turu secimi varsayilan acik fatura

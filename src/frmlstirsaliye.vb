@@ -625,7 +625,7 @@ Public Class frmlstirsaliye
         frmhrkirsaliyecikis.Show()
         frmhrkirsaliyecikis.ddl_int_fisislemturu_id.SelectedValue = 3
         frmhrkirsaliyecikis.ddl_int_hareket_id.SelectedValue = 3
-        frmhrkirsaliyecikis.ddl_int_kdvdahilharic_id.SelectedValue = 2
+        frmhrkirsaliyecikis.TaxInclusionCombo.SelectedValue = 2
         frmhrkirsaliyecikis.ddl_int_depocikis_id.SelectedValue = 2
         frmhrkirsaliyecikis.txt_nva_fisno.Text = fisnoolustur(3)
         frmhrkirsaliyecikis.msk_dat_fistarihi.Text = Now.ToShortDateString

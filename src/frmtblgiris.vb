@@ -172,6 +172,7 @@ Public Class frmtblgiris
 
     Private Sub frmtblgiris_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         grpserver.Visible = False
+        txtserver.Text = My.Settings.ServerName
         If String.IsNullOrEmpty(txtserver.Text) Then
             txtserver.Text = "203.0.113.10"
         End If

@@ -42,7 +42,7 @@ Public Class frmtblkullanici
             yeni()
             sorgula()
 
-            frmlstcariliste.caridoldur()
+            CustomerListForm.caridoldur()
         Catch ex As Exception
             lbluyari.Text = ex.Message
         End Try
@@ -112,7 +112,7 @@ Public Class frmtblkullanici
         cmd.Connection.Close()
         yeni()
         sorgula()
-        frmlstcariliste.caridoldur()
+        CustomerListForm.caridoldur()
 
     End Sub
 
@@ -136,7 +136,7 @@ Public Class frmtblkullanici
             cmd.Connection.Close()
             yeni()
             sorgula()
-            frmlstcariliste.caridoldur()
+            CustomerListForm.caridoldur()
         Catch ex As Exception
             lbluyari.Text = ex.Message
         End Try

@@ -176,7 +176,7 @@ Public Class frmtblmalzemekayit
                 ' After a save, the grid is re-queried and the stock entry list is refilled
                 ' through its default form instance, so both show the new row.
                 sorgula()
-                frmlststokgirisliste.doldur()
+                StockEntryListForm.doldur()
             End If
         Catch ex As Exception
             lbluyari.Text = ex.Message
@@ -284,7 +284,7 @@ Public Class frmtblmalzemekayit
                 kmt.Connection.Close()
                 yeni()
                 sorgula()
-                frmlststokgirisliste.doldur()
+                StockEntryListForm.doldur()
             End If
         Catch ex As Exception
             lbluyari.Text = ex.Message
@@ -545,7 +545,7 @@ Public Class frmtblmalzemekayit
                 kmt.ExecuteNonQuery()
                 kmt.Connection.Close()
                 sorgula()
-                frmlststokgirisliste.doldur()
+                StockEntryListForm.doldur()
             End If
         Catch ex As Exception
             lbluyari.Text = ex.Message

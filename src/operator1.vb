@@ -55,7 +55,7 @@ Public Class operator1
     ''' Binds a combo box to the sbt_ lookup table chosen by Tip and preselects the entry whose
     ''' value is SecID. UstID is only used by stokaltgrubu.
     ''' </summary>
-    Sub combo_doldur(ByVal DDL As ComboBox, ByVal Tip As combotip, ByVal SecID As Integer, ByVal UstID As Integer)
+    Sub combo_doldur(ByVal DDL As ComboBox, ByVal Tip As combotip, Optional ByVal SecID As Integer = 0, Optional ByVal UstID As Integer = 0)
         Dim Cmd As New SqlCommand
         Cmd.Connection = vtb.CreateConnectionFromSettings()
         Select Case Tip

@@ -34,6 +34,11 @@ Public Class veritabani
     End Function
 
 
+    ' Her komut kendi kapalı bağlantısını alır; açıp kapatmak çağırana kalır.
+    Public Function bag() As SqlConnection
+        Return CreateConnectionFromSettings()
+    End Function
+
     Public Function CreateRemoteConnection() As SqlConnection
         Dim bag1 As New SqlConnection("server=203.0.113.10;database=onmuhasebe;uid=appuser;pwd=YOUR_PASSWORD")
         Return bag1

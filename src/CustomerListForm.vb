@@ -1,0 +1,4 @@
+Public Class CustomerListForm
+    Public Sub caridoldur()
+    End Sub
+End Class

@@ -1,0 +1,2 @@
+Public Class DateTimeForm
+End Class

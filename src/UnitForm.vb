@@ -1,0 +1,2 @@
+Public Class UnitForm
+End Class

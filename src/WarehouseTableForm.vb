@@ -1,0 +1,2 @@
+Public Class WarehouseTableForm
+End Class

@@ -1,0 +1,2 @@
+Public Class frmhrkdepolararasiaktarimfisi
+End Class

@@ -1,0 +1,4 @@
+Public Class frmlstfaturaliste
+    Public Sub baslikgoster()
+    End Sub
+End Class

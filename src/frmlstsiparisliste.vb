@@ -1,0 +1,4 @@
+Public Class frmlstsiparisliste
+    Public Sub baslikgoster()
+    End Sub
+End Class

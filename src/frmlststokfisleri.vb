@@ -1,0 +1,4 @@
+Public Class frmlststokfisleri
+    Public Sub baslikgoster()
+    End Sub
+End Class

@@ -1,0 +1,4 @@
+Public Class frmlstteklif
+    Public Sub baslikgoster()
+    End Sub
+End Class

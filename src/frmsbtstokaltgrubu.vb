@@ -1,0 +1,2 @@
+Public Class frmsbtstokaltgrubu
+End Class

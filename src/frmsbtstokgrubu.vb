@@ -1,0 +1,2 @@
+Public Class frmsbtstokgrubu
+End Class

@@ -1,0 +1,2 @@
+Public Class rpaylikalissatis
+End Class

@@ -1,0 +1,2 @@
+Public Class rpmaliyetlistesi
+End Class

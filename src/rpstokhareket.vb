@@ -1,0 +1,2 @@
+Public Class rpstokhareket
+End Class

@@ -50,6 +50,15 @@ Public Module Ui
         If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
     End Sub
 
+    ''' <summary>Logs in through the login window with the demo user, as a user does.</summary>
+    Public Sub LogIn()
+        Dim login = Global.stokprogram.My.MyProject.Forms.frmtblgiris
+        login.Show()
+        login.txt_nva_kod.Text = "1"
+        login.txt_nva_sifre.Text = "1"
+        login.btngiris.PerformClick()
+    End Sub
+
     ''' <summary>Lets queued window messages and timers run for a while.</summary>
     Public Sub Pump(Optional ms As Integer = 300)
         Dim until = DateTime.Now.AddMilliseconds(ms)

@@ -358,8 +358,8 @@ Partial Public Class RetailInvoiceForm
             da.Fill(ds)
             Dim rapor As New FastReport.Report
             rapor.RegisterData(ds)
-            ' The layout is loaded from a fixed path. A missing file throws into the catch below.
-            rapor.Load("c:\data\raporlar\fatura.frx")
+            ' The layout is loaded from the raporlar folder beside the program. A missing file throws into the catch below.
+            rapor.Load(IO.Path.Combine(Application.StartupPath, "raporlar", "fatura.frx"))
             rapor.AutoFillDataSet = True
             rapor.Show()
         Catch ex As Exception

@@ -790,9 +790,9 @@ Public Class frmlstirsaliye
         ' Raporu oluştur
         Dim Report As New Report
         Report.RegisterData(ds)
-        ' The report layout is read from this fixed path on the local disk. If the file is
+        ' The report layout is read from the raporlar folder beside the program. If the file is
         ' missing, the click ends in an exception.
-        Report.Load("c:\data\raporlar\irsaliye.frx")
+        Report.Load(IO.Path.Combine(Application.StartupPath, "raporlar", "irsaliye.frx"))
         Report.AutoFillDataSet = True
         Report.Show()
 

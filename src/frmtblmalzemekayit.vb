@@ -678,9 +678,9 @@ Public Class frmtblmalzemekayit
 
         Dim fsr As New FastReport.Report
         fsr.RegisterData(ds)
-        ' The label layout is read from this fixed path. A missing file throws here, and this
+        ' The label layout is read from the raporlar folder beside the program. A missing file throws here, and this
         ' handler has no Catch.
-        fsr.Load("c:\data\raporlar\barkodlazer.frx")
+        fsr.Load(IO.Path.Combine(Application.StartupPath, "raporlar", "barkodlazer.frx"))
 
         fsr.AutoFillDataSet = True
         fsr.Show()

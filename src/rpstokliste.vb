@@ -156,7 +156,7 @@ Public Class rpstokliste
             raporu.RegisterData(dataSet)
 
             ' FastReport raporunu yükleyin
-            raporu.Load("c:\data\raporlar\stoklistesi.frx")
+            raporu.Load(IO.Path.Combine(Application.StartupPath, "raporlar", "stoklistesi.frx"))
 
             ' Rapor görüntülenmeden önce verilerin bağlandığından emin olun
             raporu.AutoFillDataSet = True

@@ -359,7 +359,7 @@ Partial Public Class RetailInvoiceForm
             Dim rapor As New FastReport.Report
             rapor.RegisterData(ds)
             ' The layout is loaded from the raporlar folder beside the program. A missing file throws into the catch below.
-            rapor.Load(IO.Path.Combine(Application.StartupPath, "raporlar", "fatura.frx"))
+            rapor.Load(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "raporlar", "fatura.frx"))
             rapor.AutoFillDataSet = True
             rapor.Show()
         Catch ex As Exception

@@ -497,7 +497,7 @@ Public Class frmlstiade
             rapor.RegisterData(ds)
             ' SqlDataAdapter.Fill names the DataSet's single table "Table", so the layout must use
             ' the data source registered under that name.
-            rapor.Load(IO.Path.Combine(Application.StartupPath, "raporlar", "iade.frx"))
+            rapor.Load(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "raporlar", "iade.frx"))
             rapor.AutoFillDataSet = True
             rapor.Show()
         Catch ex As Exception

@@ -792,7 +792,7 @@ Public Class frmlstirsaliye
         Report.RegisterData(ds)
         ' The report layout is read from the raporlar folder beside the program. If the file is
         ' missing, the click ends in an exception.
-        Report.Load(IO.Path.Combine(Application.StartupPath, "raporlar", "irsaliye.frx"))
+        Report.Load(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "raporlar", "irsaliye.frx"))
         Report.AutoFillDataSet = True
         Report.Show()
 

@@ -680,7 +680,7 @@ Public Class frmtblmalzemekayit
         fsr.RegisterData(ds)
         ' The label layout is read from the raporlar folder beside the program. A missing file throws here, and this
         ' handler has no Catch.
-        fsr.Load(IO.Path.Combine(Application.StartupPath, "raporlar", "barkodlazer.frx"))
+        fsr.Load(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "raporlar", "barkodlazer.frx"))
 
         fsr.AutoFillDataSet = True
         fsr.Show()

@@ -156,7 +156,7 @@ Public Class rpstokliste
             raporu.RegisterData(dataSet)
 
             ' FastReport raporunu yükleyin
-            raporu.Load(IO.Path.Combine(Application.StartupPath, "raporlar", "stoklistesi.frx"))
+            raporu.Load(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "raporlar", "stoklistesi.frx"))
 
             ' Rapor görüntülenmeden önce verilerin bağlandığından emin olun
             raporu.AutoFillDataSet = True

@@ -250,11 +250,11 @@ Partial Class frmlstiade
         '
         'dgv_tbl_faturaliste
         '
-        Me.dgv_tbl_faturaliste.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
         Me.dgv_tbl_faturaliste.AutoSizeRowsMode = System.Windows.Forms.DataGridViewAutoSizeRowsMode.DisplayedHeaders
         Me.dgv_tbl_faturaliste.BackgroundColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
         Me.dgv_tbl_faturaliste.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgv_tbl_faturaliste.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.iade_id, Me.iadeno, Me.iadetarihi, Me.iadesaati, Me.iadeislemturu, Me.DataGridViewTextBoxColumn3, Me.DataGridViewTextBoxColumn2, Me.cariadi, Me.toplamaratoplam, Me.toplamkdvtutari, Me.geneltoplam, Me.DataGridViewTextBoxColumn5, Me.stokadi, Me.DataGridViewTextBoxColumn6, Me.ozelkod, Me.stokkodu, Me.iadeislemturu_id, Me.DataGridViewTextBoxColumn4, Me.cari_id, Me.DataGridViewTextBoxColumn1})
+        Me.dgv_tbl_faturaliste.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
         Me.dgv_tbl_faturaliste.Location = New System.Drawing.Point(3, 45)
         Me.dgv_tbl_faturaliste.Name = "dgv_tbl_faturaliste"
         Me.dgv_tbl_faturaliste.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect

@@ -281,11 +281,11 @@ Partial Class frmlstirsaliye
         '
         'dgv_tbl_stokfisliste
         '
-        Me.dgv_tbl_stokfisliste.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
         Me.dgv_tbl_stokfisliste.AutoSizeRowsMode = System.Windows.Forms.DataGridViewAutoSizeRowsMode.DisplayedHeaders
         Me.dgv_tbl_stokfisliste.BackgroundColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
         Me.dgv_tbl_stokfisliste.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgv_tbl_stokfisliste.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.irsaliye_id, Me.irsaliyeno, Me.irsaliyetarihi, Me.irsaliyesaati, Me.durumu, Me.WaybillTypeColumn, Me.depogiris, Me.depocikis, Me.cariadi, Me.toplamaratoplam, Me.toplamkdvtutari, Me.geneltoplam, Me.odeme, Me.aciklama, Me.stokadi, Me.ozelkod, Me.stokkodu, Me.WaybillTypeIdColumn, Me.stokhareket_id, Me.odeme_id})
+        Me.dgv_tbl_stokfisliste.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
         Me.dgv_tbl_stokfisliste.Location = New System.Drawing.Point(7, 39)
         Me.dgv_tbl_stokfisliste.Name = "dgv_tbl_stokfisliste"
         Me.dgv_tbl_stokfisliste.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect

@@ -21,6 +21,23 @@ Public Class PrintTests
         End Using
     End Function
 
+    Private Shared Function Idler(sql As String, ParamArray prm() As SqlParameter) As List(Of Integer)
+        Dim liste As New List(Of Integer)
+        Using con = New veritabani().CreateConnectionFromSettings()
+            Using cmd As New SqlCommand(sql, con)
+                cmd.Parameters.AddRange(prm)
+                con.Open()
+                Using oku = cmd.ExecuteReader()
+                    While oku.Read()
+                        liste.Add(oku.GetInt32(0))
+                    End While
+                End Using
+            End Using
+        End Using
+        liste.Sort()
+        Return liste
+    End Function
+
     ''' <summary>A stock card sold in lira at 10, with the next barcode the stock card screen gives.</summary>
     Private Shared Function YeniStok(ad As String) As Integer
         Return CInt(Sorgu("insert into tbl_stok(barkod,stokadi,birim_id,depo_id,satisfiyati,satisparabirimi_id) values(@barkod,@stokadi,1,2,10,1) select SCOPE_IDENTITY()",
@@ -76,8 +93,13 @@ Public Class PrintTests
                        f.txt_int_stok_id.Text = stok
                        f.btnstokekle.PerformClick()
                    Next
+                   Dim fatura = CInt(f.txt_int_fatura_id.Text)
                    f.btnfaturaguncelle.PerformClick()
-                   Assert.Equal({stok1, stok2}, Gosterilen("Fatura", "stok_id"))
+                   Dim rapor = Gosterilen("Fatura", "stokhareket_id")
+                   ' Saving also moves onto the invoice the lines whose fis_id is the form's -1.
+                   Assert.Equal(Idler("select stokhareket_id from tbl_stokhareket where fatura_id=@fatura_id", New SqlParameter("@fatura_id", fatura)), rapor)
+                   Assert.Equal(2, Idler("select stokhareket_id from tbl_stokhareket where fatura_id=@fatura_id and stok_id in (@stok1,@stok2)",
+                                         New SqlParameter("@fatura_id", fatura), New SqlParameter("@stok1", stok1), New SqlParameter("@stok2", stok2)).Count)
                    f.Close()
                End Sub)
     End Sub
@@ -130,20 +152,8 @@ Public Class PrintTests
                    Sec(f.dgv_tbl_malzeme, "stok_id", stok)
                    f.btnrapor.PerformClick()
                    Dim rapor = Gosterilen("Barkod Lazer", "stok_id")
-                   Dim hepsi As New List(Of Integer)
-                   Using con = New veritabani().CreateConnectionFromSettings()
-                       Using cmd As New SqlCommand("select stok_id from tbl_stok", con)
-                           con.Open()
-                           Using oku = cmd.ExecuteReader()
-                               While oku.Read()
-                                   hepsi.Add(oku.GetInt32(0))
-                               End While
-                           End Using
-                       End Using
-                   End Using
-                   hepsi.Sort()
                    Assert.Contains(stok, rapor)
-                   Assert.Equal(hepsi, rapor)
+                   Assert.Equal(Idler("select stok_id from tbl_stok"), rapor)
                    f.Close()
                End Sub)
     End Sub

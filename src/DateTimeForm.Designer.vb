@@ -2,6 +2,7 @@
 Partial Class DateTimeForm
     Inherits System.Windows.Forms.Form
 
+    'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         Try
@@ -13,21 +14,50 @@ Partial Class DateTimeForm
         End Try
     End Sub
 
+    'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
 
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.SuspendLayout()
+        Me.MonthCalendar1 = New System.Windows.Forms.MonthCalendar()
         Me.secim = New System.Windows.Forms.Label()
-        Me.secim.Location = New System.Drawing.Point(10, 10)
+        Me.SuspendLayout()
+        '
+        'MonthCalendar1
+        '
+        Me.MonthCalendar1.Location = New System.Drawing.Point(9, 9)
+        Me.MonthCalendar1.MaxSelectionCount = 1
+        Me.MonthCalendar1.Name = "MonthCalendar1"
+        Me.MonthCalendar1.TabIndex = 0
+        '
+        'secim
+        '
+        Me.secim.AutoSize = True
+        Me.secim.Location = New System.Drawing.Point(9, 175)
         Me.secim.Name = "secim"
+        Me.secim.Size = New System.Drawing.Size(33, 13)
+        Me.secim.TabIndex = 1
         Me.secim.Visible = False
+        '
+        'DateTimeForm
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.BackColor = System.Drawing.Color.AliceBlue
+        Me.ClientSize = New System.Drawing.Size(246, 190)
         Me.Controls.Add(Me.secim)
-        Me.ClientSize = New System.Drawing.Size(600, 400)
+        Me.Controls.Add(Me.MonthCalendar1)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow
         Me.Name = "DateTimeForm"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Tarih Seç"
         Me.ResumeLayout(False)
         Me.PerformLayout()
+
     End Sub
-    Friend WithEvents secim As Label
+    Friend WithEvents MonthCalendar1 As System.Windows.Forms.MonthCalendar
+    Friend WithEvents secim As System.Windows.Forms.Label
 End Class

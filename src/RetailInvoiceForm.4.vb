@@ -153,7 +153,7 @@ Partial Public Class RetailInvoiceForm
     End Function
 
     Private Sub btnvadetarihi_Click(sender As Object, e As EventArgs) Handles btnvadetarihi.Click
-        DateTimeForm.secim.Text = "alisfaturasivadetarihi"
+        DateTimeForm.secim.Text = "hizlisatisfaturasivadetarihi"
         DateTimeForm.Show()
     End Sub
     Function toplammiktarhesapla()

@@ -1,0 +1,199 @@
+Imports System.Data.SqlClient
+Imports System.Reflection
+Imports stokprogram
+
+' Issue 4: the customer list, the date picker and the four lookup editors, each reached through
+' the form that opens it in the program.
+<Collection("ui")>
+Public Class LookupFormsTests
+    ' The program's default instances belong to the UI thread, so they are looked up each time.
+    Private Shared ReadOnly Property F As Global.stokprogram.My.MyProject.MyForms
+        Get
+            Return Global.stokprogram.My.MyProject.Forms
+        End Get
+    End Property
+
+    ' A user's click on a grid row (column 1, the first visible one): the row becomes current,
+    ' then CellClick is raised.
+    Private Shared Sub Tikla(dgv As DataGridView, satir As Integer)
+        dgv.CurrentCell = dgv.Rows(satir).Cells(1)
+        GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(dgv, {New DataGridViewCellEventArgs(1, satir)})
+    End Sub
+
+    ' A user's click on a day of the calendar.
+    Private Shared Sub GunSec(takvim As MonthCalendar, gun As Date)
+        takvim.SetDate(gun)
+        GetType(MonthCalendar).GetMethod("OnDateSelected", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(takvim, {New DateRangeEventArgs(gun, gun)})
+    End Sub
+
+    Private Shared Function Satir(dgv As DataGridView, sutun As String, deger As String) As Integer
+        Return dgv.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(sutun).Value) = deger).Index
+    End Function
+
+    Private Shared Function Acik(Of T As Form)() As T
+        Return Application.OpenForms.OfType(Of T)().Single()
+    End Function
+
+    Private Shared Function Oku(sql As String, ParamArray degerler() As Object) As Object
+        Using conn = New veritabani().CreateConnectionFromSettings(), cmd As New SqlCommand(sql, conn)
+            For i = 0 To degerler.Length - 1
+                cmd.Parameters.AddWithValue("@p" & i, degerler(i))
+            Next
+            conn.Open()
+            Return cmd.ExecuteScalar()
+        End Using
+    End Function
+
+    Private Shared Function Ad(onek As String) As String
+        Return onek & " " & (DateTime.Now.Ticks Mod 100000000).ToString()
+    End Function
+
+    Private Shared Function Gorunenler(combo As ComboBox) As List(Of String)
+        Return combo.Items.Cast(Of Object)().Select(Function(o) combo.GetItemText(o)).ToList()
+    End Function
+
+    <Fact>
+    Public Sub StokGirisFisindeSecilenCariFiseYazilir()
+        Ui.Run(Sub()
+                   Ui.LogIn()
+                   Dim kod = Ad("T4C")
+                   Oku("insert into tbl_cari(carikodu,cariadi) values(@p0,@p1)", kod, "Deneme Cari")
+                   Dim fis = F.StockEntryForm
+                   fis.Show()
+                   fis.btncarikartac.PerformClick()
+                   Dim liste = Acik(Of CustomerListForm)()
+                   liste.txtara.Text = kod
+                   Tikla(liste.dgv_view_cari, 0)
+                   Assert.Equal(kod, fis.txt_nva_carikodu.Text)
+                   Assert.Equal("Deneme Cari", fis.txt_nva_cariadi.Text)
+                   Assert.True(liste.IsDisposed)
+                   fis.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub StokGirisFisindeSecilenGunFisTarihineYazilir()
+        Ui.Run(Sub()
+                   Ui.LogIn()
+                   Dim fis = F.StockEntryForm
+                   fis.Show()
+                   ' The slip opens the picker with ShowDialog, so the day is chosen while it waits.
+                   Dim zamanlayici As New Timer With {.Interval = 200}
+                   AddHandler zamanlayici.Tick, Sub()
+                                                   zamanlayici.Stop()
+                                                   GunSec(Acik(Of DateTimeForm)().MonthCalendar1, New Date(2026, 3, 5))
+                                               End Sub
+                   zamanlayici.Start()
+                   fis.btnfaturatarihsec.PerformClick()
+                   Assert.Equal("05.03.2026", fis.msk_dat_fistarihi.Text)
+                   Assert.False(F.DateTimeForm.Visible)
+                   fis.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub HizliSatisFaturasiVadeTarihiKendiAlaninaYazilir()
+        Ui.Run(Sub()
+                   Ui.LogIn()
+                   Dim fatura = F.RetailInvoiceForm
+                   fatura.Show()
+                   fatura.btnvadetarihi.PerformClick()
+                   GunSec(Acik(Of DateTimeForm)().MonthCalendar1, New Date(2026, 4, 7))
+                   Assert.Equal("07.04.2026", fatura.msk_dat_vadetarihi.Text)
+                   fatura.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DepoEklenirDegistirilirSilinirVeStokKartindaGorunur()
+        Ui.Run(Sub()
+                   Ui.LogIn()
+                   Dim kart = F.frmtblmalzemekayit
+                   kart.Show()
+                   kart.btncarikartac.PerformClick()
+                   Dim depo = Acik(Of WarehouseTableForm)()
+                   Dim adi = Ad("Depo")
+                   depo.txt_nva_depoadi.Text = adi
+                   depo.btnkaydet.PerformClick()
+                   Assert.Equal("", depo.lbluyari.Text)
+                   kart.Close()
+                   F.frmtblmalzemekayit.Show()
+                   Assert.Contains(adi, Gorunenler(F.frmtblmalzemekayit.ddl_int_depo_id))
+
+                   Tikla(depo.dgv_sbt_depo, Satir(depo.dgv_sbt_depo, "depoadi", adi))
+                   depo.txt_nva_depoadi.Text = adi & "B"
+                   depo.btnguncelle.PerformClick()
+                   Tikla(depo.dgv_sbt_depo, Satir(depo.dgv_sbt_depo, "depoadi", adi & "B"))
+                   depo.btnsil.PerformClick()
+                   Assert.Equal(0, CInt(Oku("select count(*) from sbt_depo where depoadi like @p0", adi & "%")))
+                   depo.Close()
+                   F.frmtblmalzemekayit.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub BirimEklenirVeStokKartindaGorunur()
+        Ui.Run(Sub()
+                   Ui.LogIn()
+                   Dim kart = F.frmtblmalzemekayit
+                   kart.Show()
+                   kart.Button2.PerformClick()
+                   Dim birim = Acik(Of UnitForm)()
+                   Dim adi = Ad("Br")
+                   birim.txt_nva_birim.Text = adi
+                   birim.btnkaydet.PerformClick()
+                   Assert.Equal("", birim.lbluyari.Text)
+                   kart.Close()
+                   F.frmtblmalzemekayit.Show()
+                   Assert.Contains(adi, Gorunenler(F.frmtblmalzemekayit.ddl_int_birim_id))
+                   birim.Close()
+                   F.frmtblmalzemekayit.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub StokGrubuEklenirVeStokKartindaGorunur()
+        Ui.Run(Sub()
+                   Ui.LogIn()
+                   Dim kart = F.frmtblmalzemekayit
+                   kart.Show()
+                   kart.btnstokgrubu.PerformClick()
+                   Dim grup = Acik(Of frmsbtstokgrubu)()
+                   Dim adi = Ad("Grup")
+                   grup.txt_nva_stokgrubu.Text = adi
+                   grup.btnkaydet.PerformClick()
+                   Assert.Equal(0, CInt(Oku("select ust_id from sbt_stokgrubu where stokgrubu=@p0", adi)))
+                   kart.Close()
+                   F.frmtblmalzemekayit.Show()
+                   Assert.Contains(adi, Gorunenler(F.frmtblmalzemekayit.ddl_int_stokgrubu_id))
+                   grup.Close()
+                   F.frmtblmalzemekayit.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AltGrupSecilenGrubunAltindaEklenirVeStokKartindaGorunur()
+        Ui.Run(Sub()
+                   Ui.LogIn()
+                   Dim grupadi = Ad("Grup")
+                   Oku("insert into sbt_stokgrubu(stokgrubu,ust_id) values(@p0,0)", grupadi)
+                   Dim grup_id = CInt(Oku("select stokgrubu_id from sbt_stokgrubu where stokgrubu=@p0", grupadi))
+                   Dim kart = F.frmtblmalzemekayit
+                   kart.Show()
+                   kart.btnstokaltgrubu.PerformClick()
+                   Dim altgrup = Acik(Of frmsbtstokaltgrubu)()
+                   altgrup.ddl_int_stokgrubu_id.SelectedValue = grup_id
+                   Dim adi = Ad("Alt")
+                   altgrup.txt_nva_stokgrubu.Text = adi
+                   altgrup.btnkaydet.PerformClick()
+                   Assert.Equal(1, altgrup.dgv_sbt_stokgrubu.Rows.Count)
+                   kart.Close()
+                   kart = F.frmtblmalzemekayit
+                   kart.Show()
+                   kart.ddl_int_stokgrubu_id.SelectedValue = grup_id
+                   Assert.Equal({adi}, Gorunenler(kart.ddl_int_stokaltgrubu_id))
+                   altgrup.Close()
+                   kart.Close()
+               End Sub)
+    End Sub
+End Class

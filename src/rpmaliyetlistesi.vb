@@ -24,7 +24,9 @@ Public Class rpmaliyetlistesi
             dgv_tbl_stokhareket.DataSource = dt
             ' tutar is the line's lira amount (quantity × lira unit price), so this is the
             ' quantity-weighted average of the lira unit prices.
-            txt_mny_ortalamamaliyet.Text = (dt.Compute("Sum(tutar)", "") / dt.Compute("Sum(miktar)", "")).ToString("N2")
+            If dt.Rows.Count > 0 Then
+                txt_mny_ortalamamaliyet.Text = (dt.Compute("Sum(tutar)", "") / dt.Compute("Sum(miktar)", "")).ToString("N2")
+            End If
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try

@@ -21,7 +21,6 @@ Partial Class rpaylikalissatis
         Me.txt_int_stok_id = New System.Windows.Forms.TextBox()
         Me.btnmalzemekartiac = New System.Windows.Forms.Button()
         Me.dgv_aylikalissatis = New System.Windows.Forms.DataGridView()
-        Me.yil = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.ay = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.alismiktar = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.alistutar = New System.Windows.Forms.DataGridViewTextBoxColumn()
@@ -63,20 +62,13 @@ Partial Class rpaylikalissatis
         Me.dgv_aylikalissatis.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.Fill
         Me.dgv_aylikalissatis.BackgroundColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
         Me.dgv_aylikalissatis.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.dgv_aylikalissatis.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.yil, Me.ay, Me.alismiktar, Me.alistutar, Me.satismiktar, Me.satistutar})
+        Me.dgv_aylikalissatis.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.ay, Me.alismiktar, Me.alistutar, Me.satismiktar, Me.satistutar})
         Me.dgv_aylikalissatis.Location = New System.Drawing.Point(12, 45)
         Me.dgv_aylikalissatis.Name = "dgv_aylikalissatis"
         Me.dgv_aylikalissatis.ReadOnly = True
         Me.dgv_aylikalissatis.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.dgv_aylikalissatis.Size = New System.Drawing.Size(760, 340)
         Me.dgv_aylikalissatis.TabIndex = 3
-        '
-        'yil
-        '
-        Me.yil.DataPropertyName = "yil"
-        Me.yil.HeaderText = "Yıl"
-        Me.yil.Name = "yil"
-        Me.yil.ReadOnly = True
         '
         'ay
         '
@@ -136,7 +128,6 @@ Partial Class rpaylikalissatis
     Friend WithEvents txt_int_stok_id As TextBox
     Friend WithEvents btnmalzemekartiac As Button
     Friend WithEvents dgv_aylikalissatis As DataGridView
-    Friend WithEvents yil As DataGridViewTextBoxColumn
     Friend WithEvents ay As DataGridViewTextBoxColumn
     Friend WithEvents alismiktar As DataGridViewTextBoxColumn
     Friend WithEvents alistutar As DataGridViewTextBoxColumn

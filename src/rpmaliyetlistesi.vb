@@ -25,7 +25,7 @@ Public Class rpmaliyetlistesi
             ' tutar is the line's lira amount (quantity × lira unit price), so this is the
             ' quantity-weighted average of the lira unit prices.
             If dt.Rows.Count > 0 Then
-                txt_mny_ortalamamaliyet.Text = (dt.Compute("Sum(tutar)", "") / dt.Compute("Sum(miktar)", "")).ToString("N2")
+                txt_mny_ortalamamaliyet.Text = (CDec(dt.Compute("Sum(tutar)", "")) / CDec(dt.Compute("Sum(miktar)", ""))).ToString("N2")
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message)

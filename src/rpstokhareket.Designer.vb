@@ -27,8 +27,7 @@ Partial Class rpstokhareket
         Me.hareket = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.depoadi = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.miktar = New System.Windows.Forms.DataGridViewTextBoxColumn()
-        Me.birimfiyat = New System.Windows.Forms.DataGridViewTextBoxColumn()
-        Me.parabirimi = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.tlbirimfiyat = New System.Windows.Forms.DataGridViewTextBoxColumn()
         CType(Me.dgv_view_stokhareket, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
@@ -65,7 +64,7 @@ Partial Class rpstokhareket
         Me.dgv_view_stokhareket.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.Fill
         Me.dgv_view_stokhareket.BackgroundColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
         Me.dgv_view_stokhareket.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.dgv_view_stokhareket.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.tarih, Me.belge, Me.belgeno, Me.hareket, Me.depoadi, Me.miktar, Me.birimfiyat, Me.parabirimi})
+        Me.dgv_view_stokhareket.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.tarih, Me.belge, Me.belgeno, Me.hareket, Me.depoadi, Me.miktar, Me.tlbirimfiyat})
         Me.dgv_view_stokhareket.Location = New System.Drawing.Point(12, 45)
         Me.dgv_view_stokhareket.Name = "dgv_view_stokhareket"
         Me.dgv_view_stokhareket.ReadOnly = True
@@ -116,20 +115,13 @@ Partial Class rpstokhareket
         Me.miktar.Name = "miktar"
         Me.miktar.ReadOnly = True
         '
-        'birimfiyat
+        'tlbirimfiyat
         '
-        Me.birimfiyat.DataPropertyName = "birimfiyat"
-        Me.birimfiyat.DefaultCellStyle.Format = "N2"
-        Me.birimfiyat.HeaderText = "Birim Fiyat"
-        Me.birimfiyat.Name = "birimfiyat"
-        Me.birimfiyat.ReadOnly = True
-        '
-        'parabirimi
-        '
-        Me.parabirimi.DataPropertyName = "parabirimi"
-        Me.parabirimi.HeaderText = "Para Birimi"
-        Me.parabirimi.Name = "parabirimi"
-        Me.parabirimi.ReadOnly = True
+        Me.tlbirimfiyat.DataPropertyName = "tlbirimfiyat"
+        Me.tlbirimfiyat.DefaultCellStyle.Format = "N2"
+        Me.tlbirimfiyat.HeaderText = "TL Birim Fiyat"
+        Me.tlbirimfiyat.Name = "tlbirimfiyat"
+        Me.tlbirimfiyat.ReadOnly = True
         '
         'rpstokhareket
         '
@@ -158,6 +150,5 @@ Partial Class rpstokhareket
     Friend WithEvents hareket As DataGridViewTextBoxColumn
     Friend WithEvents depoadi As DataGridViewTextBoxColumn
     Friend WithEvents miktar As DataGridViewTextBoxColumn
-    Friend WithEvents birimfiyat As DataGridViewTextBoxColumn
-    Friend WithEvents parabirimi As DataGridViewTextBoxColumn
+    Friend WithEvents tlbirimfiyat As DataGridViewTextBoxColumn
 End Class

@@ -11,7 +11,7 @@ Public Class frmlstsiparisliste
     ''' </summary>
     Public Sub baslikgoster()
         Try
-            sql = "set dateformat dmy select siparisbaslik_id,siparisno,siparistarihi,siparissaati,siparisislemturu,cariadi,toplamaratoplam,toplamkdvtutari,geneltoplam,siparisislemturu_id from view_siparisbaslik where siparisislemturu_id=2 or siparisislemturu_id=3 order by siparistarihi desc,siparissaati desc"
+            sql = "set dateformat dmy select s.siparisbaslik_id,s.siparisno,s.siparistarihi,s.siparissaati,t.siparisislemturu,c.cariadi,s.toplamaratoplam,s.toplamkdvtutari,s.geneltoplam,s.siparisislemturu_id from tbl_siparisbaslik s left join sbt_siparisislemturu t on t.siparisislemturu_id=s.siparisislemturu_id left join view_cari c on c.cari_id=s.cari_id where s.siparisislemturu_id=2 or s.siparisislemturu_id=3 order by s.siparistarihi desc,s.siparissaati desc"
             dt = vtb.oku_tabloya(sql)
             dgv_tbl_siparisliste.DataSource = dt
         Catch ex As Exception
@@ -113,10 +113,10 @@ Public Class frmlstsiparisliste
             sql = ""
             Dim prm As New List(Of SqlParameter)
             If Not txt_nva_siparisno.Text = "" Then
-                sql &= " and siparisno = @siparisno"
+                sql &= " and s.siparisno = @siparisno"
                 prm.Add(New SqlParameter("@siparisno", txt_nva_siparisno.Text))
             End If
-            sql = "set dateformat dmy select siparisbaslik_id,siparisno,siparistarihi,siparissaati,siparisislemturu,cariadi,toplamaratoplam,toplamkdvtutari,geneltoplam,siparisislemturu_id from view_siparisbaslik where 1=1" & sql & " order by siparistarihi desc,siparissaati desc"
+            sql = "set dateformat dmy select s.siparisbaslik_id,s.siparisno,s.siparistarihi,s.siparissaati,t.siparisislemturu,c.cariadi,s.toplamaratoplam,s.toplamkdvtutari,s.geneltoplam,s.siparisislemturu_id from tbl_siparisbaslik s left join sbt_siparisislemturu t on t.siparisislemturu_id=s.siparisislemturu_id left join view_cari c on c.cari_id=s.cari_id where 1=1" & sql & " order by s.siparistarihi desc,s.siparissaati desc"
             dt = parametreliOku(sql, prm.ToArray())
             dgv_tbl_siparisliste.DataSource = dt
         Catch ex As Exception

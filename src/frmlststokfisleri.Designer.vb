@@ -58,7 +58,6 @@ Partial Class frmlststokfisleri
         '
         'dgv_tbl_stokfisliste
         '
-        Me.dgv_tbl_stokfisliste.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
         Me.dgv_tbl_stokfisliste.BackgroundColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
         Me.dgv_tbl_stokfisliste.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgv_tbl_stokfisliste.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.fis_id, Me.fisno, Me.fistarihi, Me.fissaati, Me.fisislemturu, Me.cariadi, Me.toplammiktar, Me.toplamtutar, Me.toplamkdvtutari, Me.geneltoplam, Me.fisislemturu_id})

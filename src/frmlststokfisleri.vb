@@ -11,7 +11,7 @@ Public Class frmlststokfisleri
     ''' </summary>
     Public Sub baslikgoster()
         Try
-            sql = "set dateformat dmy select fis_id,fisno,fistarihi,fissaati,fisislemturu,cariadi,toplammiktar,toplamtutar,toplamkdvtutari,geneltoplam,fisislemturu_id from view_fis where fisislemturu_id=2 or fisislemturu_id=3 or fisislemturu_id=4 order by fistarihi desc,fissaati desc"
+            sql = "set dateformat dmy select f.fis_id,f.fisno,f.fistarihi,f.fissaati,t.fisislemturu,c.cariadi,f.toplammiktar,f.toplamtutar,f.toplamkdvtutari,f.geneltoplam,f.fisislemturu_id from tbl_fis f left join sbt_fisislemturu t on t.fisislemturu_id=f.fisislemturu_id left join view_cari c on c.cari_id=f.cari_id where f.fisislemturu_id=2 or f.fisislemturu_id=3 or f.fisislemturu_id=4 order by f.fistarihi desc,f.fissaati desc"
             dt = vtb.oku_tabloya(sql)
             dgv_tbl_stokfisliste.DataSource = dt
         Catch ex As Exception
@@ -130,10 +130,10 @@ Public Class frmlststokfisleri
             sql = ""
             Dim prm As New List(Of SqlParameter)
             If Not txt_nva_fisno.Text = "" Then
-                sql &= " and fisno = @fisno"
+                sql &= " and f.fisno = @fisno"
                 prm.Add(New SqlParameter("@fisno", txt_nva_fisno.Text))
             End If
-            sql = "set dateformat dmy select fis_id,fisno,fistarihi,fissaati,fisislemturu,cariadi,toplammiktar,toplamtutar,toplamkdvtutari,geneltoplam,fisislemturu_id from view_fis where 1=1" & sql & " order by fistarihi desc,fissaati desc"
+            sql = "set dateformat dmy select f.fis_id,f.fisno,f.fistarihi,f.fissaati,t.fisislemturu,c.cariadi,f.toplammiktar,f.toplamtutar,f.toplamkdvtutari,f.geneltoplam,f.fisislemturu_id from tbl_fis f left join sbt_fisislemturu t on t.fisislemturu_id=f.fisislemturu_id left join view_cari c on c.cari_id=f.cari_id where 1=1" & sql & " order by f.fistarihi desc,f.fissaati desc"
             dt = parametreliOku(sql, prm.ToArray())
             dgv_tbl_stokfisliste.DataSource = dt
         Catch ex As Exception

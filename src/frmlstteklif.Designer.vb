@@ -56,7 +56,6 @@ Partial Class frmlstteklif
         '
         'dgv_tbl_teklifliste
         '
-        Me.dgv_tbl_teklifliste.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
         Me.dgv_tbl_teklifliste.BackgroundColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
         Me.dgv_tbl_teklifliste.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgv_tbl_teklifliste.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.teklifbaslik_id, Me.teklifno, Me.tekliftarihi, Me.teklifsaati, Me.teklifislemturu, Me.cariadi, Me.toplamaratoplam, Me.toplamkdvtutari, Me.geneltoplam, Me.teklifislemturu_id})

@@ -11,7 +11,7 @@ Public Class frmlstteklif
     ''' </summary>
     Public Sub baslikgoster()
         Try
-            sql = "set dateformat dmy select teklifbaslik_id,teklifno,tekliftarihi,teklifsaati,teklifislemturu,cariadi,toplamaratoplam,toplamkdvtutari,geneltoplam,teklifislemturu_id from view_teklifbaslik where teklifislemturu_id=2 or teklifislemturu_id=3 order by tekliftarihi desc,teklifsaati desc"
+            sql = "set dateformat dmy select t.teklifbaslik_id,t.teklifno,t.tekliftarihi,t.teklifsaati,tt.teklifislemturu,c.cariadi,t.toplamaratoplam,t.toplamkdvtutari,t.geneltoplam,t.teklifislemturu_id from tbl_teklifbaslik t left join sbt_teklifislemturu tt on tt.teklifislemturu_id=t.teklifislemturu_id left join view_cari c on c.cari_id=t.cari_id where t.teklifislemturu_id=2 or t.teklifislemturu_id=3 order by t.tekliftarihi desc,t.teklifsaati desc"
             dt = vtb.oku_tabloya(sql)
             dgv_tbl_teklifliste.DataSource = dt
         Catch ex As Exception
@@ -113,10 +113,10 @@ Public Class frmlstteklif
             sql = ""
             Dim prm As New List(Of SqlParameter)
             If Not txt_nva_teklifno.Text = "" Then
-                sql &= " and teklifno = @teklifno"
+                sql &= " and t.teklifno = @teklifno"
                 prm.Add(New SqlParameter("@teklifno", txt_nva_teklifno.Text))
             End If
-            sql = "set dateformat dmy select teklifbaslik_id,teklifno,tekliftarihi,teklifsaati,teklifislemturu,cariadi,toplamaratoplam,toplamkdvtutari,geneltoplam,teklifislemturu_id from view_teklifbaslik where 1=1" & sql & " order by tekliftarihi desc,teklifsaati desc"
+            sql = "set dateformat dmy select t.teklifbaslik_id,t.teklifno,t.tekliftarihi,t.teklifsaati,tt.teklifislemturu,c.cariadi,t.toplamaratoplam,t.toplamkdvtutari,t.geneltoplam,t.teklifislemturu_id from tbl_teklifbaslik t left join sbt_teklifislemturu tt on tt.teklifislemturu_id=t.teklifislemturu_id left join view_cari c on c.cari_id=t.cari_id where 1=1" & sql & " order by t.tekliftarihi desc,t.teklifsaati desc"
             dt = parametreliOku(sql, prm.ToArray())
             dgv_tbl_teklifliste.DataSource = dt
         Catch ex As Exception

@@ -1,0 +1,148 @@
+Imports System.Data.SqlClient
+Imports stokprogram
+
+' Each list: a new document from the list's button, two lines, saved, found in the list, then
+' reopened by double-click with its two lines.
+<Collection("ui")>
+Public Class DocumentListTests
+    ' The default instances belong to the thread that asks, so they are read inside Ui.Run.
+    Private Shared ReadOnly Property F As Global.stokprogram.My.MyProject.MyForms
+        Get
+            Return Global.stokprogram.My.MyProject.Forms
+        End Get
+    End Property
+
+    Private Shared Function Ekle(sql As String, ParamArray prm() As SqlParameter) As Integer
+        Using con = New veritabani().CreateConnectionFromSettings()
+            Using cmd As New SqlCommand(sql & " select SCOPE_IDENTITY()", con)
+                cmd.Parameters.AddRange(prm)
+                con.Open()
+                Return CInt(cmd.ExecuteScalar())
+            End Using
+        End Using
+    End Function
+
+    ''' <summary>Logs in and adds a customer and an item (price 10, VAT 18) of its own.</summary>
+    Private Shared Function Hazirla(ByRef stok As Integer) As Integer
+        Ui.LogIn()
+        Dim kod = DateTime.Now.Ticks.ToString().Substring(6)
+        stok = Ekle("insert into tbl_stok(barkod,stokkodu,stokadi,birim_id,kdv,alisfiyati,satisfiyati) values(@b,@k,@a,1,18,10,10)",
+                    New SqlParameter("@b", kod), New SqlParameter("@k", "T" & kod), New SqlParameter("@a", "Test Stok " & kod))
+        Return Ekle("insert into tbl_cari(carikodu,cariadi) values(@k,@a)",
+                    New SqlParameter("@k", "C" & kod), New SqlParameter("@a", "Test Cari " & kod))
+    End Function
+
+    ''' <summary>Adds two lines of the item (2 and 3 pieces) with the form's add button.</summary>
+    Private Shared Sub IkiSatir(stokId As TextBox, miktar As TextBox, ekle As Button, stok As Integer)
+        stokId.Text = stok
+        miktar.Text = 2
+        ekle.PerformClick()
+        miktar.Text = 3
+        ekle.PerformClick()
+    End Sub
+
+    ''' <summary>Finds the row of the number in the list grid and double-clicks it.</summary>
+    Private Shared Sub CiftTikla(grid As DataGridView, kolon As String, no As String)
+        Dim satir = grid.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(kolon).Value) = no)
+        grid.CurrentCell = satir.Cells(kolon)
+        GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+            Invoke(grid, {New DataGridViewCellEventArgs(satir.Cells(kolon).ColumnIndex, satir.Index)})
+    End Sub
+
+    Private Shared Function Satirlar(grid As DataGridView) As Integer
+        Return grid.Rows.Cast(Of DataGridViewRow)().Count(Function(r) Not r.IsNewRow)
+    End Function
+
+    <Fact>
+    Public Sub FaturaListesi_AlisFaturasiKaydedilirVeSatirlariylaAcilir()
+        Ui.Run(Sub()
+                   Dim stok As Integer
+                   Dim cari = Hazirla(stok)
+                   F.onmuhasebe.FaturaListesiToolStripMenuItem.PerformClick()
+                   F.frmlstfaturaliste.btnalisfaturasi.PerformClick()
+                   Dim fatura = F.PurchaseInvoiceForm
+                   Dim no = fatura.txt_nva_faturano.Text
+                   fatura.txt_int_cari_id.Text = cari
+                   IkiSatir(fatura.txt_int_stok_id, fatura.txt_int_miktar, fatura.btnstokekle, stok)
+                   Dim id = fatura.txt_int_fatura_id.Text
+                   fatura.btnfaturaguncelle.PerformClick()
+
+                   CiftTikla(F.frmlstfaturaliste.dgv_tbl_faturaliste, "faturano", no)
+                   fatura = F.PurchaseInvoiceForm
+                   Assert.Equal(id, fatura.txt_int_fatura_id.Text)
+                   Assert.Equal(2, Satirlar(fatura.dgv_tbl_stokhareket))
+                   Assert.Equal(CStr(cari), fatura.txt_int_cari_id.Text)
+                   fatura.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub StokFisleri_GirisFisiKaydedilirVeSatirlariylaAcilir()
+        Ui.Run(Sub()
+                   Dim stok As Integer
+                   Dim cari = Hazirla(stok)
+                   F.onmuhasebe.StokFisleriToolStripMenuItem.PerformClick()
+                   F.frmlststokfisleri.btngirisfisi.PerformClick()
+                   Dim fis = F.StockEntryForm
+                   Dim no = fis.txt_nva_fisno.Text
+                   fis.txt_int_cari_id.Text = cari
+                   fis.ddl_int_bolum_id.SelectedIndex = 0
+                   IkiSatir(fis.txt_int_stok_id, fis.txt_int_miktar, fis.btnstokekle, stok)
+                   Dim id = fis.txt_int_fis_id.Text
+                   fis.btnfisguncelle.PerformClick()
+
+                   CiftTikla(F.frmlststokfisleri.dgv_tbl_stokfisliste, "fisno", no)
+                   fis = F.StockEntryForm
+                   Assert.Equal(id, fis.txt_int_fis_id.Text)
+                   Assert.Equal(2, Satirlar(fis.dgv_tbl_stokhareket))
+                   Assert.Equal(CStr(cari), fis.txt_int_cari_id.Text)
+                   fis.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SiparisListesi_AlinanSiparisKaydedilirVeSatirlariylaAcilir()
+        Ui.Run(Sub()
+                   Dim stok As Integer
+                   Dim cari = Hazirla(stok)
+                   F.onmuhasebe.SiparisListesiToolStripMenuItem.PerformClick()
+                   F.frmlstsiparisliste.btnalinansiparis.PerformClick()
+                   Dim siparis = F.ReceivedOrderForm
+                   Dim no = siparis.txt_nva_faturano.Text
+                   siparis.txt_int_cari_id.Text = cari
+                   IkiSatir(siparis.txt_int_stok_id, siparis.txt_int_miktar, siparis.btnstokekle, stok)
+                   Dim id = siparis.txt_int_siparis_id.Text
+                   siparis.btnfaturaguncelle.PerformClick()
+
+                   CiftTikla(F.frmlstsiparisliste.dgv_tbl_siparisliste, "siparisno", no)
+                   siparis = F.ReceivedOrderForm
+                   Assert.Equal(id, siparis.txt_int_siparis_id.Text)
+                   Assert.Equal(2, Satirlar(siparis.dgv_tbl_stokhareket))
+                   Assert.Equal(CStr(cari), siparis.txt_int_cari_id.Text)
+                   siparis.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TeklifListesi_VerilenTeklifKaydedilirVeSatirlariylaAcilir()
+        Ui.Run(Sub()
+                   Dim stok As Integer
+                   Dim cari = Hazirla(stok)
+                   F.onmuhasebe.TeklifListesiToolStripMenuItem.PerformClick()
+                   F.frmlstteklif.btnverilenteklif.PerformClick()
+                   Dim teklif = F.DeliveredOfferForm
+                   Dim no = teklif.txt_nva_faturano.Text
+                   teklif.txt_int_cari_id.Text = cari
+                   IkiSatir(teklif.txt_int_stok_id, teklif.txt_int_miktar, teklif.btnstokekle, stok)
+                   Dim id = teklif.txt_int_teklifbaslik_id.Text
+                   teklif.btnfaturaguncelle.PerformClick()
+
+                   CiftTikla(F.frmlstteklif.dgv_tbl_teklifliste, "teklifno", no)
+                   teklif = F.DeliveredOfferForm
+                   Assert.Equal(id, teklif.txt_int_teklifbaslik_id.Text)
+                   Assert.Equal(2, Satirlar(teklif.dgv_tbl_stokhareket))
+                   Assert.Equal(CStr(cari), teklif.txt_int_cari_id.Text)
+                   teklif.Close()
+               End Sub)
+    End Sub
+End Class

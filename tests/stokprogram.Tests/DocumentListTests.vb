@@ -41,9 +41,9 @@ Public Class DocumentListTests
         ekle.PerformClick()
     End Sub
 
-    ''' <summary>Finds the row of the number in the list grid and double-clicks it.</summary>
-    Private Shared Sub CiftTikla(grid As DataGridView, kolon As String, no As String)
-        Dim satir = grid.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(kolon).Value) = no)
+    ''' <summary>Finds the document's row in the list grid by its id and double-clicks it.</summary>
+    Private Shared Sub CiftTikla(grid As DataGridView, kolon As String, id As String)
+        Dim satir = grid.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(kolon).Value) = id)
         grid.CurrentCell = satir.Cells(kolon)
         GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
             Invoke(grid, {New DataGridViewCellEventArgs(satir.Cells(kolon).ColumnIndex, satir.Index)})
@@ -61,13 +61,12 @@ Public Class DocumentListTests
                    F.onmuhasebe.FaturaListesiToolStripMenuItem.PerformClick()
                    F.frmlstfaturaliste.btnalisfaturasi.PerformClick()
                    Dim fatura = F.PurchaseInvoiceForm
-                   Dim no = fatura.txt_nva_faturano.Text
                    fatura.txt_int_cari_id.Text = cari
                    IkiSatir(fatura.txt_int_stok_id, fatura.txt_int_miktar, fatura.btnstokekle, stok)
                    Dim id = fatura.txt_int_fatura_id.Text
                    fatura.btnfaturaguncelle.PerformClick()
 
-                   CiftTikla(F.frmlstfaturaliste.dgv_tbl_faturaliste, "faturano", no)
+                   CiftTikla(F.frmlstfaturaliste.dgv_tbl_faturaliste, "fatura_id", id)
                    fatura = F.PurchaseInvoiceForm
                    Assert.Equal(id, fatura.txt_int_fatura_id.Text)
                    Assert.Equal(2, Satirlar(fatura.dgv_tbl_stokhareket))
@@ -84,14 +83,13 @@ Public Class DocumentListTests
                    F.onmuhasebe.StokFisleriToolStripMenuItem.PerformClick()
                    F.frmlststokfisleri.btngirisfisi.PerformClick()
                    Dim fis = F.StockEntryForm
-                   Dim no = fis.txt_nva_fisno.Text
                    fis.txt_int_cari_id.Text = cari
                    fis.ddl_int_bolum_id.SelectedIndex = 0
                    IkiSatir(fis.txt_int_stok_id, fis.txt_int_miktar, fis.btnstokekle, stok)
                    Dim id = fis.txt_int_fis_id.Text
                    fis.btnfisguncelle.PerformClick()
 
-                   CiftTikla(F.frmlststokfisleri.dgv_tbl_stokfisliste, "fisno", no)
+                   CiftTikla(F.frmlststokfisleri.dgv_tbl_stokfisliste, "fis_id", id)
                    fis = F.StockEntryForm
                    Assert.Equal(id, fis.txt_int_fis_id.Text)
                    Assert.Equal(2, Satirlar(fis.dgv_tbl_stokhareket))
@@ -108,13 +106,12 @@ Public Class DocumentListTests
                    F.onmuhasebe.SiparisListesiToolStripMenuItem.PerformClick()
                    F.frmlstsiparisliste.btnalinansiparis.PerformClick()
                    Dim siparis = F.ReceivedOrderForm
-                   Dim no = siparis.txt_nva_faturano.Text
                    siparis.txt_int_cari_id.Text = cari
                    IkiSatir(siparis.txt_int_stok_id, siparis.txt_int_miktar, siparis.btnstokekle, stok)
                    Dim id = siparis.txt_int_siparis_id.Text
                    siparis.btnfaturaguncelle.PerformClick()
 
-                   CiftTikla(F.frmlstsiparisliste.dgv_tbl_siparisliste, "siparisno", no)
+                   CiftTikla(F.frmlstsiparisliste.dgv_tbl_siparisliste, "siparisbaslik_id", id)
                    siparis = F.ReceivedOrderForm
                    Assert.Equal(id, siparis.txt_int_siparis_id.Text)
                    Assert.Equal(2, Satirlar(siparis.dgv_tbl_stokhareket))
@@ -131,13 +128,12 @@ Public Class DocumentListTests
                    F.onmuhasebe.TeklifListesiToolStripMenuItem.PerformClick()
                    F.frmlstteklif.btnverilenteklif.PerformClick()
                    Dim teklif = F.DeliveredOfferForm
-                   Dim no = teklif.txt_nva_faturano.Text
                    teklif.txt_int_cari_id.Text = cari
                    IkiSatir(teklif.txt_int_stok_id, teklif.txt_int_miktar, teklif.btnstokekle, stok)
                    Dim id = teklif.txt_int_teklifbaslik_id.Text
                    teklif.btnfaturaguncelle.PerformClick()
 
-                   CiftTikla(F.frmlstteklif.dgv_tbl_teklifliste, "teklifno", no)
+                   CiftTikla(F.frmlstteklif.dgv_tbl_teklifliste, "teklifbaslik_id", id)
                    teklif = F.DeliveredOfferForm
                    Assert.Equal(id, teklif.txt_int_teklifbaslik_id.Text)
                    Assert.Equal(2, Satirlar(teklif.dgv_tbl_stokhareket))

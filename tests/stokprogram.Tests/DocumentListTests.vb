@@ -141,4 +141,26 @@ Public Class DocumentListTests
                    teklif.Close()
                End Sub)
     End Sub
+
+    <Fact>
+    Public Sub FaturaListesi_HizliSatisFaturasiDeposuylaAcilir()
+        Ui.Run(Sub()
+                   Dim stok As Integer
+                   Dim cari = Hazirla(stok)
+                   F.onmuhasebe.FaturaListesiToolStripMenuItem.PerformClick()
+                   F.frmlstfaturaliste.btnhizlisatisfaturasi.PerformClick()
+                   Dim fatura = F.RetailInvoiceForm
+                   fatura.txt_int_cari_id.Text = cari
+                   IkiSatir(fatura.txt_int_stok_id, fatura.txt_int_miktar, fatura.btnstokekle, stok)
+                   Dim id = fatura.txt_int_fatura_id.Text
+                   fatura.btnfaturaguncelle.PerformClick()
+                   fatura.Close()
+
+                   CiftTikla(F.frmlstfaturaliste.dgv_tbl_faturaliste, "fatura_id", id)
+                   Dim satis = F.SalesInvoiceForm
+                   Assert.Equal(id, satis.txt_int_fatura_id.Text)
+                   Assert.Equal(2, satis.ddl_int_depocikis_id.SelectedValue)
+                   satis.Close()
+               End Sub)
+    End Sub
 End Class

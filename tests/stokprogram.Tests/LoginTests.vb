@@ -44,6 +44,8 @@ Public Class LoginTests
     Public Sub StoppedServerGivesConnectionMessage()
         Dim root = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..\..\..\..\..\stubs"))
         Process.Start("bash", IO.Path.Combine(root, "stop-sqlserver.sh")).WaitForExit()
+        ' The program starts with no pooled connection; earlier tests left some.
+        SqlConnection.ClearAllPools()
         Try
             Ui.Run(Sub()
                        Ui.Messages.Clear()
@@ -54,6 +56,8 @@ Public Class LoginTests
                    End Sub)
         Finally
             Process.Start("bash", IO.Path.Combine(root, "start-services.sh")).WaitForExit()
+            ' The pool keeps the failed login's error for a while; the next tests start afresh.
+            SqlConnection.ClearAllPools()
         End Try
     End Sub
 

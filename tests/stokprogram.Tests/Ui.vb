@@ -16,7 +16,11 @@ Public Module Ui
                                 AddHandler answer.Tick, AddressOf CloseMessageBoxes
                                 answer.Start()
                                 ready.Set()
-                                Application.Run()
+                                ' Closing the main menu calls Application.Exit, which ends a loop; the
+                                ' next test needs one again.
+                                Do
+                                    Application.Run()
+                                Loop
                             End Sub)
         t.SetApartmentState(ApartmentState.STA)
         t.IsBackground = True

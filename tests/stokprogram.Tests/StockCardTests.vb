@@ -1,0 +1,27 @@
+<Collection("ui")>
+Public Class StockCardTests
+    <Fact>
+    Public Sub SavedStockCardIsFoundBySearch()
+        Ui.Run(Sub()
+                   Ui.LogIn()
+                   Dim forms = Global.stokprogram.My.MyProject.Forms
+                   forms.onmuhasebe.StokKartlariToolStripMenuItem.PerformClick()
+                   Dim kart = forms.frmtblmalzemekayit
+                   Dim ad = "Kart " & DateTime.Now.Ticks.ToString().Substring(8)
+                   kart.btnolustur.PerformClick()
+                   kart.ddl_int_stokgrubu_id.SelectedIndex = 0
+                   kart.ddl_int_stokaltgrubu_id.SelectedIndex = 0
+                   kart.ddl_int_birim_id.SelectedIndex = 0
+                   kart.ddl_int_depo_id.SelectedIndex = 0
+                   kart.txt_nva_stokadi.Text = ad
+                   kart.btnkaydet.PerformClick()
+                   Assert.Equal("", kart.lbluyari.Text)
+
+                   kart.txtara.Text = ad
+                   Dim satirlar = kart.dgv_tbl_malzeme.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).ToList()
+                   Assert.Single(satirlar)
+                   Assert.Equal(ad, satirlar(0).Cells("stokadi").Value)
+                   kart.Close()
+               End Sub)
+    End Sub
+End Class

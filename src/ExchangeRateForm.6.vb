@@ -35,7 +35,7 @@ Partial Public Class ExchangeRateForm
                     Return
             End Select
 
-            Dim apiUrl As String = "https://www.tcmb.gov.tr/kurlar/today.xml"
+            Dim apiUrl As String = My.Settings.KurAdresi
             Dim xmlContent As String = ""
 
             Using client As New WebClient()

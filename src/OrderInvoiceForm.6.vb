@@ -179,7 +179,7 @@ Partial Public Class OrderInvoiceForm
                     Exit Function
             End Select
 
-            Dim RateUrl As String = "https://www.tcmb.gov.tr/kurlar/today.xml"
+            Dim RateUrl As String = My.Settings.KurAdresi
             Dim RateXml As String = ""
 
             ' WebClient nesnesini kullanarak veriyi indirme

@@ -126,7 +126,7 @@ Partial Public Class PurchaseInvoiceForm
                 Case Else : Exit Function
             End Select
 
-            Dim apiUrl As String = "https://www.tcmb.gov.tr/kurlar/today.xml"
+            Dim apiUrl As String = My.Settings.KurAdresi
             Dim xmlIcerik As String = ""
 
             Using istemci As New WebClient()

@@ -27,7 +27,7 @@ Partial Public Class ReceivedOrderForm
                     Exit Function
             End Select
 
-            Dim url As String = "https://www.tcmb.gov.tr/kurlar/today.xml"
+            Dim url As String = My.Settings.KurAdresi
             Dim xmlData As String = ""
 
             Using webClient As New WebClient()

@@ -196,7 +196,7 @@ Partial Public Class SalesInvoiceForm
                     Exit Function
             End Select
 
-            Dim url As String = "https://www.tcmb.gov.tr/kurlar/today.xml"
+            Dim url As String = My.Settings.KurAdresi
             Dim icerik As String = ""
 
             Using client As New WebClient()

@@ -194,7 +194,7 @@ Partial Public Class StockEntryForm
                     Return
             End Select
 
-            Dim url As String = "https://www.tcmb.gov.tr/kurlar/today.xml"
+            Dim url As String = My.Settings.KurAdresi
             Dim xmlVeri As String = ""
 
             Using istemci As New WebClient()

@@ -116,7 +116,7 @@ Partial Public Class StockExitForm
                     Exit Function
             End Select
 
-            Dim RateUrl As String = "https://www.tcmb.gov.tr/kurlar/today.xml"
+            Dim RateUrl As String = My.Settings.KurAdresi
             Dim RateXml As String = ""
 
             Using Client As New WebClient

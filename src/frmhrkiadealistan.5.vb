@@ -354,7 +354,7 @@ Partial Public Class frmhrkiadealistan
                     Return
             End Select
 
-            Dim rateUrl As String = "https://www.tcmb.gov.tr/kurlar/today.xml"
+            Dim rateUrl As String = My.Settings.KurAdresi
             Dim rateXml As String = ""
 
             ' Proxy = Nothing bypasses the system proxy. After the Await, execution resumes on the

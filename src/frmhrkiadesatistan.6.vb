@@ -30,7 +30,7 @@ Partial Public Class frmhrkiadesatistan
                 Case Else : Exit Function
             End Select
 
-            Dim url As String = "https://www.tcmb.gov.tr/kurlar/today.xml"
+            Dim url As String = My.Settings.KurAdresi
             Dim xml As String = ""
 
             Using client As New WebClient()

@@ -219,7 +219,7 @@ Partial Public Class frmhrkirsaliyecikis
             End Select
 
             ' The daily XML lists each currency as a Currency element with a Kod attribute.
-            Dim _rateUrl As String = "https://www.tcmb.gov.tr/kurlar/today.xml"
+            Dim _rateUrl As String = My.Settings.KurAdresi
             Dim _ratesXml As String = ""
 
 

@@ -118,7 +118,7 @@ Partial Public Class frmhrkirsaliyegiris
                     Exit Function
             End Select
 
-            Dim RateUrl = "https://www.tcmb.gov.tr/kurlar/today.xml"
+            Dim RateUrl = My.Settings.KurAdresi
             Dim RateXml As String = ""
 
             Using Client As New WebClient()

@@ -566,7 +566,7 @@ Public Class frmhrkstokacilis
                     Return
             End Select
 
-            Dim url As String = "https://www.tcmb.gov.tr/kurlar/today.xml"
+            Dim url As String = My.Settings.KurAdresi
             Dim xml As String = ""
 
             Using wc As New WebClient()

@@ -75,6 +75,12 @@ if [ "$(psql_q -c "SELECT 1 FROM pg_database WHERE datname = '$DB_NAME'")" != 1 
     echo "start-services: database $DB_NAME created from $(basename "$SCHEMA_FILE")"
 fi
 
+# 4b. Serve the stand-in rates file stubs/tcmb/kurlar/today.xml on 127.0.0.1:8099 (the program's
+#     KurAdresi setting), since the central bank's site can't be reached here.
+if ! (exec 3<>/dev/tcp/127.0.0.1/8099) 2>/dev/null; then
+    nohup python3 -m http.server 8099 --bind 127.0.0.1 --directory "$HERE/tcmb" >"$RUN_DIR/tcmb.log" 2>&1 </dev/null &
+fi
+
 # 5. Start the stand-in unless it is running; wait until it accepts connections.
 port_open() { (exec 3<>"/dev/tcp/127.0.0.1/$SQL_PORT") 2>/dev/null; }
 PIDFILE="$RUN_DIR/sqlserver.pid"

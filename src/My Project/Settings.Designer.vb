@@ -57,6 +57,14 @@ Namespace My
                 Me("DbPassword") = Value
             End Set
         End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8099/kurlar/today.xml")>
+        Public ReadOnly Property KurAdresi() As String
+            Get
+                Return CType(Me("KurAdresi"), String)
+            End Get
+        End Property
     End Class
 
     <Global.Microsoft.VisualBasic.HideModuleNameAttribute(),

@@ -1,7 +1,7 @@
 <Collection("ui")>
 Public Class StockCardTests
     <Fact>
-    Public Sub SavedStockCardIsFoundBySearch()
+    Public Sub SavedStockCardIsFoundBySearchWithItsLiraPrice()
         Ui.Run(Sub()
                    Ui.LogIn()
                    Dim forms = Global.stokprogram.My.MyProject.Forms
@@ -14,6 +14,8 @@ Public Class StockCardTests
                    kart.ddl_int_birim_id.SelectedIndex = 0
                    kart.ddl_int_depo_id.SelectedIndex = 0
                    kart.txt_nva_stokadi.Text = ad
+                   kart.ddl_int_alisparabirimi_id.Text = "$"
+                   kart.txt_mny_alisfiyati.Text = "10"
                    kart.btnkaydet.PerformClick()
                    Assert.Equal("", kart.lbluyari.Text)
 
@@ -21,6 +23,8 @@ Public Class StockCardTests
                    Dim satirlar = kart.dgv_tbl_malzeme.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).ToList()
                    Assert.Single(satirlar)
                    Assert.Equal(ad, satirlar(0).Cells("stokadi").Value)
+                   ' Ten dollars at the day's rate in stubs/tcmb/kurlar/today.xml (42.4914).
+                   Assert.Equal(424.914D, CDec(satirlar(0).Cells("tlalisfiyat").Value))
                    kart.Close()
                End Sub)
     End Sub

@@ -237,6 +237,7 @@ Public Class frmtblmalzemekayit
             xrdr.XmlResolver = Nothing
             Dim ds1 As New DataSet()
             ds1.ReadXml(xrdr)
+            xrdr.Close()
             ' The rates are read back by fixed row and cell position. The grid must be bound
             ' first, and the feed's row order decides which currency each field gets.
             grddovizkuru.DataSource = ds1.Tables("Currency")

@@ -9,11 +9,7 @@ Public Class CustomerListForm
     ''' </summary>
     Public Sub caridoldur()
         Try
-            Dim cmd As New SqlCommand("select cari_id,carikodu,cariadi from view_cari where carikodu like @ara or cariadi like @ara", vtb.CreateConnectionFromSettings())
-            cmd.Parameters.Add("@ara", SqlDbType.NVarChar).Value = txtara.Text & "%"
-            Dim dt As New DataTable
-            Dim da As New SqlDataAdapter(cmd)
-            da.Fill(dt)
+            Dim dt = vtb.parametreliOku("select cari_id,carikodu,cariadi from view_cari where carikodu like @ara or cariadi like @ara", New SqlParameter("@ara", SqlDbType.NVarChar) With {.Value = txtara.Text & "%"})
             dgv_view_cari.DataSource = dt
         Catch ex As Exception
 

@@ -17,11 +17,7 @@ Public Class frmhrkdepolararasiaktarimfisi
 
     Private Sub txt_int_stok_id_TextChanged(sender As Object, e As EventArgs) Handles txt_int_stok_id.TextChanged
         Try
-            Dim cmd As New SqlCommand("select stokadi from view_stok where stok_id=@stok_id", vtb.bag())
-            cmd.Parameters.Add("@stok_id", SqlDbType.Int).Value = txt_int_stok_id.Text
-            dt = New DataTable
-            Dim da As New SqlDataAdapter(cmd)
-            da.Fill(dt)
+            dt = vtb.parametreliOku("select stokadi from view_stok where stok_id=@stok_id", New SqlParameter("@stok_id", SqlDbType.Int) With {.Value = txt_int_stok_id.Text})
             txt_nva_stokadi.Text = dt.Rows(0)("stokadi")
         Catch ex As Exception
             lbluyari.Text = ex.Message

@@ -1,6 +1,9 @@
 Imports System.Data.SqlClient
 
 Public Class frmlstfaturaliste
+    ' The list's columns and order, read both unfiltered and by number.
+    Const liste As String = "set dateformat dmy select f.fatura_id,f.faturano,f.faturatarihi,f.faturasaati,t.faturaislemturu,c.cariadi,f.toplamaratoplam,f.toplamkdvtutari,f.geneltoplam,f.faturaislemturu_id from tbl_fatura f left join sbt_faturaislemturu t on t.faturaislemturu_id=f.faturaislemturu_id left join view_cari c on c.cari_id=f.cari_id"
+    Const sira As String = "order by f.faturatarihi desc,f.faturasaati desc"
     Dim vtb As New veritabani
     Dim dt As DataTable
     Dim dr As DataRow
@@ -11,26 +14,13 @@ Public Class frmlstfaturaliste
     ''' </summary>
     Public Sub baslikgoster()
         Try
-            sql = "set dateformat dmy select f.fatura_id,f.faturano,f.faturatarihi,f.faturasaati,t.faturaislemturu,c.cariadi,f.toplamaratoplam,f.toplamkdvtutari,f.geneltoplam,f.faturaislemturu_id from tbl_fatura f left join sbt_faturaislemturu t on t.faturaislemturu_id=f.faturaislemturu_id left join view_cari c on c.cari_id=f.cari_id where f.faturaislemturu_id=2 or f.faturaislemturu_id=3 order by f.faturatarihi desc,f.faturasaati desc"
+            sql = liste & " where f.faturaislemturu_id=2 or f.faturaislemturu_id=3 " & sira
             dt = vtb.oku_tabloya(sql)
             dgv_tbl_faturaliste.DataSource = dt
         Catch ex As Exception
             lbluyari.Text = ex.Message
         End Try
     End Sub
-
-    Private Function parametreliOku(ByVal sorgu As String, ByVal ParamArray parametreler() As SqlParameter) As DataTable
-        Dim tablo As New DataTable
-        Using baglanti As SqlConnection = vtb.CreateConnectionFromSettings()
-            Using komut As New SqlCommand(sorgu, baglanti)
-                komut.Parameters.AddRange(parametreler)
-                Using da As New SqlDataAdapter(komut)
-                    da.Fill(tablo)
-                End Using
-            End Using
-        End Using
-        Return tablo
-    End Function
 
     Private Sub frmfaturaliste_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         baslikgoster()
@@ -46,7 +36,7 @@ Public Class frmlstfaturaliste
             Else
                 Dim id As Integer = dgv_tbl_faturaliste.CurrentRow.Cells("fatura_id").Value
                 Dim islemturu As Integer = dgv_tbl_faturaliste.CurrentRow.Cells("faturaislemturu_id").Value
-                dt = parametreliOku("select * from tbl_fatura where fatura_id=@fatura_id", New SqlParameter("@fatura_id", SqlDbType.Int) With {.Value = id})
+                dt = vtb.parametreliOku("select * from tbl_fatura where fatura_id=@fatura_id", New SqlParameter("@fatura_id", SqlDbType.Int) With {.Value = id})
                 dr = dt.Rows(0)
                 If islemturu = 2 Then
                     PurchaseInvoiceForm.txt_int_fatura_id.Text = id
@@ -125,8 +115,8 @@ Public Class frmlstfaturaliste
                 sql &= " and f.faturano = @faturano"
                 prm.Add(New SqlParameter("@faturano", txt_nva_faturano.Text))
             End If
-            sql = "set dateformat dmy select f.fatura_id,f.faturano,f.faturatarihi,f.faturasaati,t.faturaislemturu,c.cariadi,f.toplamaratoplam,f.toplamkdvtutari,f.geneltoplam,f.faturaislemturu_id from tbl_fatura f left join sbt_faturaislemturu t on t.faturaislemturu_id=f.faturaislemturu_id left join view_cari c on c.cari_id=f.cari_id where 1=1" & sql & " order by f.faturatarihi desc,f.faturasaati desc"
-            dt = parametreliOku(sql, prm.ToArray())
+            sql = liste & " where 1=1" & sql & " " & sira
+            dt = vtb.parametreliOku(sql, prm.ToArray())
             dgv_tbl_faturaliste.DataSource = dt
         Catch ex As Exception
         End Try

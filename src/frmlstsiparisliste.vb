@@ -1,6 +1,9 @@
 Imports System.Data.SqlClient
 
 Public Class frmlstsiparisliste
+    ' The list's columns and order, read both unfiltered and by number.
+    Const liste As String = "set dateformat dmy select s.siparisbaslik_id,s.siparisno,s.siparistarihi,s.siparissaati,t.siparisislemturu,c.cariadi,s.toplamaratoplam,s.toplamkdvtutari,s.geneltoplam,s.siparisislemturu_id from tbl_siparisbaslik s left join sbt_siparisislemturu t on t.siparisislemturu_id=s.siparisislemturu_id left join view_cari c on c.cari_id=s.cari_id"
+    Const sira As String = "order by s.siparistarihi desc,s.siparissaati desc"
     Dim vtb As New veritabani
     Dim dt As DataTable
     Dim dr As DataRow
@@ -11,26 +14,13 @@ Public Class frmlstsiparisliste
     ''' </summary>
     Public Sub baslikgoster()
         Try
-            sql = "set dateformat dmy select s.siparisbaslik_id,s.siparisno,s.siparistarihi,s.siparissaati,t.siparisislemturu,c.cariadi,s.toplamaratoplam,s.toplamkdvtutari,s.geneltoplam,s.siparisislemturu_id from tbl_siparisbaslik s left join sbt_siparisislemturu t on t.siparisislemturu_id=s.siparisislemturu_id left join view_cari c on c.cari_id=s.cari_id where s.siparisislemturu_id=2 or s.siparisislemturu_id=3 order by s.siparistarihi desc,s.siparissaati desc"
+            sql = liste & " where s.siparisislemturu_id=2 or s.siparisislemturu_id=3 " & sira
             dt = vtb.oku_tabloya(sql)
             dgv_tbl_siparisliste.DataSource = dt
         Catch ex As Exception
             lbluyari.Text = ex.Message
         End Try
     End Sub
-
-    Private Function parametreliOku(ByVal sorgu As String, ByVal ParamArray parametreler() As SqlParameter) As DataTable
-        Dim tablo As New DataTable
-        Using baglanti As SqlConnection = vtb.CreateConnectionFromSettings()
-            Using komut As New SqlCommand(sorgu, baglanti)
-                komut.Parameters.AddRange(parametreler)
-                Using da As New SqlDataAdapter(komut)
-                    da.Fill(tablo)
-                End Using
-            End Using
-        End Using
-        Return tablo
-    End Function
 
     Private Sub frmsiparisliste_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         baslikgoster()
@@ -46,7 +36,7 @@ Public Class frmlstsiparisliste
             Else
                 Dim id As Integer = dgv_tbl_siparisliste.CurrentRow.Cells("siparisbaslik_id").Value
                 Dim islemturu As Integer = dgv_tbl_siparisliste.CurrentRow.Cells("siparisislemturu_id").Value
-                dt = parametreliOku("select * from tbl_siparisbaslik where siparisbaslik_id=@siparisbaslik_id", New SqlParameter("@siparisbaslik_id", SqlDbType.Int) With {.Value = id})
+                dt = vtb.parametreliOku("select * from tbl_siparisbaslik where siparisbaslik_id=@siparisbaslik_id", New SqlParameter("@siparisbaslik_id", SqlDbType.Int) With {.Value = id})
                 dr = dt.Rows(0)
                 If islemturu = 2 Then
                     ReceivedOrderForm.txt_int_siparis_id.Text = id
@@ -116,8 +106,8 @@ Public Class frmlstsiparisliste
                 sql &= " and s.siparisno = @siparisno"
                 prm.Add(New SqlParameter("@siparisno", txt_nva_siparisno.Text))
             End If
-            sql = "set dateformat dmy select s.siparisbaslik_id,s.siparisno,s.siparistarihi,s.siparissaati,t.siparisislemturu,c.cariadi,s.toplamaratoplam,s.toplamkdvtutari,s.geneltoplam,s.siparisislemturu_id from tbl_siparisbaslik s left join sbt_siparisislemturu t on t.siparisislemturu_id=s.siparisislemturu_id left join view_cari c on c.cari_id=s.cari_id where 1=1" & sql & " order by s.siparistarihi desc,s.siparissaati desc"
-            dt = parametreliOku(sql, prm.ToArray())
+            sql = liste & " where 1=1" & sql & " " & sira
+            dt = vtb.parametreliOku(sql, prm.ToArray())
             dgv_tbl_siparisliste.DataSource = dt
         Catch ex As Exception
         End Try

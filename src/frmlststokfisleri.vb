@@ -1,6 +1,9 @@
 Imports System.Data.SqlClient
 
 Public Class frmlststokfisleri
+    ' The list's columns and order, read both unfiltered and by number.
+    Const liste As String = "set dateformat dmy select f.fis_id,f.fisno,f.fistarihi,f.fissaati,t.fisislemturu,c.cariadi,f.toplammiktar,f.toplamtutar,f.toplamkdvtutari,f.geneltoplam,f.fisislemturu_id from tbl_fis f left join sbt_fisislemturu t on t.fisislemturu_id=f.fisislemturu_id left join view_cari c on c.cari_id=f.cari_id"
+    Const sira As String = "order by f.fistarihi desc,f.fissaati desc"
     Dim vtb As New veritabani
     Dim dt As DataTable
     Dim dr As DataRow
@@ -11,26 +14,13 @@ Public Class frmlststokfisleri
     ''' </summary>
     Public Sub baslikgoster()
         Try
-            sql = "set dateformat dmy select f.fis_id,f.fisno,f.fistarihi,f.fissaati,t.fisislemturu,c.cariadi,f.toplammiktar,f.toplamtutar,f.toplamkdvtutari,f.geneltoplam,f.fisislemturu_id from tbl_fis f left join sbt_fisislemturu t on t.fisislemturu_id=f.fisislemturu_id left join view_cari c on c.cari_id=f.cari_id where f.fisislemturu_id=2 or f.fisislemturu_id=3 or f.fisislemturu_id=4 order by f.fistarihi desc,f.fissaati desc"
+            sql = liste & " where f.fisislemturu_id=2 or f.fisislemturu_id=3 or f.fisislemturu_id=4 " & sira
             dt = vtb.oku_tabloya(sql)
             dgv_tbl_stokfisliste.DataSource = dt
         Catch ex As Exception
             lbluyari.Text = ex.Message
         End Try
     End Sub
-
-    Private Function parametreliOku(ByVal sorgu As String, ByVal ParamArray parametreler() As SqlParameter) As DataTable
-        Dim tablo As New DataTable
-        Using baglanti As SqlConnection = vtb.CreateConnectionFromSettings()
-            Using komut As New SqlCommand(sorgu, baglanti)
-                komut.Parameters.AddRange(parametreler)
-                Using da As New SqlDataAdapter(komut)
-                    da.Fill(tablo)
-                End Using
-            End Using
-        End Using
-        Return tablo
-    End Function
 
     Private Sub frmstokfisleri_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         baslikgoster()
@@ -46,7 +36,7 @@ Public Class frmlststokfisleri
             Else
                 Dim id As Integer = dgv_tbl_stokfisliste.CurrentRow.Cells("fis_id").Value
                 Dim islemturu As Integer = dgv_tbl_stokfisliste.CurrentRow.Cells("fisislemturu_id").Value
-                dt = parametreliOku("select * from tbl_fis where fis_id=@fis_id", New SqlParameter("@fis_id", SqlDbType.Int) With {.Value = id})
+                dt = vtb.parametreliOku("select * from tbl_fis where fis_id=@fis_id", New SqlParameter("@fis_id", SqlDbType.Int) With {.Value = id})
                 dr = dt.Rows(0)
                 If islemturu = 2 Then
                     StockEntryForm.txt_int_fis_id.Text = id
@@ -133,8 +123,8 @@ Public Class frmlststokfisleri
                 sql &= " and f.fisno = @fisno"
                 prm.Add(New SqlParameter("@fisno", txt_nva_fisno.Text))
             End If
-            sql = "set dateformat dmy select f.fis_id,f.fisno,f.fistarihi,f.fissaati,t.fisislemturu,c.cariadi,f.toplammiktar,f.toplamtutar,f.toplamkdvtutari,f.geneltoplam,f.fisislemturu_id from tbl_fis f left join sbt_fisislemturu t on t.fisislemturu_id=f.fisislemturu_id left join view_cari c on c.cari_id=f.cari_id where 1=1" & sql & " order by f.fistarihi desc,f.fissaati desc"
-            dt = parametreliOku(sql, prm.ToArray())
+            sql = liste & " where 1=1" & sql & " " & sira
+            dt = vtb.parametreliOku(sql, prm.ToArray())
             dgv_tbl_stokfisliste.DataSource = dt
         Catch ex As Exception
         End Try

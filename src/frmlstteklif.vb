@@ -1,6 +1,9 @@
 Imports System.Data.SqlClient
 
 Public Class frmlstteklif
+    ' The list's columns and order, read both unfiltered and by number.
+    Const liste As String = "set dateformat dmy select t.teklifbaslik_id,t.teklifno,t.tekliftarihi,t.teklifsaati,tt.teklifislemturu,c.cariadi,t.toplamaratoplam,t.toplamkdvtutari,t.geneltoplam,t.teklifislemturu_id from tbl_teklifbaslik t left join sbt_teklifislemturu tt on tt.teklifislemturu_id=t.teklifislemturu_id left join view_cari c on c.cari_id=t.cari_id"
+    Const sira As String = "order by t.tekliftarihi desc,t.teklifsaati desc"
     Dim vtb As New veritabani
     Dim dt As DataTable
     Dim dr As DataRow
@@ -11,26 +14,13 @@ Public Class frmlstteklif
     ''' </summary>
     Public Sub baslikgoster()
         Try
-            sql = "set dateformat dmy select t.teklifbaslik_id,t.teklifno,t.tekliftarihi,t.teklifsaati,tt.teklifislemturu,c.cariadi,t.toplamaratoplam,t.toplamkdvtutari,t.geneltoplam,t.teklifislemturu_id from tbl_teklifbaslik t left join sbt_teklifislemturu tt on tt.teklifislemturu_id=t.teklifislemturu_id left join view_cari c on c.cari_id=t.cari_id where t.teklifislemturu_id=2 or t.teklifislemturu_id=3 order by t.tekliftarihi desc,t.teklifsaati desc"
+            sql = liste & " where t.teklifislemturu_id=2 or t.teklifislemturu_id=3 " & sira
             dt = vtb.oku_tabloya(sql)
             dgv_tbl_teklifliste.DataSource = dt
         Catch ex As Exception
             lbluyari.Text = ex.Message
         End Try
     End Sub
-
-    Private Function parametreliOku(ByVal sorgu As String, ByVal ParamArray parametreler() As SqlParameter) As DataTable
-        Dim tablo As New DataTable
-        Using baglanti As SqlConnection = vtb.CreateConnectionFromSettings()
-            Using komut As New SqlCommand(sorgu, baglanti)
-                komut.Parameters.AddRange(parametreler)
-                Using da As New SqlDataAdapter(komut)
-                    da.Fill(tablo)
-                End Using
-            End Using
-        End Using
-        Return tablo
-    End Function
 
     Private Sub frmteklif_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         baslikgoster()
@@ -46,7 +36,7 @@ Public Class frmlstteklif
             Else
                 Dim id As Integer = dgv_tbl_teklifliste.CurrentRow.Cells("teklifbaslik_id").Value
                 Dim islemturu As Integer = dgv_tbl_teklifliste.CurrentRow.Cells("teklifislemturu_id").Value
-                dt = parametreliOku("select * from tbl_teklifbaslik where teklifbaslik_id=@teklifbaslik_id", New SqlParameter("@teklifbaslik_id", SqlDbType.Int) With {.Value = id})
+                dt = vtb.parametreliOku("select * from tbl_teklifbaslik where teklifbaslik_id=@teklifbaslik_id", New SqlParameter("@teklifbaslik_id", SqlDbType.Int) With {.Value = id})
                 dr = dt.Rows(0)
                 If islemturu = 2 Then
                     DeliveredOfferForm.txt_int_teklifbaslik_id.Text = id
@@ -116,8 +106,8 @@ Public Class frmlstteklif
                 sql &= " and t.teklifno = @teklifno"
                 prm.Add(New SqlParameter("@teklifno", txt_nva_teklifno.Text))
             End If
-            sql = "set dateformat dmy select t.teklifbaslik_id,t.teklifno,t.tekliftarihi,t.teklifsaati,tt.teklifislemturu,c.cariadi,t.toplamaratoplam,t.toplamkdvtutari,t.geneltoplam,t.teklifislemturu_id from tbl_teklifbaslik t left join sbt_teklifislemturu tt on tt.teklifislemturu_id=t.teklifislemturu_id left join view_cari c on c.cari_id=t.cari_id where 1=1" & sql & " order by t.tekliftarihi desc,t.teklifsaati desc"
-            dt = parametreliOku(sql, prm.ToArray())
+            sql = liste & " where 1=1" & sql & " " & sira
+            dt = vtb.parametreliOku(sql, prm.ToArray())
             dgv_tbl_teklifliste.DataSource = dt
         Catch ex As Exception
         End Try

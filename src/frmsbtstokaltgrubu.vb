@@ -9,11 +9,7 @@ Public Class frmsbtstokaltgrubu
     ''' </summary>
     Sub sorgula()
         Try
-            Dim cmd As New SqlCommand("select stokgrubu_id,stokgrubu from sbt_stokgrubu where ust_id=@ust_id", vtb.CreateConnectionFromSettings())
-            cmd.Parameters.Add("@ust_id", SqlDbType.Int).Value = ddl_int_stokgrubu_id.SelectedValue
-            Dim dt As New DataTable
-            Dim da As New SqlDataAdapter(cmd)
-            da.Fill(dt)
+            Dim dt = vtb.parametreliOku("select stokgrubu_id,stokgrubu from sbt_stokgrubu where ust_id=@ust_id", New SqlParameter("@ust_id", SqlDbType.Int) With {.Value = ddl_int_stokgrubu_id.SelectedValue})
             dgv_sbt_stokgrubu.DataSource = dt
         Catch ex As Exception
 

@@ -53,6 +53,15 @@ Public Class veritabani
         baglanti.Close()
         Return tb
     End Function
+    ' oku_tabloya'nın parametreli hali: değerler komuta parametre olarak gider.
+    Public Function parametreliOku(ByVal komut As String, ByVal ParamArray parametreler() As SqlParameter) As DataTable
+        Dim tb As New DataTable
+        Using baglanti As SqlConnection = CreateConnectionFromSettings(), kom As New SqlCommand(komut, baglanti), adaptör As New SqlDataAdapter(kom)
+            kom.Parameters.AddRange(parametreler)
+            adaptör.Fill(tb)
+        End Using
+        Return tb
+    End Function
     Public Function oku_tabloya1(ByVal komut As String) As DataTable
         Dim tb As New DataTable
         Dim adaptör As SqlDataAdapter

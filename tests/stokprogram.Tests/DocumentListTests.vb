@@ -5,13 +5,6 @@ Imports stokprogram
 ' reopened by double-click with its two lines.
 <Collection("ui")>
 Public Class DocumentListTests
-    ' The default instances belong to the thread that asks, so they are read inside Ui.Run.
-    Private Shared ReadOnly Property F As Global.stokprogram.My.MyProject.MyForms
-        Get
-            Return Global.stokprogram.My.MyProject.Forms
-        End Get
-    End Property
-
     Private Shared Function Ekle(sql As String, ParamArray prm() As SqlParameter) As Integer
         Using con = New veritabani().CreateConnectionFromSettings()
             Using cmd As New SqlCommand(sql & " select SCOPE_IDENTITY()", con)
@@ -58,16 +51,16 @@ Public Class DocumentListTests
         Ui.Run(Sub()
                    Dim stok As Integer
                    Dim cari = Hazirla(stok)
-                   F.onmuhasebe.FaturaListesiToolStripMenuItem.PerformClick()
-                   F.frmlstfaturaliste.btnalisfaturasi.PerformClick()
-                   Dim fatura = F.PurchaseInvoiceForm
+                   Forms.onmuhasebe.FaturaListesiToolStripMenuItem.PerformClick()
+                   Forms.frmlstfaturaliste.btnalisfaturasi.PerformClick()
+                   Dim fatura = Forms.PurchaseInvoiceForm
                    fatura.txt_int_cari_id.Text = cari
                    IkiSatir(fatura.txt_int_stok_id, fatura.txt_int_miktar, fatura.btnstokekle, stok)
                    Dim id = fatura.txt_int_fatura_id.Text
                    fatura.btnfaturaguncelle.PerformClick()
 
-                   CiftTikla(F.frmlstfaturaliste.dgv_tbl_faturaliste, "fatura_id", id)
-                   fatura = F.PurchaseInvoiceForm
+                   CiftTikla(Forms.frmlstfaturaliste.dgv_tbl_faturaliste, "fatura_id", id)
+                   fatura = Forms.PurchaseInvoiceForm
                    Assert.Equal(id, fatura.txt_int_fatura_id.Text)
                    Assert.Equal(2, Satirlar(fatura.dgv_tbl_stokhareket))
                    Assert.Equal(CStr(cari), fatura.txt_int_cari_id.Text)
@@ -80,17 +73,17 @@ Public Class DocumentListTests
         Ui.Run(Sub()
                    Dim stok As Integer
                    Dim cari = Hazirla(stok)
-                   F.onmuhasebe.StokFisleriToolStripMenuItem.PerformClick()
-                   F.frmlststokfisleri.btngirisfisi.PerformClick()
-                   Dim fis = F.StockEntryForm
+                   Forms.onmuhasebe.StokFisleriToolStripMenuItem.PerformClick()
+                   Forms.frmlststokfisleri.btngirisfisi.PerformClick()
+                   Dim fis = Forms.StockEntryForm
                    fis.txt_int_cari_id.Text = cari
                    fis.ddl_int_bolum_id.SelectedIndex = 0
                    IkiSatir(fis.txt_int_stok_id, fis.txt_int_miktar, fis.btnstokekle, stok)
                    Dim id = fis.txt_int_fis_id.Text
                    fis.btnfisguncelle.PerformClick()
 
-                   CiftTikla(F.frmlststokfisleri.dgv_tbl_stokfisliste, "fis_id", id)
-                   fis = F.StockEntryForm
+                   CiftTikla(Forms.frmlststokfisleri.dgv_tbl_stokfisliste, "fis_id", id)
+                   fis = Forms.StockEntryForm
                    Assert.Equal(id, fis.txt_int_fis_id.Text)
                    Assert.Equal(2, Satirlar(fis.dgv_tbl_stokhareket))
                    Assert.Equal(CStr(cari), fis.txt_int_cari_id.Text)
@@ -103,16 +96,16 @@ Public Class DocumentListTests
         Ui.Run(Sub()
                    Dim stok As Integer
                    Dim cari = Hazirla(stok)
-                   F.onmuhasebe.SiparisListesiToolStripMenuItem.PerformClick()
-                   F.frmlstsiparisliste.btnalinansiparis.PerformClick()
-                   Dim siparis = F.ReceivedOrderForm
+                   Forms.onmuhasebe.SiparisListesiToolStripMenuItem.PerformClick()
+                   Forms.frmlstsiparisliste.btnalinansiparis.PerformClick()
+                   Dim siparis = Forms.ReceivedOrderForm
                    siparis.txt_int_cari_id.Text = cari
                    IkiSatir(siparis.txt_int_stok_id, siparis.txt_int_miktar, siparis.btnstokekle, stok)
                    Dim id = siparis.txt_int_siparis_id.Text
                    siparis.btnfaturaguncelle.PerformClick()
 
-                   CiftTikla(F.frmlstsiparisliste.dgv_tbl_siparisliste, "siparisbaslik_id", id)
-                   siparis = F.ReceivedOrderForm
+                   CiftTikla(Forms.frmlstsiparisliste.dgv_tbl_siparisliste, "siparisbaslik_id", id)
+                   siparis = Forms.ReceivedOrderForm
                    Assert.Equal(id, siparis.txt_int_siparis_id.Text)
                    Assert.Equal(2, Satirlar(siparis.dgv_tbl_stokhareket))
                    Assert.Equal(CStr(cari), siparis.txt_int_cari_id.Text)
@@ -125,16 +118,16 @@ Public Class DocumentListTests
         Ui.Run(Sub()
                    Dim stok As Integer
                    Dim cari = Hazirla(stok)
-                   F.onmuhasebe.TeklifListesiToolStripMenuItem.PerformClick()
-                   F.frmlstteklif.btnverilenteklif.PerformClick()
-                   Dim teklif = F.DeliveredOfferForm
+                   Forms.onmuhasebe.TeklifListesiToolStripMenuItem.PerformClick()
+                   Forms.frmlstteklif.btnverilenteklif.PerformClick()
+                   Dim teklif = Forms.DeliveredOfferForm
                    teklif.txt_int_cari_id.Text = cari
                    IkiSatir(teklif.txt_int_stok_id, teklif.txt_int_miktar, teklif.btnstokekle, stok)
                    Dim id = teklif.txt_int_teklifbaslik_id.Text
                    teklif.btnfaturaguncelle.PerformClick()
 
-                   CiftTikla(F.frmlstteklif.dgv_tbl_teklifliste, "teklifbaslik_id", id)
-                   teklif = F.DeliveredOfferForm
+                   CiftTikla(Forms.frmlstteklif.dgv_tbl_teklifliste, "teklifbaslik_id", id)
+                   teklif = Forms.DeliveredOfferForm
                    Assert.Equal(id, teklif.txt_int_teklifbaslik_id.Text)
                    Assert.Equal(2, Satirlar(teklif.dgv_tbl_stokhareket))
                    Assert.Equal(CStr(cari), teklif.txt_int_cari_id.Text)
@@ -147,17 +140,17 @@ Public Class DocumentListTests
         Ui.Run(Sub()
                    Dim stok As Integer
                    Dim cari = Hazirla(stok)
-                   F.onmuhasebe.FaturaListesiToolStripMenuItem.PerformClick()
-                   F.frmlstfaturaliste.btnhizlisatisfaturasi.PerformClick()
-                   Dim fatura = F.RetailInvoiceForm
+                   Forms.onmuhasebe.FaturaListesiToolStripMenuItem.PerformClick()
+                   Forms.frmlstfaturaliste.btnhizlisatisfaturasi.PerformClick()
+                   Dim fatura = Forms.RetailInvoiceForm
                    fatura.txt_int_cari_id.Text = cari
                    IkiSatir(fatura.txt_int_stok_id, fatura.txt_int_miktar, fatura.btnstokekle, stok)
                    Dim id = fatura.txt_int_fatura_id.Text
                    fatura.btnfaturaguncelle.PerformClick()
                    fatura.Close()
 
-                   CiftTikla(F.frmlstfaturaliste.dgv_tbl_faturaliste, "fatura_id", id)
-                   Dim satis = F.SalesInvoiceForm
+                   CiftTikla(Forms.frmlstfaturaliste.dgv_tbl_faturaliste, "fatura_id", id)
+                   Dim satis = Forms.SalesInvoiceForm
                    Assert.Equal(id, satis.txt_int_fatura_id.Text)
                    Assert.Equal(2, satis.ddl_int_depocikis_id.SelectedValue)
                    satis.Close()

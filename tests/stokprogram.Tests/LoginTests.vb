@@ -3,12 +3,6 @@ Imports stokprogram
 
 <Collection("ui")>
 Public Class LoginTests
-    Private Shared ReadOnly Property Forms As Global.stokprogram.My.MyProject.MyForms
-        Get
-            Return Global.stokprogram.My.MyProject.Forms
-        End Get
-    End Property
-
     Private Shared Function Login(kod As String, sifre As String) As frmtblgiris
         Dim f = Forms.frmtblgiris
         f.Show()

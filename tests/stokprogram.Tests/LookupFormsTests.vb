@@ -6,13 +6,6 @@ Imports stokprogram
 ' the form that opens it in the program.
 <Collection("ui")>
 Public Class LookupFormsTests
-    ' The program's default instances belong to the UI thread, so they are looked up each time.
-    Private Shared ReadOnly Property F As Global.stokprogram.My.MyProject.MyForms
-        Get
-            Return Global.stokprogram.My.MyProject.Forms
-        End Get
-    End Property
-
     ' A user's click on a grid row (column 1, the first visible one): the row becomes current,
     ' then CellClick is raised.
     Private Shared Sub Tikla(dgv As DataGridView, satir As Integer)
@@ -58,7 +51,7 @@ Public Class LookupFormsTests
                    Ui.LogIn()
                    Dim kod = Ad("T4C")
                    Oku("insert into tbl_cari(carikodu,cariadi) values(@p0,@p1)", kod, "Deneme Cari")
-                   Dim fis = F.StockEntryForm
+                   Dim fis = Forms.StockEntryForm
                    fis.Show()
                    fis.btncarikartac.PerformClick()
                    Dim liste = Acik(Of CustomerListForm)()
@@ -75,7 +68,7 @@ Public Class LookupFormsTests
     Public Sub StokGirisFisindeSecilenGunFisTarihineYazilir()
         Ui.Run(Sub()
                    Ui.LogIn()
-                   Dim fis = F.StockEntryForm
+                   Dim fis = Forms.StockEntryForm
                    fis.Show()
                    ' The slip opens the picker with ShowDialog, so the day is chosen while it waits.
                    Dim zamanlayici As New Timer With {.Interval = 200}
@@ -86,7 +79,7 @@ Public Class LookupFormsTests
                    zamanlayici.Start()
                    fis.btnfaturatarihsec.PerformClick()
                    Assert.Equal("05.03.2026", fis.msk_dat_fistarihi.Text)
-                   Assert.False(F.DateTimeForm.Visible)
+                   Assert.False(Forms.DateTimeForm.Visible)
                    fis.Close()
                End Sub)
     End Sub
@@ -95,7 +88,7 @@ Public Class LookupFormsTests
     Public Sub HizliSatisFaturasiVadeTarihiKendiAlaninaYazilir()
         Ui.Run(Sub()
                    Ui.LogIn()
-                   Dim fatura = F.RetailInvoiceForm
+                   Dim fatura = Forms.RetailInvoiceForm
                    fatura.Show()
                    fatura.btnvadetarihi.PerformClick()
                    GunSec(Acik(Of DateTimeForm)().MonthCalendar1, New Date(2026, 4, 7))
@@ -108,7 +101,7 @@ Public Class LookupFormsTests
     Public Sub DepoEklenirDegistirilirSilinirVeStokKartindaGorunur()
         Ui.Run(Sub()
                    Ui.LogIn()
-                   Dim kart = F.frmtblmalzemekayit
+                   Dim kart = Forms.frmtblmalzemekayit
                    kart.Show()
                    kart.btncarikartac.PerformClick()
                    Dim depo = Acik(Of WarehouseTableForm)()
@@ -117,8 +110,8 @@ Public Class LookupFormsTests
                    depo.btnkaydet.PerformClick()
                    Assert.Equal("", depo.lbluyari.Text)
                    kart.Close()
-                   F.frmtblmalzemekayit.Show()
-                   Assert.Contains(adi, Gorunenler(F.frmtblmalzemekayit.ddl_int_depo_id))
+                   Forms.frmtblmalzemekayit.Show()
+                   Assert.Contains(adi, Gorunenler(Forms.frmtblmalzemekayit.ddl_int_depo_id))
 
                    Tikla(depo.dgv_sbt_depo, Satir(depo.dgv_sbt_depo, "depoadi", adi))
                    depo.txt_nva_depoadi.Text = adi & "B"
@@ -127,7 +120,7 @@ Public Class LookupFormsTests
                    depo.btnsil.PerformClick()
                    Assert.Equal(0, CInt(Oku("select count(*) from sbt_depo where depoadi like @p0", adi & "%")))
                    depo.Close()
-                   F.frmtblmalzemekayit.Close()
+                   Forms.frmtblmalzemekayit.Close()
                End Sub)
     End Sub
 
@@ -135,7 +128,7 @@ Public Class LookupFormsTests
     Public Sub BirimEklenirVeStokKartindaGorunur()
         Ui.Run(Sub()
                    Ui.LogIn()
-                   Dim kart = F.frmtblmalzemekayit
+                   Dim kart = Forms.frmtblmalzemekayit
                    kart.Show()
                    kart.Button2.PerformClick()
                    Dim birim = Acik(Of UnitForm)()
@@ -144,10 +137,10 @@ Public Class LookupFormsTests
                    birim.btnkaydet.PerformClick()
                    Assert.Equal("", birim.lbluyari.Text)
                    kart.Close()
-                   F.frmtblmalzemekayit.Show()
-                   Assert.Contains(adi, Gorunenler(F.frmtblmalzemekayit.ddl_int_birim_id))
+                   Forms.frmtblmalzemekayit.Show()
+                   Assert.Contains(adi, Gorunenler(Forms.frmtblmalzemekayit.ddl_int_birim_id))
                    birim.Close()
-                   F.frmtblmalzemekayit.Close()
+                   Forms.frmtblmalzemekayit.Close()
                End Sub)
     End Sub
 
@@ -155,7 +148,7 @@ Public Class LookupFormsTests
     Public Sub StokGrubuEklenirVeStokKartindaGorunur()
         Ui.Run(Sub()
                    Ui.LogIn()
-                   Dim kart = F.frmtblmalzemekayit
+                   Dim kart = Forms.frmtblmalzemekayit
                    kart.Show()
                    kart.btnstokgrubu.PerformClick()
                    Dim grup = Acik(Of frmsbtstokgrubu)()
@@ -164,10 +157,10 @@ Public Class LookupFormsTests
                    grup.btnkaydet.PerformClick()
                    Assert.Equal(0, CInt(Oku("select ust_id from sbt_stokgrubu where stokgrubu=@p0", adi)))
                    kart.Close()
-                   F.frmtblmalzemekayit.Show()
-                   Assert.Contains(adi, Gorunenler(F.frmtblmalzemekayit.ddl_int_stokgrubu_id))
+                   Forms.frmtblmalzemekayit.Show()
+                   Assert.Contains(adi, Gorunenler(Forms.frmtblmalzemekayit.ddl_int_stokgrubu_id))
                    grup.Close()
-                   F.frmtblmalzemekayit.Close()
+                   Forms.frmtblmalzemekayit.Close()
                End Sub)
     End Sub
 
@@ -178,7 +171,7 @@ Public Class LookupFormsTests
                    Dim grupadi = Ad("Grup")
                    Oku("insert into sbt_stokgrubu(stokgrubu,ust_id) values(@p0,0)", grupadi)
                    Dim grup_id = CInt(Oku("select stokgrubu_id from sbt_stokgrubu where stokgrubu=@p0", grupadi))
-                   Dim kart = F.frmtblmalzemekayit
+                   Dim kart = Forms.frmtblmalzemekayit
                    kart.Show()
                    kart.btnstokaltgrubu.PerformClick()
                    Dim altgrup = Acik(Of frmsbtstokaltgrubu)()
@@ -188,7 +181,7 @@ Public Class LookupFormsTests
                    altgrup.btnkaydet.PerformClick()
                    Assert.Equal(1, altgrup.dgv_sbt_stokgrubu.Rows.Count)
                    kart.Close()
-                   kart = F.frmtblmalzemekayit
+                   kart = Forms.frmtblmalzemekayit
                    kart.Show()
                    kart.ddl_int_stokgrubu_id.SelectedValue = grup_id
                    Assert.Equal({adi}, Gorunenler(kart.ddl_int_stokaltgrubu_id))

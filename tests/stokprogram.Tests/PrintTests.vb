@@ -5,12 +5,6 @@ Imports stokprogram
 ' selected; a Tasarla button shows the registered columns.
 <Collection("ui")>
 Public Class PrintTests
-    Private Shared ReadOnly Property Forms As Global.stokprogram.My.MyProject.MyForms
-        Get
-            Return Global.stokprogram.My.MyProject.Forms
-        End Get
-    End Property
-
     Private Shared Function Sorgu(sql As String, ParamArray prm() As SqlParameter) As Object
         Using con = New veritabani().CreateConnectionFromSettings()
             Using cmd As New SqlCommand(sql, con)

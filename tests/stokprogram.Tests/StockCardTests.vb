@@ -4,9 +4,8 @@ Public Class StockCardTests
     Public Sub SavedStockCardIsFoundBySearchWithItsLiraPrice()
         Ui.Run(Sub()
                    Ui.LogIn()
-                   Dim forms = Global.stokprogram.My.MyProject.Forms
-                   forms.onmuhasebe.StokKartlariToolStripMenuItem.PerformClick()
-                   Dim kart = forms.frmtblmalzemekayit
+                   Forms.onmuhasebe.StokKartlariToolStripMenuItem.PerformClick()
+                   Dim kart = Forms.frmtblmalzemekayit
                    Dim ad = "Kart " & DateTime.Now.Ticks.ToString().Substring(8)
                    kart.btnolustur.PerformClick()
                    kart.ddl_int_stokgrubu_id.SelectedIndex = 0

@@ -7,12 +7,6 @@ Imports stokprogram
 ' own slip forms (StockEntryForm, StockExitForm, the transfer slip).
 <Collection("ui")>
 Public Class StockTransferReportTests
-    Private ReadOnly Property Forms As Global.stokprogram.My.MyProject.MyForms
-        Get
-            Return Global.stokprogram.My.MyProject.Forms
-        End Get
-    End Property
-
     <Fact>
     Public Sub TransferOfThreeMovesThreeFromSourceToTarget()
         Ui.Run(Sub()
@@ -113,19 +107,12 @@ Public Class StockTransferReportTests
         GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(g.CurrentCell.ColumnIndex, satir.Index)})
     End Sub
 
-    ' An entry slip (type 2) opened as the slip list opens a new one, with one line per {quantity, price}.
+    ' An entry slip (type 2) opened with the slip list's new-entry button, with one line per {quantity, price}.
     Private Sub GirisFisi(stok As Integer, ParamArray satirlar As Integer()())
+        Forms.frmlststokfisleri.Show()
+        Forms.frmlststokfisleri.btngirisfisi.PerformClick()
         Dim f = Forms.StockEntryForm
-        f.Show()
-        f.ddl_int_fisislemturu_id.SelectedValue = 2
-        f.ddl_int_hareket_id.SelectedValue = 2
-        f.ddl_int_depogiris_id.SelectedValue = 2
-        f.ddl_int_odeme.SelectedValue = 2
-        f.ddl_int_odemeturu.SelectedValue = 2
         f.ddl_int_bolum_id.SelectedValue = 1
-        f.txt_nva_fisno.Text = f.fisnoolustur()
-        f.msk_dat_fistarihi.Text = Today.ToString("dd.MM.yyyy")
-        f.msk_dat_fissaati.Text = Now.ToLongTimeString
         f.txt_int_cari_id.Text = YeniCari()
         For Each s In satirlar
             f.btnmalzemekartiac.PerformClick()
@@ -137,17 +124,12 @@ Public Class StockTransferReportTests
         f.Close()
     End Sub
 
-    ' An exit slip (type 3), opened the same way.
+    ' An exit slip (type 3), opened with the list's new-exit button.
     Private Sub CikisFisi(stok As Integer, ParamArray satirlar As Integer()())
+        Forms.frmlststokfisleri.Show()
+        Forms.frmlststokfisleri.btncikisfisi.PerformClick()
         Dim f = Forms.StockExitForm
-        f.Show()
-        f.ddl_int_fisislemturu_id.SelectedValue = 3
-        f.ddl_int_hareket_id.SelectedValue = 3
-        f.ddl_int_depocikis_id.SelectedValue = 2
         f.ddl_int_bolum_id.SelectedValue = 1
-        f.txt_nva_fisno.Text = f.fisnoolustur()
-        f.msk_dat_fistarihi.Text = Today.ToString("dd.MM.yyyy")
-        f.msk_dat_fissaati.Text = Now.ToLongTimeString
         f.txt_int_cari_id.Text = YeniCari()
         For Each s In satirlar
             f.btnmalzemekartiac.PerformClick()

@@ -54,9 +54,16 @@ Public Module Ui
         If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
     End Sub
 
+    ''' <summary>The program's default instances. They belong to the thread that asks, so read them inside Run.</summary>
+    Friend ReadOnly Property Forms As Global.stokprogram.My.MyProject.MyForms
+        Get
+            Return Global.stokprogram.My.MyProject.Forms
+        End Get
+    End Property
+
     ''' <summary>Logs in through the login window with the demo user, as a user does.</summary>
     Public Sub LogIn()
-        Dim login = Global.stokprogram.My.MyProject.Forms.frmtblgiris
+        Dim login = Forms.frmtblgiris
         login.Show()
         login.txt_nva_kod.Text = "1"
         login.txt_nva_sifre.Text = "1"

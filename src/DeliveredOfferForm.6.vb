@@ -149,7 +149,7 @@ Partial Public Class DeliveredOfferForm
             End Select
             ' The central bank's daily rates file. A Currency element's Kod attribute holds the
             ' ISO code.
-            Dim url As String = My.Settings.KurAdresi
+            Dim url As String = My.Settings.ExchangeRatesUrl
             Dim kurXml As String = ""
             Using client As New Net.WebClient()
                 client.Encoding = System.Text.Encoding.UTF8

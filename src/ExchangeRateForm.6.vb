@@ -35,7 +35,7 @@ Partial Public Class ExchangeRateForm
                     Return
             End Select
 
-            Dim apiUrl As String = My.Settings.KurAdresi
+            Dim apiUrl As String = My.Settings.ExchangeRatesUrl
             Dim xmlContent As String = ""
 
             Using client As New WebClient()

@@ -179,7 +179,7 @@ Partial Public Class OrderInvoiceForm
                     Exit Function
             End Select
 
-            Dim RateUrl As String = My.Settings.KurAdresi
+            Dim RateUrl As String = My.Settings.ExchangeRatesUrl
             Dim RateXml As String = ""
 
             ' WebClient nesnesini kullanarak veriyi indirme

@@ -126,7 +126,7 @@ Partial Public Class PurchaseInvoiceForm
                 Case Else : Exit Function
             End Select
 
-            Dim apiUrl As String = My.Settings.KurAdresi
+            Dim apiUrl As String = My.Settings.ExchangeRatesUrl
             Dim xmlIcerik As String = ""
 
             Using istemci As New WebClient()

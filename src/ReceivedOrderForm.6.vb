@@ -27,7 +27,7 @@ Partial Public Class ReceivedOrderForm
                     Exit Function
             End Select
 
-            Dim url As String = My.Settings.KurAdresi
+            Dim url As String = My.Settings.ExchangeRatesUrl
             Dim xmlData As String = ""
 
             Using webClient As New WebClient()

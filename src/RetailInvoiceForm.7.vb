@@ -30,7 +30,7 @@ Partial Public Class RetailInvoiceForm
             End Select
 
             ' TCMB servis kaynağı olarak URL tanımla
-            Dim RateUrl As String = My.Settings.KurAdresi
+            Dim RateUrl As String = My.Settings.ExchangeRatesUrl
             Dim ResponseXml As String = ""
 
             Using Client As New WebClient()

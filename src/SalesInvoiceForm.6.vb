@@ -196,7 +196,7 @@ Partial Public Class SalesInvoiceForm
                     Exit Function
             End Select
 
-            Dim url As String = My.Settings.KurAdresi
+            Dim url As String = My.Settings.ExchangeRatesUrl
             Dim icerik As String = ""
 
             Using client As New WebClient()

@@ -194,7 +194,7 @@ Partial Public Class StockEntryForm
                     Return
             End Select
 
-            Dim url As String = My.Settings.KurAdresi
+            Dim url As String = My.Settings.ExchangeRatesUrl
             Dim xmlVeri As String = ""
 
             Using istemci As New WebClient()

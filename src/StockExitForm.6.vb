@@ -116,7 +116,7 @@ Partial Public Class StockExitForm
                     Exit Function
             End Select
 
-            Dim RateUrl As String = My.Settings.KurAdresi
+            Dim RateUrl As String = My.Settings.ExchangeRatesUrl
             Dim RateXml As String = ""
 
             Using Client As New WebClient

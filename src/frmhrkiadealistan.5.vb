@@ -354,7 +354,7 @@ Partial Public Class frmhrkiadealistan
                     Return
             End Select
 
-            Dim rateUrl As String = My.Settings.KurAdresi
+            Dim rateUrl As String = My.Settings.ExchangeRatesUrl
             Dim rateXml As String = ""
 
             ' Proxy = Nothing bypasses the system proxy. After the Await, execution resumes on the

@@ -30,7 +30,7 @@ Partial Public Class frmhrkiadesatistan
                 Case Else : Exit Function
             End Select
 
-            Dim url As String = My.Settings.KurAdresi
+            Dim url As String = My.Settings.ExchangeRatesUrl
             Dim xml As String = ""
 
             Using client As New WebClient()

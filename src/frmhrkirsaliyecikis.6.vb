@@ -219,7 +219,7 @@ Partial Public Class frmhrkirsaliyecikis
             End Select
 
             ' The daily XML lists each currency as a Currency element with a Kod attribute.
-            Dim _rateUrl As String = My.Settings.KurAdresi
+            Dim _rateUrl As String = My.Settings.ExchangeRatesUrl
             Dim _ratesXml As String = ""
 
 

@@ -118,7 +118,7 @@ Partial Public Class frmhrkirsaliyegiris
                     Exit Function
             End Select
 
-            Dim RateUrl = My.Settings.KurAdresi
+            Dim RateUrl = My.Settings.ExchangeRatesUrl
             Dim RateXml As String = ""
 
             Using Client As New WebClient()

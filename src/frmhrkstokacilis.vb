@@ -566,7 +566,7 @@ Public Class frmhrkstokacilis
                     Return
             End Select
 
-            Dim url As String = My.Settings.KurAdresi
+            Dim url As String = My.Settings.ExchangeRatesUrl
             Dim xml As String = ""
 
             Using wc As New WebClient()

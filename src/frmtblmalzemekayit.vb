@@ -232,7 +232,7 @@ Public Class frmtblmalzemekayit
             ' whichever group the fill left selected.
             ddl_int_stokgrubu_id.SelectedIndex = -1
             sorgula()
-            Dim xrdr As New Xml.XmlTextReader(My.Settings.KurAdresi)
+            Dim xrdr As New Xml.XmlTextReader(My.Settings.ExchangeRatesUrl)
             ' With no resolver, DTDs and external entities in the downloaded XML are not fetched.
             xrdr.XmlResolver = Nothing
             Dim ds1 As New DataSet()

@@ -46,7 +46,7 @@ fi
 if ! "$PGBIN/pg_isready" -q -h 127.0.0.1 -p "$PGPORT_NUM"; then
     touch "$RUN_DIR/postgres.log"; [ "$(id -u)" = 0 ] && chown postgres "$RUN_DIR/postgres.log"
     as_pg "$PGBIN/pg_ctl" -D "$PGDATA_DIR" -w -t 60 -l "$RUN_DIR/postgres.log" \
-        -o "-p $PGPORT_NUM -c listen_addresses=127.0.0.1 -k /tmp" start >/dev/null \
+        -o "-p $PGPORT_NUM -c listen_addresses=127.0.0.1 -c unix_socket_directories=" start >/dev/null \
         || { tail -20 "$RUN_DIR/postgres.log" >&2; exit 1; }
 fi
 
@@ -76,9 +76,10 @@ if [ "$(psql_q -c "SELECT 1 FROM pg_database WHERE datname = '$DB_NAME'")" != 1 
 fi
 
 # 4b. Serve the stand-in rates file stubs/tcmb/kurlar/today.xml on 127.0.0.1:8099 (the program's
-#     KurAdresi setting), since the central bank's site can't be reached here.
+#     ExchangeRatesUrl setting), since the central bank's site can't be reached here.
 if ! (exec 3<>/dev/tcp/127.0.0.1/8099) 2>/dev/null; then
     nohup python3 -m http.server 8099 --bind 127.0.0.1 --directory "$HERE/tcmb" >"$RUN_DIR/tcmb.log" 2>&1 </dev/null &
+    echo $! >"$RUN_DIR/tcmb.pid"
 fi
 
 # 5. Start the stand-in unless it is running; wait until it accepts connections.

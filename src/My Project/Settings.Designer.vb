@@ -60,9 +60,9 @@ Namespace My
 
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),
          Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8099/kurlar/today.xml")>
-        Public ReadOnly Property KurAdresi() As String
+        Public ReadOnly Property ExchangeRatesUrl() As String
             Get
-                Return CType(Me("KurAdresi"), String)
+                Return CType(Me("ExchangeRatesUrl"), String)
             End Get
         End Property
     End Class

@@ -1,5 +1,3 @@
-Imports System.Data.SqlClient
-Imports System.Reflection
 Imports stokprogram
 
 ' The warehouse transfer slip and the three stock reports, each opened from the main menu and fed
@@ -93,20 +91,6 @@ Public Class StockTransferReportTests
                End Sub)
     End Sub
 
-    ' A stock card of its own for each test, so its figures are only the slips made here.
-    Private Function YeniStok() As Integer
-        Return CInt(Oku("insert into tbl_stok(stokkodu,stokadi,birim_id) values(@p0,@p0,1) select SCOPE_IDENTITY()", "T6-" & Guid.NewGuid().ToString("N").Substring(0, 8)).Rows(0)(0))
-    End Function
-
-    ' Picks the stock in the StockEntryListForm that the calling button opened, as a click on its row.
-    Private Sub StokSec(stok As Integer)
-        Dim liste = Application.OpenForms.OfType(Of StockEntryListForm)().Last()
-        Dim g = liste.dgv_tbl_malzemeliste
-        Dim satir = g.Rows.Cast(Of DataGridViewRow)().First(Function(r) CInt(r.Cells("stok_id").Value) = stok)
-        g.CurrentCell = satir.Cells("stokadi")
-        GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(g.CurrentCell.ColumnIndex, satir.Index)})
-    End Sub
-
     ' An entry slip (type 2) opened with the slip list's new-entry button, with one line per {quantity, price}.
     Private Sub GirisFisi(stok As Integer, ParamArray satirlar As Integer()())
         Forms.frmlststokfisleri.Show()
@@ -143,17 +127,5 @@ Public Class StockTransferReportTests
 
     Private Function YeniCari() As Integer
         Return CInt(Oku("insert into tbl_cari(carikodu,cariadi) values(@p0,@p0) select SCOPE_IDENTITY()", "T6 Cari").Rows(0)(0))
-    End Function
-
-    Private Function Oku(sql As String, ParamArray degerler As Object()) As DataTable
-        Using cmd As New SqlCommand(sql, New veritabani().bag())
-            For i = 0 To degerler.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i, degerler(i))
-            Next
-            Dim dt As New DataTable
-            Dim da As New SqlDataAdapter(cmd)
-            da.Fill(dt)
-            Return dt
-        End Using
     End Function
 End Class

@@ -78,4 +78,31 @@ Public Module Ui
             Thread.Sleep(10)
         End While
     End Sub
+
+    ''' <summary>Reads a query whose values are @p0, @p1… through the program's own connection.</summary>
+    Public Function Oku(sql As String, ParamArray degerler As Object()) As DataTable
+        Using cmd As New SqlClient.SqlCommand(sql, New Global.stokprogram.veritabani().bag())
+            For i = 0 To degerler.Length - 1
+                cmd.Parameters.AddWithValue("@p" & i, degerler(i))
+            Next
+            Dim dt As New DataTable
+            Dim da As New SqlClient.SqlDataAdapter(cmd)
+            da.Fill(dt)
+            Return dt
+        End Using
+    End Function
+
+    ''' <summary>A stock card of its own for a test, so its figures are only the documents made there.</summary>
+    Public Function YeniStok() As Integer
+        Return CInt(Oku("insert into tbl_stok(stokkodu,stokadi,birim_id) values(@p0,@p0,1) select SCOPE_IDENTITY()", "T-" & Guid.NewGuid().ToString("N").Substring(0, 8)).Rows(0)(0))
+    End Function
+
+    ''' <summary>Picks the stock in the StockEntryListForm that the calling button opened, as a click on its row.</summary>
+    Public Sub StokSec(stok As Integer)
+        Dim liste = Application.OpenForms.OfType(Of Global.stokprogram.StockEntryListForm)().Last()
+        Dim g = liste.dgv_tbl_malzemeliste
+        Dim satir = g.Rows.Cast(Of DataGridViewRow)().First(Function(r) CInt(r.Cells("stok_id").Value) = stok)
+        g.CurrentCell = satir.Cells("stokadi")
+        GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(g.CurrentCell.ColumnIndex, satir.Index)})
+    End Sub
 End Module

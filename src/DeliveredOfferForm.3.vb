@@ -110,6 +110,7 @@ Partial Public Class DeliveredOfferForm
     End Sub
 
     Public Sub temizle()
+        txt_int_teklifbaslik_id.Text = -1
         txt_int_teklifdetay_id.Text = -1
         ' Each reset takes a fresh next number from the database, so a cleared form is ready for a
         ' new quote.

@@ -247,9 +247,9 @@ Partial Public Class DeliveredOfferForm
 
     Public Sub listebilgileriniaktar()
         Try
-            ' Lines are loaded only when the current row has a stokhareket_id value. Empty or
+            ' Lines are loaded only when the current row has a teklifdetay_id value. Empty or
             ' DBNull rows are ignored.
-            If Not (dgv_tbl_stokhareket.CurrentRow.Cells("stokhareket_id").Value Is Nothing Or IsDBNull(dgv_tbl_stokhareket.CurrentRow.Cells("stokhareket_id").Value)) Then
+            If Not (dgv_tbl_stokhareket.CurrentRow.Cells("teklifdetay_id").Value Is Nothing Or IsDBNull(dgv_tbl_stokhareket.CurrentRow.Cells("teklifdetay_id").Value)) Then
                 Dim listeno As Integer = dgv_tbl_stokhareket.CurrentRow.Cells("teklifdetay_id").Value
                 ' listeno is an Integer, so only a number is concatenated into the query.
                 Dim sorgu As String = "set dateformat dmy select * from view_teklifdetay where teklifdetay_id=" & listeno

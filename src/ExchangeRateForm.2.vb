@@ -102,6 +102,7 @@ Partial Public Class ExchangeRateForm
     ''' -1, the same value btnyenistok uses for the line id.
     ''' </summary>
     Sub temizle()
+        txt_int_siparis_id.Text = -1
         txt_int_fatura_id.Text = -1
         txt_int_stokhareket_id.Text = -1
         txt_nva_faturano.Text = faturanoolustur()

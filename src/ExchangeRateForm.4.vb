@@ -442,7 +442,7 @@ System.Globalization.CultureInfo.GetCultureInfo("tr-TR"))
                 stokhareketi.Parameters.Add("@kdvdahilharic_id", SqlDbType.Int).Value = VatInclusiveDropDown.SelectedValue
                 stokhareketi.Parameters.Add("@kdvorani", SqlDbType.Float).Value = txt_int_kdv.Text
                 stokhareketi.Parameters.Add("@indirimorani", SqlDbType.Float).Value = txt_int_iskonto.Text
-                stokhareketi.Parameters.Add("@kdvtutari", SqlDbType.Float).Value = kdvhesapla()
+                stokhareketi.Parameters.Add("@kdvtutari", SqlDbType.Float).Value = If(VatInclusiveDropDown.SelectedValue = 3, 0, kdvhesapla())
                 stokhareketi.Parameters.Add("@indirimtutari", SqlDbType.Float).Value = indirimhesapla()
                 stokhareketi.Parameters.Add("@aratoplamtutari", SqlDbType.Float).Value = tutarihesapla() - indirimhesapla()
                 If VatInclusiveDropDown.SelectedValue = 2 Then

@@ -100,7 +100,8 @@ Partial Public Class ReceivedOrderForm
         txt_nva_faturano.Text = faturanoolustur()
     End Sub
     Sub temizle()
-        ' Both ids return to -1, the same value btnyenistok gives the line id.
+        ' The ids return to -1, the same value btnyenistok gives the line id.
+        txt_int_siparis_id.Text = -1
         txt_int_fatura_id.Text = -1
         txt_int_stokhareket_id.Text = -1
         ' Each reset queries the database for a fresh order number.

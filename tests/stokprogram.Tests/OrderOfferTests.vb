@@ -48,6 +48,13 @@ Public Class OrderOfferTests
         Tikla(g, g.Rows.Cast(Of DataGridViewRow)().First(Function(r) CInt(r.Cells("stok_id").Value) = stok).Index, "OnCellClick")
     End Sub
 
+    ''' <summary>A click on a day of the date picker the form's date button opened.</summary>
+    Private Shared Sub GunSec(gun As Date)
+        Dim takvim = Forms.DateTimeForm.MonthCalendar1
+        takvim.SetDate(gun)
+        GetType(MonthCalendar).GetMethod("OnDateSelected", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(takvim, {New DateRangeEventArgs(gun, gun)})
+    End Sub
+
     ''' <summary>The quantities of the grid's lines, smallest first.</summary>
     Private Shared Function Miktarlar(grid As DataGridView) As String
         Return String.Join(",", grid.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) CInt(r.Cells("miktar").Value)).OrderBy(Function(m) m))
@@ -239,6 +246,47 @@ Public Class OrderOfferTests
                    Assert.Equal(27D, CDec(s.txt_mny_toplamaratoplam.Text))
                    Assert.Equal(0D, CDec(s.txt_mny_toplamkdvtutari.Text))
                    Assert.Equal(27D, CDec(s.txt_mny_geneltoplam.Text))
+                   s.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub VerilenSiparis_NumarasiTarihleriCarisiVeDolarKuruylaKaydedilir()
+        Ui.Run(Sub()
+                   Dim stok As Integer, barkod As String = Nothing
+                   Dim cari = Hazirla(stok, barkod)
+                   Forms.onmuhasebe.SiparisListesiToolStripMenuItem.PerformClick()
+                   Forms.frmlstsiparisliste.btnverilensiparis.PerformClick()
+                   Dim s = Forms.ExchangeRateForm
+                   Dim no = CInt(s.txt_nva_faturano.Text)
+                   s.btncarikartac.PerformClick()
+                   Dim cariler = Application.OpenForms.OfType(Of CustomerListForm)().Last()
+                   cariler.txtara.Text = "C" & barkod
+                   Tikla(cariler.dgv_view_cari, 0, "OnCellClick")
+                   Assert.Equal(CStr(cari), s.txt_int_cari_id.Text)
+                   s.btnfaturatarihsec.PerformClick()
+                   GunSec(New Date(2026, 3, 5))
+                   s.ActualShipmentDateButton.PerformClick()
+                   GunSec(New Date(2026, 4, 7))
+                   s.btnmalzemekartiac.PerformClick()
+                   StokSec(stok)
+                   s.ddl_int_parabirimi_id.Text = "$"
+                   Ui.Pump(1500)
+                   s.txt_int_miktar.Text = 2
+                   s.btnstokekle.PerformClick()
+                   ' 2 x 10 $ at the day's rate in stubs/tcmb/kurlar/today.xml (42.4914).
+                   Assert.Equal(849.828D, CDec(s.txt_mny_toplamtutar.Text))
+                   Dim id = s.txt_int_siparis_id.Text
+                   s.btnfaturaguncelle.PerformClick()
+
+                   Ac(Forms.frmlstsiparisliste.dgv_tbl_siparisliste, "siparisbaslik_id", id)
+                   s = Forms.ExchangeRateForm
+                   Assert.Equal(CStr(no), s.txt_nva_faturano.Text)
+                   Assert.Equal("05.03.2026", s.msk_dat_faturatarihi.Text)
+                   Assert.Equal("07.04.2026", s.msk_dat_gecerliliktarihi.Text)
+                   Assert.Equal(CStr(cari), s.txt_int_cari_id.Text)
+                   s.btnyenifatura.PerformClick()
+                   Assert.Equal(CStr(no + 1), s.txt_nva_faturano.Text)
                    s.Close()
                End Sub)
     End Sub

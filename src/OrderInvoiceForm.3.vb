@@ -97,8 +97,8 @@ Partial Public Class OrderInvoiceForm
     End Sub
 
     Public Sub temizle()
-        ' The detail id goes back to -1 and a fresh number is assigned each time the form is
-        ' cleared.
+        ' The header and detail ids go back to -1 and a fresh number is assigned each time the
+        ' form is cleared.
         txt_int_teklifbaslik_id.Text = -1
         txt_int_teklifdetay_id.Text = -1
         txt_nva_faturano.Text = faturanoolustur()

@@ -103,6 +103,8 @@ Partial Public Class PurchaseInvoiceForm
     Public Sub temizle()
         txt_int_fatura_id.Text = -1
         txt_int_stokhareket_id.Text = -1
+        txt_int_fis_id.Text = -1
+        txt_int_irsaliye_id.Text = -1
         ' The number is worked out again on every clear, from what is stored at that moment.
         txt_nva_faturano.Text = (faturanoolustur())
 
@@ -141,13 +143,13 @@ Partial Public Class PurchaseInvoiceForm
         txt_int_kdv.Text = ""
         txt_int_iskonto.Text = 0
         txt_mny_tutar.Text = "" 'Sadece miktar * Br.Fiyattan gelecek
-        txt_mny_toplamtutar.Text = ""
+        txt_mny_toplamtutar.Text = 0
         txt_mny_birimfiyat.Text = "" ' Sadece urun fiyati 
-        txt_int_toplammiktar.Text = ""
-        txt_mny_toplamiskonto.Text = ""
-        txt_mny_toplamaratoplam.Text = ""
-        txt_mny_toplamkdvtutari.Text = ""
-        txt_mny_geneltoplam.Text = ""
+        txt_int_toplammiktar.Text = 0
+        txt_mny_toplamiskonto.Text = 0
+        txt_mny_toplamaratoplam.Text = 0
+        txt_mny_toplamkdvtutari.Text = 0
+        txt_mny_geneltoplam.Text = 0
 
         ddl_int_depogiris_id.SelectedValue = 0
         ddl_int_odeme.SelectedValue = 0

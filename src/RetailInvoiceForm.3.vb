@@ -115,8 +115,8 @@ Partial Public Class RetailInvoiceForm
         msk_dat_vadetarihi.Text = Now.ToShortDateString
         If msk_dat_vadetarihi.Text.Length = 9 Then msk_dat_vadetarihi.Text = "0" & msk_dat_vadetarihi.Text
         msk_dat_faturasaati.Text = Now.ToLongTimeString
-        VatIncludedComboBox.SelectedValue = 2 : txt_nva_aciklama.Text = "" : txt_mny_tutar.Text = "" : txt_mny_toplamtutar.Text = ""
-        txt_int_toplammiktar.Text = "" : txt_mny_toplamiskonto.Text = "" : txt_mny_toplamaratoplam.Text = "" : txt_mny_toplamkdvtutari.Text = "" : txt_mny_geneltoplam.Text = ""
+        VatIncludedComboBox.SelectedValue = 2 : txt_nva_aciklama.Text = "" : txt_mny_tutar.Text = "" : txt_mny_toplamtutar.Text = 0
+        txt_int_toplammiktar.Text = 0 : txt_mny_toplamiskonto.Text = 0 : txt_mny_toplamaratoplam.Text = 0 : txt_mny_toplamkdvtutari.Text = 0 : txt_mny_geneltoplam.Text = 0
         txt_int_stokhareket_id.Text = -1 : txt_int_stok_id.Text = "" : txt_nva_barkod.Text = "" : txt_nva_stokkodu.Text = "" : txt_nva_stokadi.Text = ""
         VatIncludedComboBox.SelectedValue = 2
         txt_int_miktar.Text = 1 : ddl_int_birim_id.SelectedValue = 0 : txt_int_kdv.Text = 0 : txt_mny_birimfiyat.Text = 0 : txt_int_iskonto.Text = 0

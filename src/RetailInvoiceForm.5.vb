@@ -258,8 +258,8 @@ Partial Public Class RetailInvoiceForm
                 lbluyari.Text = ""
                 Dim cmd As New SqlClient.SqlCommand
                 cmd.Connection = _database.bag
-                sql = "set dateformat dmy insert into tbl_fatura(faturano,faturalanmadurumu,faturatarihi,faturasaati,vadetarihi,sevktarihi,depogiris_id,cari_id,aciklama,faturaislemturu_id,toplammiktar,toplamtutar,toplamiskonto,toplamaratoplam,
-                toplamkdvtutari,geneltoplam) values(@faturano,@faturalanmadurumu,@faturatarihi,@faturasaati,@vadetarihi,@sevktarihi,@depogiris_id,@cari_id,@aciklama,@faturaislemturu_id,@toplammiktar,@toplamtutar,@toplamiskonto,@toplamaratoplam,@toplamkdvtutari,
+                sql = "set dateformat dmy insert into tbl_fatura(faturano,faturalanmadurumu,faturatarihi,faturasaati,vadetarihi,sevktarihi,depocikis_id,cari_id,aciklama,faturaislemturu_id,toplammiktar,toplamtutar,toplamiskonto,toplamaratoplam,
+                toplamkdvtutari,geneltoplam) values(@faturano,@faturalanmadurumu,@faturatarihi,@faturasaati,@vadetarihi,@sevktarihi,@depocikis_id,@cari_id,@aciklama,@faturaislemturu_id,@toplammiktar,@toplamtutar,@toplamiskonto,@toplamaratoplam,@toplamkdvtutari,
                 @geneltoplam) select SCOPE_IDENTITY()"
                 cmd.CommandText = sql
                 cmd.Parameters.Add("@faturano", SqlDbType.NVarChar).Value = txt_nva_faturano.Text
@@ -270,9 +270,7 @@ Partial Public Class RetailInvoiceForm
                 cmd.Parameters.Add("@faturasaati", SqlDbType.Time).Value = msk_dat_faturasaati.Text
                 cmd.Parameters.Add("@vadetarihi", SqlDbType.Date).Value = msk_dat_vadetarihi.Text
                 cmd.Parameters.Add("@sevktarihi", SqlDbType.Date).Value = msk_dat_fiilisevktarihi.Text
-                ' The header's depogiris_id comes from the same warehouse list that gives each
-                ' line its depocikis_id.
-                cmd.Parameters.Add("@depogiris_id", SqlDbType.Int).Value = ddl_int_depocikis_id.SelectedValue
+                cmd.Parameters.Add("@depocikis_id", SqlDbType.Int).Value = ddl_int_depocikis_id.SelectedValue
                 cmd.Parameters.Add("@cari_id", SqlDbType.Int).Value = txt_int_cari_id.Text
                 cmd.Parameters.Add("@aciklama", SqlDbType.Text).Value = txt_nva_aciklama.Text
                 cmd.Parameters.Add("@faturaislemturu_id", SqlDbType.Int).Value = ddl_int_faturaislemturu_id.SelectedValue
@@ -292,7 +290,7 @@ Partial Public Class RetailInvoiceForm
                 lbluyari.Text = ""
                 Dim cmd As New SqlClient.SqlCommand
                 cmd.Connection = _database.bag
-                cmd.CommandText = "set dateformat dmy update tbl_fatura set faturano=@faturano,faturatarihi=@faturatarihi,faturasaati=@faturasaati,vadetarihi=@vadetarihi,sevktarihi=@sevktarihi,depogiris_id=@depogiris_id,cari_id=@cari_id,aciklama=@aciklama,
+                cmd.CommandText = "set dateformat dmy update tbl_fatura set faturano=@faturano,faturatarihi=@faturatarihi,faturasaati=@faturasaati,vadetarihi=@vadetarihi,sevktarihi=@sevktarihi,depocikis_id=@depocikis_id,cari_id=@cari_id,aciklama=@aciklama,
                 faturaislemturu_id=@faturaislemturu_id,toplammiktar=@toplammiktar,toplamtutar=@toplamtutar,toplamiskonto=@toplamiskonto,toplamaratoplam=@toplamaratoplam,toplamkdvtutari=@toplamkdvtutari,geneltoplam=@geneltoplam
                 where fatura_id=@fatura_id "
                 cmd.Parameters.Add("@fatura_id", SqlDbType.Int).Value = txt_int_fatura_id.Text
@@ -301,7 +299,7 @@ Partial Public Class RetailInvoiceForm
                 cmd.Parameters.Add("@faturasaati", SqlDbType.Time).Value = msk_dat_faturasaati.Text
                 cmd.Parameters.Add("@vadetarihi", SqlDbType.Date).Value = msk_dat_vadetarihi.Text
                 cmd.Parameters.Add("@sevktarihi", SqlDbType.Date).Value = msk_dat_fiilisevktarihi.Text
-                cmd.Parameters.Add("@depogiris_id", SqlDbType.Int).Value = ddl_int_depocikis_id.SelectedValue
+                cmd.Parameters.Add("@depocikis_id", SqlDbType.Int).Value = ddl_int_depocikis_id.SelectedValue
                 cmd.Parameters.Add("@cari_id", SqlDbType.Int).Value = txt_int_cari_id.Text
                 cmd.Parameters.Add("@aciklama", SqlDbType.Text).Value = txt_nva_aciklama.Text
                 cmd.Parameters.Add("@faturaislemturu_id", SqlDbType.Int).Value = ddl_int_faturaislemturu_id.SelectedValue

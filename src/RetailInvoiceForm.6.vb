@@ -54,7 +54,7 @@ Partial Public Class RetailInvoiceForm
             lbluyari.Text = ""
             Dim com As New SqlCommand
             com.Connection = _database.CreateConnectionFromSettings()
-            com.CommandText = "set dateformat dmy update tbl_fatura set faturano=@faturano,faturatarihi=@faturatarihi,faturasaati=@faturasaati,vadetarihi=@vadetarihi,sevktarihi=@sevktarihi,depogiris_id=@depogiris_id,cari_id=@cari_id,aciklama=@aciklama,
+            com.CommandText = "set dateformat dmy update tbl_fatura set faturano=@faturano,faturatarihi=@faturatarihi,faturasaati=@faturasaati,vadetarihi=@vadetarihi,sevktarihi=@sevktarihi,depocikis_id=@depocikis_id,cari_id=@cari_id,aciklama=@aciklama,
             faturaislemturu_id=@faturaislemturu_id,toplammiktar=@toplammiktar,toplamtutar=@toplamtutar,toplamiskonto=@toplamiskonto,toplamaratoplam=@toplamaratoplam,toplamkdvtutari=@toplamkdvtutari,geneltoplam=@geneltoplam,odeme_id=@odeme_id,
             odemeturu_id=@odemeturu_id where fatura_id=@fatura_id "
             com.Parameters.Add("@fatura_id", SqlDbType.Int).Value = txt_int_fatura_id.Text
@@ -63,9 +63,7 @@ Partial Public Class RetailInvoiceForm
             com.Parameters.Add("@faturasaati", SqlDbType.Time).Value = msk_dat_faturasaati.Text
             com.Parameters.Add("@vadetarihi", SqlDbType.Date).Value = msk_dat_vadetarihi.Text
             com.Parameters.Add("@sevktarihi", SqlDbType.Date).Value = msk_dat_fiilisevktarihi.Text
-            ' The header's depogiris_id takes the warehouse combo that the movement rows store as
-            ' depocikis_id.
-            com.Parameters.Add("@depogiris_id", SqlDbType.Int).Value = ddl_int_depocikis_id.SelectedValue
+            com.Parameters.Add("@depocikis_id", SqlDbType.Int).Value = ddl_int_depocikis_id.SelectedValue
             com.Parameters.Add("@cari_id", SqlDbType.Int).Value = txt_int_cari_id.Text
             com.Parameters.Add("@aciklama", SqlDbType.Text).Value = txt_nva_aciklama.Text
             com.Parameters.Add("@faturaislemturu_id", SqlDbType.Int).Value = ddl_int_faturaislemturu_id.SelectedValue

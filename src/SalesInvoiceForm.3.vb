@@ -132,6 +132,8 @@ Partial Public Class SalesInvoiceForm
     Sub temizle()
         txt_int_fatura_id.Text = -1
         txt_int_stokhareket_id.Text = -1
+        txt_int_fis_id.Text = -1
+        txt_int_irsaliye_id.Text = -1
         txt_nva_faturano.Text = faturanoolustur()
 
         msk_dat_faturatarihi.Text = Now.ToShortDateString
@@ -161,13 +163,13 @@ Partial Public Class SalesInvoiceForm
         txt_int_kdv.Text = ""
         txt_int_iskonto.Text = 0
         txt_mny_tutar.Text = ""
-        txt_mny_toplamtutar.Text = ""
+        txt_mny_toplamtutar.Text = 0
         txt_mny_birimfiyat.Text = ""
-        txt_int_toplammiktar.Text = ""
-        txt_mny_toplamiskonto.Text = ""
-        txt_mny_toplamaratoplam.Text = ""
-        txt_mny_toplamkdvtutari.Text = ""
-        txt_mny_geneltoplam.Text = ""
+        txt_int_toplammiktar.Text = 0
+        txt_mny_toplamiskonto.Text = 0
+        txt_mny_toplamaratoplam.Text = 0
+        txt_mny_toplamkdvtutari.Text = 0
+        txt_mny_geneltoplam.Text = 0
 
         ddl_int_depocikis_id.SelectedValue = 0
         ddl_int_odeme.SelectedValue = 0

@@ -81,8 +81,7 @@ Public Class frmlstfaturaliste
                     SalesInvoiceForm.txt_mny_toplamkdvtutari.Text = dr("toplamkdvtutari")
                     SalesInvoiceForm.txt_mny_geneltoplam.Text = dr("geneltoplam")
                     SalesInvoiceForm.Show()
-                    ' A retail invoice keeps its exit warehouse in depogiris_id (RetailInvoiceForm).
-                    SalesInvoiceForm.ddl_int_depocikis_id.SelectedValue = If(dr("depocikis_id") = 0, dr("depogiris_id"), dr("depocikis_id"))
+                    SalesInvoiceForm.ddl_int_depocikis_id.SelectedValue = dr("depocikis_id")
                     SalesInvoiceForm.ddl_int_odeme.SelectedValue = dr("odeme_id")
                     SalesInvoiceForm.ddl_int_odemeturu.SelectedValue = dr("odemeturu_id")
                     SalesInvoiceForm.txt_int_cari_id.Text = dr("cari_id")

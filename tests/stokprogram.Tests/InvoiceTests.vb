@@ -20,7 +20,7 @@ Public Class InvoiceTests
         Return New SqlParameter(ad, deger)
     End Function
 
-    ''' <summary>An item priced in lira (or in dollars), with VAT; its barcode is unique.</summary>
+    ''' <summary>An item bought at 8 (wholesale 7) and sold at 10 (wholesale 9) in the given currency; its barcode is unique.</summary>
     Private Shared Function YeniStok(ad As String, parabirimi As Integer, kdv As Integer, ByRef barkod As String) As Integer
         barkod = (DateTime.Now.Ticks Mod 1000000000000L).ToString()
         Threading.Thread.Sleep(1)
@@ -285,7 +285,7 @@ Public Class InvoiceTests
                    Dim stok = YeniStok("Kart Kalemi", 1, 18, barkod)
                    Dim cari = YeniCari(kod)
                    Dim f = Yeni("btnhizlisatisfaturasi")
-                   f.Controls.Find("txt_int_cari_id", True).Single().Text = cari
+                   K(Of TextBox)(f, "txt_int_cari_id").Text = cari
                    Dim kart = K(Of FlowLayoutPanel)(f, "FlowLayoutPanel1").Controls.Cast(Of Control)().
                        SelectMany(Function(c) c.Controls.OfType(Of Button)()).Single(Function(b) CStr(b.Tag) = CStr(stok))
                    kart.PerformClick()

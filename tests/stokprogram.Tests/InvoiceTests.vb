@@ -344,4 +344,46 @@ Public Class InvoiceTests
                    Next
                End Sub)
     End Sub
+    ''' <summary>An invoice made from a stock slip (purchase) and from a dispatch note (sale) takes the document's lines when saved.</summary>
+    <Fact>
+    Public Sub FisVeIrsaliyedenYapilanFaturaKaydedilinceSatirlariAlir()
+        Ui.Run(Sub()
+                   Ui.LogIn()
+                   Dim barkod As String = Nothing, kod As String = Nothing
+                   Dim stok = YeniStok("Kalem TL", 1, 18, barkod)
+                   Dim cari = YeniCari(kod)
+                   Forms.onmuhasebe.StokFisleriToolStripMenuItem.PerformClick()
+                   Forms.frmlststokfisleri.btngirisfisi.PerformClick()
+                   Dim fis = Forms.StockEntryForm
+                   fis.txt_int_cari_id.Text = cari
+                   fis.ddl_int_bolum_id.SelectedIndex = 0
+                   fis.txt_int_stok_id.Text = stok
+                   fis.txt_int_miktar.Text = 2
+                   fis.btnstokekle.PerformClick()
+                   Dim fisId = CInt(fis.txt_int_fis_id.Text)
+                   fis.btnfaturalandir.PerformClick()
+                   Dim alis = Forms.PurchaseInvoiceForm
+                   Assert.Equal(1, Satirlar(alis.dgv_tbl_stokhareket).Count)
+                   alis.btnfaturaguncelle.PerformClick()
+                   Dim alisId = CInt(Sorgu("select fatura_id from tbl_stokhareket where fis_id=@f", P("@f", fisId)))
+                   Assert.Equal(2, CInt(Sorgu("select faturaislemturu_id from tbl_fatura where fatura_id=@f", P("@f", alisId))))
+                   Assert.Equal(2, CInt(Sorgu("select toplammiktar from tbl_fatura where fatura_id=@f", P("@f", alisId))))
+
+                   Forms.onmuhasebe.IrsaliyeListesiToolStripMenuItem.PerformClick()
+                   Forms.frmlstirsaliye.OutgoingSlipButton.PerformClick()
+                   Dim irsaliye = Forms.frmhrkirsaliyecikis
+                   irsaliye.txt_int_cari_id.Text = cari
+                   irsaliye.txt_int_stok_id.Text = stok
+                   irsaliye.txt_int_miktar.Text = 3
+                   irsaliye.btnstokekle.PerformClick()
+                   Dim irsaliyeId = CInt(irsaliye.txt_int_irsaliye_id.Text)
+                   irsaliye.btnfaturalandir.PerformClick()
+                   Dim satis = Forms.SalesInvoiceForm
+                   Assert.Equal(1, Satirlar(satis.dgv_tbl_stokhareket).Count)
+                   satis.btnfaturaguncelle.PerformClick()
+                   Dim satisId = CInt(Sorgu("select fatura_id from tbl_stokhareket where irsaliye_id=@i", P("@i", irsaliyeId)))
+                   Assert.Equal(3, CInt(Sorgu("select faturaislemturu_id from tbl_fatura where fatura_id=@f", P("@f", satisId))))
+                   Assert.Equal(3, CInt(Sorgu("select toplammiktar from tbl_fatura where fatura_id=@f", P("@f", satisId))))
+               End Sub)
+    End Sub
 End Class

@@ -344,9 +344,9 @@ Public Class InvoiceTests
                    Next
                End Sub)
     End Sub
-    ''' <summary>An invoice made from a stock slip (purchase) and from a dispatch note (sale) takes the document's lines when saved.</summary>
+    ''' <summary>An invoice made from a stock slip (purchase), a dispatch note and an order (sales) takes the document's lines when saved.</summary>
     <Fact>
-    Public Sub FisVeIrsaliyedenYapilanFaturaKaydedilinceSatirlariAlir()
+    Public Sub FisIrsaliyeVeSiparistenYapilanFaturaSatirlariAlir()
         Ui.Run(Sub()
                    Ui.LogIn()
                    Dim barkod As String = Nothing, kod As String = Nothing
@@ -384,6 +384,21 @@ Public Class InvoiceTests
                    Dim satisId = CInt(Sorgu("select fatura_id from tbl_stokhareket where irsaliye_id=@i", P("@i", irsaliyeId)))
                    Assert.Equal(3, CInt(Sorgu("select faturaislemturu_id from tbl_fatura where fatura_id=@f", P("@f", satisId))))
                    Assert.Equal(3, CInt(Sorgu("select toplammiktar from tbl_fatura where fatura_id=@f", P("@f", satisId))))
+
+                   Forms.onmuhasebe.SiparisListesiToolStripMenuItem.PerformClick()
+                   Forms.frmlstsiparisliste.btnalinansiparis.PerformClick()
+                   Dim siparis = Forms.ReceivedOrderForm
+                   siparis.txt_int_cari_id.Text = cari
+                   siparis.txt_int_stok_id.Text = stok
+                   siparis.txt_int_miktar.Text = 4
+                   siparis.btnstokekle.PerformClick()
+                   siparis.btnfaturalandir.PerformClick()
+                   satis = Forms.SalesInvoiceForm
+                   Assert.Equal(1, Satirlar(satis.dgv_tbl_stokhareket).Count)
+                   Dim siparisFaturasi = CInt(satis.txt_int_fatura_id.Text)
+                   satis.btnfaturaguncelle.PerformClick()
+                   Assert.Equal(4, CInt(Sorgu("select toplammiktar from tbl_fatura where fatura_id=@f", P("@f", siparisFaturasi))))
+                   Assert.Equal(4, CInt(Sorgu("select sum(miktar) from tbl_stokhareket where fatura_id=@f", P("@f", siparisFaturasi))))
                End Sub)
     End Sub
 End Class

@@ -2,8 +2,9 @@ Imports System.Data.SqlClient
 Imports System.Reflection
 Imports stokprogram
 
-' Issue 11: the purchase, sales and retail invoices, each opened with its "new" button in the
-' invoice list. The three forms name their controls alike, so a test reaches them by name.
+' Issue 11: the purchase, sales and retail invoices, opened with their "new" buttons in the
+' invoice list or made from a slip, a dispatch note or an order. The three forms name their
+' controls alike, so a test reaches them by name.
 <Collection("ui")>
 Public Class InvoiceTests
     Private Shared Function Sorgu(sql As String, ParamArray prm() As SqlParameter) As Object

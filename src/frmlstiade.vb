@@ -178,6 +178,8 @@ Public Class frmlstiade
                     frmhrkiadealistan.txt_nva_faturano.Text = dr("iadeno")
                     frmhrkiadealistan.msk_dat_faturatarihi.Text = dr("iadetarihi")
                     vtb.tarihduzelt(frmhrkiadealistan.msk_dat_faturatarihi)
+                    frmhrkiadealistan.msk_dat_vadetarihi.Text = dr("vadetarihi")
+                    vtb.tarihduzelt(frmhrkiadealistan.msk_dat_vadetarihi)
                     frmhrkiadealistan.msk_dat_faturasaati.Text = dr("iadesaati").ToString
                     frmhrkiadealistan.txt_nva_aciklama.Text = dr("aciklama")
                     frmhrkiadealistan.txt_int_toplammiktar.Text = dr("toplammiktar")
@@ -203,6 +205,8 @@ Public Class frmlstiade
                     frmhrkiadesatistan.txt_nva_faturano.Text = dr("iadeno")
                     frmhrkiadesatistan.msk_dat_faturatarihi.Text = dr("iadetarihi")
                     vtb.tarihduzelt(frmhrkiadesatistan.msk_dat_faturatarihi)
+                    frmhrkiadesatistan.msk_dat_vadetarihi.Text = dr("vadetarihi")
+                    vtb.tarihduzelt(frmhrkiadesatistan.msk_dat_vadetarihi)
                     frmhrkiadesatistan.msk_dat_faturasaati.Text = dr("iadesaati").ToString
                     frmhrkiadesatistan.txt_nva_aciklama.Text = dr("aciklama")
                     frmhrkiadesatistan.txt_int_toplammiktar.Text = dr("toplammiktar")

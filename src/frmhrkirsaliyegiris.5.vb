@@ -165,7 +165,7 @@ Partial Public Class frmhrkirsaliyegiris
 
                 PurchaseInvoiceForm.txt_int_irsaliye_id.Text = irsaliyeID
                 PurchaseInvoiceForm.txt_int_fatura_id.Text = faturaid
-                PurchaseInvoiceForm.txt_nva_faturano.Text = SalesInvoiceForm.faturanoolustur()
+                PurchaseInvoiceForm.txt_nva_faturano.Text = PurchaseInvoiceForm.faturanoolustur()
                 PurchaseInvoiceForm.txt_int_cari_id.Text = _itemRow("cari_id")
 
                 PurchaseInvoiceForm.txt_nva_aciklama.Text = _itemRow("aciklama")

@@ -159,4 +159,73 @@ Public Class ReturnAndDispatchTests
                          "dgv_tbl_stokfisliste", "irsaliye_id", Sub(g) Forms.frmlstirsaliye.btnguncelle.PerformClick(), "btnfissil", "btnfisguncelle", "tbl_irsaliye", 20)
                End Sub)
     End Sub
+    ''' <summary>
+    ''' A saved note with two lines, opened from the list, is invoiced: the invoice form shows the
+    ''' note's lines under the next number of its own type (an invoice of the other type holds a
+    ''' higher number), and saving it puts the lines on the invoice and marks the note "F". Invoiced
+    ''' once, the note opens that invoice again.
+    ''' </summary>
+    Private Shared Sub Faturalandir(yeni As Button, editor As Func(Of Form), ac As Action(Of DataGridView), fatura As Func(Of Form), tur As Integer)
+        Dim stok As Integer
+        Dim cari = Hazirla(stok)
+        Dim enBuyuk = CInt(Oku("select coalesce(max(convert(int,faturano)),0) from tbl_fatura"))
+        Oku("insert into tbl_fatura(faturano,faturaislemturu_id) values(@p0,@p1)", CStr(enBuyuk + 100), 5 - tur)
+        Dim beklenen = CStr(CInt(Oku("select coalesce(max(convert(int,faturano)),0) from tbl_fatura where faturaislemturu_id=@p0", tur)) + 1)
+        yeni.PerformClick()
+        Dim form = editor()
+        K(Of TextBox)(form, "txt_int_cari_id").Text = cari
+        IkiSatir(form, stok, If(tur = 2, 10, 20))
+        Dim id = K(Of TextBox)(form, "txt_int_irsaliye_id").Text
+        K(Of Button)(form, "btnfisguncelle").PerformClick()
+
+        Dim grid = K(Of DataGridView)(Forms.frmlstirsaliye, "dgv_tbl_stokfisliste")
+        Tikla(grid, "irsaliye_id", id)
+        ac(grid)
+        form = editor()
+        Dim hareket = K(Of DataGridView)(form, "dgv_tbl_stokhareket")
+        Tikla(hareket, "stokhareket_id", CStr(Satirlar(hareket)(0).Cells("stokhareket_id").Value))
+        K(Of Button)(form, "btnfaturalandir").PerformClick()
+
+        Dim f = fatura()
+        Assert.Equal(beklenen, K(Of TextBox)(f, "txt_nva_faturano").Text)
+        Assert.Equal(2, Satirlar(K(Of DataGridView)(f, "dgv_tbl_stokhareket")).Count)
+        K(Of Button)(f, "btnfaturaguncelle").PerformClick()
+        Dim faturaId = Oku("select fatura_id from tbl_fatura where faturano=@p0 and faturaislemturu_id=@p1", beklenen, tur)
+        Assert.Equal(2, CInt(Oku("select count(*) from tbl_stokhareket where irsaliye_id=@p0 and fatura_id=@p1", CInt(id), faturaId)))
+        Assert.Equal("F", Oku("select durumu from tbl_irsaliye where irsaliye_id=@p0", CInt(id)))
+
+        ' Invoiced once, the note opens that same invoice again, with its type set.
+        Forms.frmlstfaturaliste.Close()
+        Forms.onmuhasebe.IrsaliyeListesiToolStripMenuItem.PerformClick()
+        grid = K(Of DataGridView)(Forms.frmlstirsaliye, "dgv_tbl_stokfisliste")
+        Tikla(grid, "irsaliye_id", id)
+        ac(grid)
+        form = editor()
+        hareket = K(Of DataGridView)(form, "dgv_tbl_stokhareket")
+        Tikla(hareket, "stokhareket_id", CStr(Satirlar(hareket)(0).Cells("stokhareket_id").Value))
+        K(Of Button)(form, "btnfaturalandir").PerformClick()
+        f = fatura()
+        Assert.Equal(CStr(faturaId), K(Of TextBox)(f, "txt_int_fatura_id").Text)
+        Assert.Equal(2, Satirlar(K(Of DataGridView)(f, "dgv_tbl_stokhareket")).Count)
+        Assert.Equal(tur, CInt(K(Of ComboBox)(f, "ddl_int_faturaislemturu_id").SelectedValue))
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub AlimIrsaliyesiAlisFaturasinaAktarilir()
+        Ui.Run(Sub()
+                   Forms.onmuhasebe.IrsaliyeListesiToolStripMenuItem.PerformClick()
+                   Faturalandir(Forms.frmlstirsaliye.btngirisfisi, Function() Forms.frmhrkirsaliyegiris, AddressOf CiftTikla,
+                                Function() Forms.PurchaseInvoiceForm, 2)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SevkIrsaliyesiSatisFaturasinaAktarilir()
+        Ui.Run(Sub()
+                   Forms.onmuhasebe.IrsaliyeListesiToolStripMenuItem.PerformClick()
+                   Faturalandir(Forms.frmlstirsaliye.OutgoingSlipButton, Function() Forms.frmhrkirsaliyecikis, AddressOf CiftTikla,
+                                Function() Forms.SalesInvoiceForm, 3)
+               End Sub)
+    End Sub
 End Class

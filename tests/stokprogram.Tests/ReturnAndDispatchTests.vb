@@ -99,6 +99,7 @@ Public Class ReturnAndDispatchTests
         K(Of Button)(liste(), sil).PerformClick()
         Assert.Equal("Fiş satırında İşlem Görmüş", K(Of Label)(liste(), "lbluyari").Text)
 
+        Tikla(K(Of DataGridView)(liste(), grid), kolon, id)
         ac(K(Of DataGridView)(liste(), grid))
         form = editor()
         Assert.Equal(id, K(Of TextBox)(form, "txt_int_" & kolon).Text)
@@ -169,7 +170,7 @@ Public Class ReturnAndDispatchTests
         Dim stok As Integer
         Dim cari = Hazirla(stok)
         Dim enBuyuk = CInt(Oku("select coalesce(max(convert(int,faturano)),0) from tbl_fatura"))
-        Oku("insert into tbl_fatura(faturano,faturaislemturu_id) values(@p0,@p1)", CStr(enBuyuk + 100), 5 - tur)
+        Oku("insert into tbl_fatura(faturano,faturaislemturu_id,faturatarihi) values(@p0,@p1,@p2)", CStr(enBuyuk + 100), 5 - tur, Date.Today)
         Dim beklenen = CStr(CInt(Oku("select coalesce(max(convert(int,faturano)),0) from tbl_fatura where faturaislemturu_id=@p0", tur)) + 1)
         yeni.PerformClick()
         Dim form = editor()
@@ -226,6 +227,234 @@ Public Class ReturnAndDispatchTests
                    Forms.onmuhasebe.IrsaliyeListesiToolStripMenuItem.PerformClick()
                    Faturalandir(Forms.frmlstirsaliye.OutgoingSlipButton, Function() Forms.frmhrkirsaliyecikis, AddressOf CiftTikla,
                                 Function() Forms.SalesInvoiceForm, 3)
+               End Sub)
+    End Sub
+    ''' <summary>
+    ''' Two documents of one customer (a type 2 one from depot 1 on 01.02.2026 with a line of the item,
+    ''' a type 3 one into depot 2 on 02.02.2026); returns the ids and the names to filter by.
+    ''' </summary>
+    Private Shared Function IkiBelge(tablo As String, ad As String, ByRef cariadi As String, ByRef stokadi As String) As Integer()
+        Dim stok As Integer
+        Dim cari = Hazirla(stok)
+        cariadi = CStr(Oku("select cariadi from tbl_cari where cari_id=@p0", cari))
+        stokadi = CStr(Oku("select stokadi from tbl_stok where stok_id=@p0", stok))
+        Dim ekle = "set dateformat dmy insert into " & tablo & "(" & ad & "no," & ad & "tarihi," & ad & "saati,vadetarihi,depocikis_id,depogiris_id,cari_id," & ad & "islemturu_id) values(@p0,@p1,'10:00',@p1,@p2,@p3,@p4,@p5) select SCOPE_IDENTITY()"
+        Dim ilk = CInt(Oku(ekle, "9" & cari, "01.02.2026", 1, 0, cari, 2))
+        Dim ikinci = CInt(Oku(ekle, "8" & cari, "02.02.2026", 0, 2, cari, 3))
+        Oku("insert into tbl_stokhareket(stok_id," & ad & "_id) values(@p0,@p1)", stok, ilk)
+        Return {ilk, ikinci}
+    End Function
+
+    ''' <summary>Which of the two documents the list shows.</summary>
+    Private Shared Function Gorunen(grid As DataGridView, kolon As String, ids As Integer()) As Integer()
+        Return Satirlar(grid).Select(Function(r) CInt(r.Cells(kolon).Value)).Where(Function(x) ids.Contains(x)).OrderBy(Function(x) Array.IndexOf(ids, x)).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub IadeListesi_SuzgeclerIadeleriAyiklar()
+        Ui.Run(Sub()
+                   Dim cariadi = "", stokadi = ""
+                   Dim ids = IkiBelge("tbl_iade", "iade", cariadi, stokadi)
+                   Forms.onmuhasebe.IadeListesiToolStripMenuItem.PerformClick()
+                   Dim liste = Forms.frmlstiade
+                   Dim grid = liste.dgv_tbl_faturaliste
+                   Assert.Equal(ids, Gorunen(grid, "iade_id", ids))
+                   liste.txt_nva_firmaadi.Text = cariadi
+                   Assert.Equal(ids, Gorunen(grid, "iade_id", ids))
+                   Assert.Equal(2, Satirlar(grid).Count)
+                   liste.txt_nva_malzemeadi.Text = stokadi
+                   Assert.Equal({ids(0)}, Gorunen(grid, "iade_id", ids))
+                   liste.txt_nva_iadeno.Text = CStr(Oku("select iadeno from tbl_iade where iade_id=@p0", ids(1)))
+                   Assert.Equal({ids(1)}, Gorunen(grid, "iade_id", ids))
+                   liste.msk_dat_faturatarihi.Text = "01.02.2026"
+                   Assert.Equal({ids(0)}, Gorunen(grid, "iade_id", ids))
+                   liste.ddl_int_iadeislemturu_id.SelectedValue = 3
+                   Assert.Equal({ids(1)}, Gorunen(grid, "iade_id", ids))
+                   liste.ddl_int_depo_id.SelectedValue = 1
+                   Assert.Equal({ids(0)}, Gorunen(grid, "iade_id", ids))
+                   liste.btntemizle.PerformClick()
+                   Assert.Equal(ids, Gorunen(grid, "iade_id", ids))
+                   liste.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub IrsaliyeListesi_SuzgeclerIrsaliyeleriAyiklar()
+        Ui.Run(Sub()
+                   Dim cariadi = "", stokadi = ""
+                   Dim ids = IkiBelge("tbl_irsaliye", "irsaliye", cariadi, stokadi)
+                   Forms.onmuhasebe.IrsaliyeListesiToolStripMenuItem.PerformClick()
+                   Dim liste = Forms.frmlstirsaliye
+                   Dim grid = liste.dgv_tbl_stokfisliste
+                   Assert.Equal(ids, Gorunen(grid, "irsaliye_id", ids))
+                   liste.txt_nva_firmaadi.Text = cariadi
+                   Assert.Equal(ids, Gorunen(grid, "irsaliye_id", ids))
+                   Assert.Equal(2, Satirlar(grid).Count)
+                   liste.txt_nva_stokadi.Text = stokadi
+                   Assert.Equal({ids(0)}, Gorunen(grid, "irsaliye_id", ids))
+                   liste.txt_nva_irsaliyeno.Text = CStr(Oku("select irsaliyeno from tbl_irsaliye where irsaliye_id=@p0", ids(1)))
+                   Assert.Equal({ids(1)}, Gorunen(grid, "irsaliye_id", ids))
+                   liste.msk_dat_fistarihi.Text = "01.02.2026"
+                   Assert.Equal({ids(0)}, Gorunen(grid, "irsaliye_id", ids))
+                   liste.WaybillTypeCombo.SelectedValue = 3
+                   Assert.Equal({ids(1)}, Gorunen(grid, "irsaliye_id", ids))
+                   liste.ddl_int_depocikis_id.SelectedValue = 1
+                   Assert.Equal({ids(0)}, Gorunen(grid, "irsaliye_id", ids))
+                   liste.btntemizle.PerformClick()
+                   Assert.Equal(ids, Gorunen(grid, "irsaliye_id", ids))
+                   liste.Close()
+               End Sub)
+    End Sub
+    Private Shared Function Acik(Of T As Form)() As T
+        Return Application.OpenForms.OfType(Of T)().Last()
+    End Function
+
+    ''' <summary>
+    ''' A sales return gets its customer and its item from the pickers, the item's wholesale and
+    ''' retail sales prices from the price box's menu, the dollar rate of the day for a line in
+    ''' dollars, and its two dates from the date picker.
+    ''' </summary>
+    <Fact>
+    Public Sub SatistanIade_CariStokFiyatKurVeTarihSecilir()
+        Ui.Run(Sub()
+                   Dim stok As Integer
+                   Dim cari = Hazirla(stok)
+                   Oku("update tbl_stok set toptansatisfiyati=15 where stok_id=@p0", stok)
+                   Forms.onmuhasebe.IadeListesiToolStripMenuItem.PerformClick()
+                   Forms.frmlstiade.btnalisfaturasi.PerformClick()
+                   Dim iade = Forms.frmhrkiadesatistan
+
+                   iade.btncarikartac.PerformClick()
+                   Dim cariler = Acik(Of CustomerListForm)()
+                   cariler.txtara.Text = CStr(Oku("select carikodu from tbl_cari where cari_id=@p0", cari))
+                   Tikla(cariler.dgv_view_cari, "cari_id", CStr(cari))
+                   Assert.Equal(CStr(cari), iade.txt_int_cari_id.Text)
+                   Assert.StartsWith("Test Cari", iade.txt_nva_cariadi.Text)
+
+                   iade.btnmalzemekartiac.PerformClick()
+                   Tikla(Acik(Of StockEntryListForm)().dgv_tbl_malzemeliste, "stok_id", CStr(stok))
+                   Assert.Equal(CStr(stok), iade.txt_int_stok_id.Text)
+                   Assert.Equal(20D, CDec(iade.txt_mny_birimfiyat.Text))
+                   iade.tptn.PerformClick()
+                   Assert.Equal(15D, CDec(iade.txt_mny_birimfiyat.Text))
+                   iade.prknde.PerformClick()
+                   Assert.Equal(20D, CDec(iade.txt_mny_birimfiyat.Text))
+
+                   iade.ddl_int_parabirimi_id.Text = "$"
+                   Dim bitis = DateTime.Now.AddSeconds(10)
+                   While Not iade.lbldoviz.Text.Contains("42.4914") AndAlso DateTime.Now < bitis
+                       Ui.Pump(50)
+                   End While
+                   iade.btnstokekle.PerformClick()
+                   ' Twenty dollars at the day's rate in stubs/tcmb/kurlar/today.xml (42.4914).
+                   Assert.Equal(849.828D, CDec(Oku("select tlbirimfiyat from tbl_stokhareket where iade_id=@p0", CInt(iade.txt_int_iade_id.Text))))
+
+                   iade.btnfaturatarihsec.PerformClick()
+                   GunSec(Acik(Of DateTimeForm)().MonthCalendar1, New Date(2026, 3, 5))
+                   iade.btnfiilisevktarih.PerformClick()
+                   GunSec(Acik(Of DateTimeForm)().MonthCalendar1, New Date(2026, 4, 7))
+                   Assert.Equal("05.03.2026", iade.msk_dat_faturatarihi.Text)
+                   Assert.Equal("07.04.2026", iade.msk_dat_vadetarihi.Text)
+                   iade.Close()
+               End Sub)
+    End Sub
+
+    ''' <summary>A user's click on a day of the calendar.</summary>
+    Private Shared Sub GunSec(takvim As MonthCalendar, gun As Date)
+        takvim.SetDate(gun)
+        GetType(MonthCalendar).GetMethod("OnDateSelected", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(takvim, {New DateRangeEventArgs(gun, gun)})
+    End Sub
+
+    ''' <summary>An incoming note takes the item typed by its barcode, with its purchase price.</summary>
+    <Fact>
+    Public Sub AlimIrsaliyesi_BarkodlaStokGelir()
+        Ui.Run(Sub()
+                   Dim stok As Integer
+                   Hazirla(stok)
+                   Forms.onmuhasebe.IrsaliyeListesiToolStripMenuItem.PerformClick()
+                   Forms.frmlstirsaliye.btngirisfisi.PerformClick()
+                   Dim irsaliye = Forms.frmhrkirsaliyegiris
+                   irsaliye.txt_nva_barkod.Text = CStr(Oku("select barkod from tbl_stok where stok_id=@p0", stok))
+                   Assert.Equal(CStr(stok), irsaliye.txt_int_stok_id.Text)
+                   Assert.Equal(10D, CDec(irsaliye.txt_mny_birimfiyat.Text))
+                   irsaliye.Close()
+               End Sub)
+    End Sub
+    ''' <summary>
+    ''' Totals of each document: 10 x 20 with 10% discount and 18% VAT included (VAT on the amount
+    ''' before discount: 200 - 20 + 36 = 216), and 1 x 20 with VAT excluded (20).
+    ''' </summary>
+    <Fact>
+    Public Sub Belgeler_IskontoVeKdvIleToplamlar()
+        Ui.Run(Sub()
+                   Dim yeniler As New List(Of Tuple(Of Func(Of Button), Func(Of Form)))
+                   yeniler.Add(Tuple.Create(Of Func(Of Button), Func(Of Form))(Function() Forms.frmlstiade.btnsatisfaturasi, Function() Forms.frmhrkiadealistan))
+                   yeniler.Add(Tuple.Create(Of Func(Of Button), Func(Of Form))(Function() Forms.frmlstiade.btnalisfaturasi, Function() Forms.frmhrkiadesatistan))
+                   yeniler.Add(Tuple.Create(Of Func(Of Button), Func(Of Form))(Function() Forms.frmlstirsaliye.btngirisfisi, Function() Forms.frmhrkirsaliyegiris))
+                   yeniler.Add(Tuple.Create(Of Func(Of Button), Func(Of Form))(Function() Forms.frmlstirsaliye.OutgoingSlipButton, Function() Forms.frmhrkirsaliyecikis))
+                   For Each y In yeniler
+                       Dim stok As Integer
+                       Dim cari = Hazirla(stok)
+                       y.Item1.Invoke().FindForm().Show()
+                       y.Item1.Invoke().PerformClick()
+                       Dim form = y.Item2.Invoke()
+                       K(Of TextBox)(form, "txt_int_cari_id").Text = cari
+                       K(Of TextBox)(form, "txt_int_stok_id").Text = stok
+                       K(Of TextBox)(form, "txt_int_miktar").Text = 10
+                       K(Of TextBox)(form, "txt_mny_birimfiyat").Text = 20
+                       K(Of TextBox)(form, "txt_int_iskonto").Text = 10
+                       K(Of Button)(form, "btnstokekle").PerformClick()
+                       K(Of TextBox)(form, "txt_int_miktar").Text = 1
+                       K(Of TextBox)(form, "txt_mny_birimfiyat").Text = 20
+                       K(Of TextBox)(form, "txt_int_iskonto").Text = 0
+                       K(Of ComboBox)(form, "ddl_int_kdvdahilharic_id").SelectedValue = 3
+                       K(Of Button)(form, "btnstokekle").PerformClick()
+                       Dim grid = K(Of DataGridView)(form, "dgv_tbl_stokhareket")
+                       Assert.Equal({216D, 20D}, Satirlar(grid).Select(Function(r) CDec(r.Cells("geneltutar").Value)).OrderByDescending(Function(x) x).ToArray())
+                       Assert.Equal(11, CInt(K(Of TextBox)(form, "txt_int_toplammiktar").Text))
+                       Assert.Equal(220D, CDec(K(Of TextBox)(form, "txt_mny_toplamtutar").Text))
+                       Assert.Equal(20D, CDec(K(Of TextBox)(form, "txt_mny_toplamiskonto").Text))
+                       Assert.Equal(200D, CDec(K(Of TextBox)(form, "txt_mny_toplamaratoplam").Text))
+                       Assert.Equal(36D, CDec(K(Of TextBox)(form, "txt_mny_toplamkdvtutari").Text))
+                       Assert.Equal(236D, CDec(K(Of TextBox)(form, "txt_mny_geneltoplam").Text))
+                       form.Close()
+                   Next
+               End Sub)
+    End Sub
+    ''' <summary>
+    ''' A new document from its list takes the next number of its own kind: a document of the other
+    ''' kind holding a higher number does not move it.
+    ''' </summary>
+    <Fact>
+    Public Sub Listeler_YeniBelgeKendiTurununSiradakiNumarasiniAlir()
+        Ui.Run(Sub()
+                   Ui.LogIn()
+                   For Each ad In {"iade", "irsaliye"}
+                       Dim tablo = "tbl_" & ad
+                       Dim enBuyuk = CInt(Oku("select coalesce(max(convert(int," & ad & "no)),0) from " & tablo))
+                       Oku("insert into " & tablo & "(" & ad & "no," & ad & "islemturu_id," & ad & "tarihi,vadetarihi,aciklama) values(@p0,3,@p1,@p1,'')", CStr(enBuyuk + 100), Date.Today)
+                       Dim sonraki = CStr(CInt(Oku("select coalesce(max(convert(int," & ad & "no)),0) from " & tablo & " where " & ad & "islemturu_id=2")) + 1)
+                       Dim no As String
+                       If ad = "iade" Then
+                           Forms.onmuhasebe.IadeListesiToolStripMenuItem.PerformClick()
+                           Forms.frmlstiade.btnsatisfaturasi.PerformClick()
+                           no = Forms.frmhrkiadealistan.txt_nva_faturano.Text
+                           Forms.frmhrkiadealistan.Close()
+                           Forms.frmlstiade.btnalisfaturasi.PerformClick()
+                           Assert.Equal(CStr(enBuyuk + 101), Forms.frmhrkiadesatistan.txt_nva_faturano.Text)
+                           Forms.frmhrkiadesatistan.Close()
+                       Else
+                           Forms.onmuhasebe.IrsaliyeListesiToolStripMenuItem.PerformClick()
+                           Forms.frmlstirsaliye.btngirisfisi.PerformClick()
+                           no = Forms.frmhrkirsaliyegiris.txt_nva_fisno.Text
+                           Forms.frmhrkirsaliyegiris.Close()
+                           Forms.onmuhasebe.IrsaliyeListesiToolStripMenuItem.PerformClick()
+                           Forms.frmlstirsaliye.OutgoingSlipButton.PerformClick()
+                           Assert.Equal(CStr(enBuyuk + 101), Forms.frmhrkirsaliyecikis.txt_nva_fisno.Text)
+                           Forms.frmhrkirsaliyecikis.Close()
+                       End If
+                       Assert.Equal(sonraki, no)
+                   Next
                End Sub)
     End Sub
 End Class

@@ -83,11 +83,12 @@ Public Class ReturnAndDispatchTests
     ''' the list, its note is changed and saved. Opened again, its last line is removed, and the
     ''' list deletes it.
     ''' </summary>
-    Private Shared Sub Yasam(yeni As Button, editor As Func(Of Form), liste As Func(Of Form), grid As String, kolon As String,
+    Private Shared Sub Yasam(menu As Func(Of ToolStripMenuItem), yeni As String, editor As Func(Of Form), liste As Func(Of Form), grid As String, kolon As String,
                              ac As Action(Of DataGridView), sil As String, kaydet As String, tablo As String, fiyat As Decimal)
         Dim stok As Integer
         Dim cari = Hazirla(stok)
-        yeni.PerformClick()
+        menu().PerformClick()
+        K(Of Button)(liste(), yeni).PerformClick()
         Dim form = editor()
         K(Of TextBox)(form, "txt_int_cari_id").Text = cari
         IkiSatir(form, stok, fiyat)
@@ -128,8 +129,7 @@ Public Class ReturnAndDispatchTests
     <Fact>
     Public Sub IadeListesi_AlistanIadeYapilirAcilirVeSilinir()
         Ui.Run(Sub()
-                   Forms.onmuhasebe.IadeListesiToolStripMenuItem.PerformClick()
-                   Yasam(Forms.frmlstiade.btnsatisfaturasi, Function() Forms.frmhrkiadealistan, Function() Forms.frmlstiade,
+                   Yasam(Function() Forms.onmuhasebe.IadeListesiToolStripMenuItem, "btnsatisfaturasi", Function() Forms.frmhrkiadealistan, Function() Forms.frmlstiade,
                          "dgv_tbl_faturaliste", "iade_id", AddressOf CiftTikla, "btnsil", "btnfaturaguncelle", "tbl_iade", 10)
                End Sub)
     End Sub
@@ -137,8 +137,7 @@ Public Class ReturnAndDispatchTests
     <Fact>
     Public Sub IadeListesi_SatistanIadeYapilirAcilirVeSilinir()
         Ui.Run(Sub()
-                   Forms.onmuhasebe.IadeListesiToolStripMenuItem.PerformClick()
-                   Yasam(Forms.frmlstiade.btnalisfaturasi, Function() Forms.frmhrkiadesatistan, Function() Forms.frmlstiade,
+                   Yasam(Function() Forms.onmuhasebe.IadeListesiToolStripMenuItem, "btnalisfaturasi", Function() Forms.frmhrkiadesatistan, Function() Forms.frmlstiade,
                          "dgv_tbl_faturaliste", "iade_id", Sub(g) Forms.frmlstiade.btnduzelt.PerformClick(), "btnsil", "btnfaturaguncelle", "tbl_iade", 20)
                End Sub)
     End Sub
@@ -146,8 +145,7 @@ Public Class ReturnAndDispatchTests
     <Fact>
     Public Sub IrsaliyeListesi_AlimIrsaliyesiYapilirAcilirVeSilinir()
         Ui.Run(Sub()
-                   Forms.onmuhasebe.IrsaliyeListesiToolStripMenuItem.PerformClick()
-                   Yasam(Forms.frmlstirsaliye.btngirisfisi, Function() Forms.frmhrkirsaliyegiris, Function() Forms.frmlstirsaliye,
+                   Yasam(Function() Forms.onmuhasebe.IrsaliyeListesiToolStripMenuItem, "btngirisfisi", Function() Forms.frmhrkirsaliyegiris, Function() Forms.frmlstirsaliye,
                          "dgv_tbl_stokfisliste", "irsaliye_id", AddressOf CiftTikla, "btnfissil", "btnfisguncelle", "tbl_irsaliye", 10)
                End Sub)
     End Sub
@@ -155,24 +153,25 @@ Public Class ReturnAndDispatchTests
     <Fact>
     Public Sub IrsaliyeListesi_SevkIrsaliyesiYapilirAcilirVeSilinir()
         Ui.Run(Sub()
-                   Forms.onmuhasebe.IrsaliyeListesiToolStripMenuItem.PerformClick()
-                   Yasam(Forms.frmlstirsaliye.OutgoingSlipButton, Function() Forms.frmhrkirsaliyecikis, Function() Forms.frmlstirsaliye,
+                   Yasam(Function() Forms.onmuhasebe.IrsaliyeListesiToolStripMenuItem, "btncikisfisi", Function() Forms.frmhrkirsaliyecikis, Function() Forms.frmlstirsaliye,
                          "dgv_tbl_stokfisliste", "irsaliye_id", Sub(g) Forms.frmlstirsaliye.btnguncelle.PerformClick(), "btnfissil", "btnfisguncelle", "tbl_irsaliye", 20)
                End Sub)
     End Sub
+
     ''' <summary>
     ''' A saved note with two lines, opened from the list, is invoiced: the invoice form shows the
     ''' note's lines under the next number of its own type (an invoice of the other type holds a
     ''' higher number), and saving it puts the lines on the invoice and marks the note "F". Invoiced
     ''' once, the note opens that invoice again.
     ''' </summary>
-    Private Shared Sub Faturalandir(yeni As Button, editor As Func(Of Form), ac As Action(Of DataGridView), fatura As Func(Of Form), tur As Integer)
+    Private Shared Sub Faturalandir(yeni As String, editor As Func(Of Form), fatura As Func(Of Form), tur As Integer)
         Dim stok As Integer
         Dim cari = Hazirla(stok)
+        Forms.onmuhasebe.IrsaliyeListesiToolStripMenuItem.PerformClick()
         Dim enBuyuk = CInt(Oku("select coalesce(max(convert(int,faturano)),0) from tbl_fatura"))
         Oku("insert into tbl_fatura(faturano,faturaislemturu_id,faturatarihi) values(@p0,@p1,@p2)", CStr(enBuyuk + 100), 5 - tur, Date.Today)
         Dim beklenen = CStr(CInt(Oku("select coalesce(max(convert(int,faturano)),0) from tbl_fatura where faturaislemturu_id=@p0", tur)) + 1)
-        yeni.PerformClick()
+        K(Of Button)(Forms.frmlstirsaliye, yeni).PerformClick()
         Dim form = editor()
         K(Of TextBox)(form, "txt_int_cari_id").Text = cari
         IkiSatir(form, stok, If(tur = 2, 10, 20))
@@ -180,8 +179,7 @@ Public Class ReturnAndDispatchTests
         K(Of Button)(form, "btnfisguncelle").PerformClick()
 
         Dim grid = K(Of DataGridView)(Forms.frmlstirsaliye, "dgv_tbl_stokfisliste")
-        Tikla(grid, "irsaliye_id", id)
-        ac(grid)
+        Tikla(grid, "irsaliye_id", id, "OnCellDoubleClick")
         form = editor()
         Dim hareket = K(Of DataGridView)(form, "dgv_tbl_stokhareket")
         Tikla(hareket, "stokhareket_id", CStr(Satirlar(hareket)(0).Cells("stokhareket_id").Value))
@@ -199,8 +197,7 @@ Public Class ReturnAndDispatchTests
         Forms.frmlstfaturaliste.Close()
         Forms.onmuhasebe.IrsaliyeListesiToolStripMenuItem.PerformClick()
         grid = K(Of DataGridView)(Forms.frmlstirsaliye, "dgv_tbl_stokfisliste")
-        Tikla(grid, "irsaliye_id", id)
-        ac(grid)
+        Tikla(grid, "irsaliye_id", id, "OnCellDoubleClick")
         form = editor()
         hareket = K(Of DataGridView)(form, "dgv_tbl_stokhareket")
         Tikla(hareket, "stokhareket_id", CStr(Satirlar(hareket)(0).Cells("stokhareket_id").Value))
@@ -215,20 +212,17 @@ Public Class ReturnAndDispatchTests
     <Fact>
     Public Sub AlimIrsaliyesiAlisFaturasinaAktarilir()
         Ui.Run(Sub()
-                   Forms.onmuhasebe.IrsaliyeListesiToolStripMenuItem.PerformClick()
-                   Faturalandir(Forms.frmlstirsaliye.btngirisfisi, Function() Forms.frmhrkirsaliyegiris, AddressOf CiftTikla,
-                                Function() Forms.PurchaseInvoiceForm, 2)
+                   Faturalandir("btngirisfisi", Function() Forms.frmhrkirsaliyegiris, Function() Forms.PurchaseInvoiceForm, 2)
                End Sub)
     End Sub
 
     <Fact>
     Public Sub SevkIrsaliyesiSatisFaturasinaAktarilir()
         Ui.Run(Sub()
-                   Forms.onmuhasebe.IrsaliyeListesiToolStripMenuItem.PerformClick()
-                   Faturalandir(Forms.frmlstirsaliye.OutgoingSlipButton, Function() Forms.frmhrkirsaliyecikis, AddressOf CiftTikla,
-                                Function() Forms.SalesInvoiceForm, 3)
+                   Faturalandir("btncikisfisi", Function() Forms.frmhrkirsaliyecikis, Function() Forms.SalesInvoiceForm, 3)
                End Sub)
     End Sub
+
     ''' <summary>
     ''' Two documents of one customer (a type 2 one from depot 1 on 01.02.2026 with a line of the item,
     ''' a type 3 one into depot 2 on 02.02.2026); returns the ids and the names to filter by.
@@ -381,23 +375,28 @@ Public Class ReturnAndDispatchTests
                End Sub)
     End Sub
     ''' <summary>
-    ''' Totals of each document: 10 x 20 with 10% discount and 18% VAT included (VAT on the amount
-    ''' before discount: 200 - 20 + 36 = 216), and 1 x 20 with VAT excluded (20).
+    ''' Totals of each document: 10 x 20 with 10% discount and 18% VAT added ("KDV Hariç"; VAT on the
+    ''' amount before discount: 200 - 20 + 36 = 216), and 1 x 20 with VAT inside the price ("KDV Dahil": 20).
     ''' </summary>
     <Fact>
     Public Sub Belgeler_IskontoVeKdvIleToplamlar()
         Ui.Run(Sub()
-                   Dim yeniler As New List(Of Tuple(Of Func(Of Button), Func(Of Form)))
-                   yeniler.Add(Tuple.Create(Of Func(Of Button), Func(Of Form))(Function() Forms.frmlstiade.btnsatisfaturasi, Function() Forms.frmhrkiadealistan))
-                   yeniler.Add(Tuple.Create(Of Func(Of Button), Func(Of Form))(Function() Forms.frmlstiade.btnalisfaturasi, Function() Forms.frmhrkiadesatistan))
-                   yeniler.Add(Tuple.Create(Of Func(Of Button), Func(Of Form))(Function() Forms.frmlstirsaliye.btngirisfisi, Function() Forms.frmhrkirsaliyegiris))
-                   yeniler.Add(Tuple.Create(Of Func(Of Button), Func(Of Form))(Function() Forms.frmlstirsaliye.OutgoingSlipButton, Function() Forms.frmhrkirsaliyecikis))
+                   Dim yeniler As New List(Of Tuple(Of String, String, Func(Of Form)))
+                   yeniler.Add(Tuple.Create(Of String, String, Func(Of Form))("iade", "btnsatisfaturasi", Function() Forms.frmhrkiadealistan))
+                   yeniler.Add(Tuple.Create(Of String, String, Func(Of Form))("iade", "btnalisfaturasi", Function() Forms.frmhrkiadesatistan))
+                   yeniler.Add(Tuple.Create(Of String, String, Func(Of Form))("irsaliye", "btngirisfisi", Function() Forms.frmhrkirsaliyegiris))
+                   yeniler.Add(Tuple.Create(Of String, String, Func(Of Form))("irsaliye", "btncikisfisi", Function() Forms.frmhrkirsaliyecikis))
                    For Each y In yeniler
                        Dim stok As Integer
                        Dim cari = Hazirla(stok)
-                       y.Item1.Invoke().FindForm().Show()
-                       y.Item1.Invoke().PerformClick()
-                       Dim form = y.Item2.Invoke()
+                       If y.Item1 = "iade" Then
+                           Forms.onmuhasebe.IadeListesiToolStripMenuItem.PerformClick()
+                           K(Of Button)(Forms.frmlstiade, y.Item2).PerformClick()
+                       Else
+                           Forms.onmuhasebe.IrsaliyeListesiToolStripMenuItem.PerformClick()
+                           K(Of Button)(Forms.frmlstirsaliye, y.Item2).PerformClick()
+                       End If
+                       Dim form = y.Item3.Invoke()
                        K(Of TextBox)(form, "txt_int_cari_id").Text = cari
                        K(Of TextBox)(form, "txt_int_stok_id").Text = stok
                        K(Of TextBox)(form, "txt_int_miktar").Text = 10

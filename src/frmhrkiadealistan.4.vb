@@ -358,7 +358,7 @@ Partial Public Class frmhrkiadealistan
                 stokhareketgösterkdv()
             End If
             ' Runs even when validation fails, so the list form is refreshed on every click.
-            frmlstfaturaliste.baslikgoster()
+            frmlstiade.baslikgoster()
         Catch ex As Exception
             lbluyari.Text = ex.Message
         End Try
@@ -376,7 +376,7 @@ Partial Public Class frmhrkiadealistan
             cmd.Connection.Open()
             cmd.ExecuteNonQuery()
             cmd.Connection.Close()
-            frmlstfaturaliste.baslikgoster()
+            frmlstiade.baslikgoster()
         Catch ex As Exception
             lbluyari.Text = ex.Message
         End Try
@@ -392,7 +392,7 @@ Partial Public Class frmhrkiadealistan
         txt_int_stokhareket_id.Text = -1
         faturakaydet()
         stokhareketgösterkdv()
-        frmlstfaturaliste.baslikgoster()
+        frmlstiade.baslikgoster()
     End Sub
     Sub stokhareketguncelle()
         Try

@@ -426,7 +426,7 @@ Partial Public Class frmhrkiadesatistan
                 stokhareketgösterkdv()
             End If
 
-            frmlstfaturaliste.baslikgoster()
+            frmlstiade.baslikgoster()
         Catch ex As Exception
             lbluyari.Text = ex.Message
         End Try
@@ -448,7 +448,7 @@ Partial Public Class frmhrkiadesatistan
             cmd.Connection.Open()
             cmd.ExecuteNonQuery()
             cmd.Connection.Close()
-            frmlstfaturaliste.baslikgoster()
+            frmlstiade.baslikgoster()
 
         Catch ex As Exception
             lbluyari.Text = ex.Message
@@ -465,7 +465,7 @@ Partial Public Class frmhrkiadesatistan
         txt_int_stokhareket_id.Text = -1
         faturakaydet()
         stokhareketgösterkdv()
-        frmlstfaturaliste.baslikgoster()
+        frmlstiade.baslikgoster()
     End Sub
     Public Sub stokhareketguncelle()
         Try

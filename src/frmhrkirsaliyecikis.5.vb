@@ -171,7 +171,7 @@ Partial Public Class frmhrkirsaliyecikis
             txt_int_stokhareket_id.Text = -1
             stokfiskaydet()
             stokfisdetaygöster()
-            frmlststokfisleri.baslikgoster()
+            frmlstirsaliye.baslikgoster()
 
         End If
     End Sub

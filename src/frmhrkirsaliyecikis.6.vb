@@ -55,7 +55,7 @@ Partial Public Class frmhrkirsaliyecikis
         txt_int_stokhareket_id.Text = -1
         stokfiskaydet()
         stokfisdetaygöster()
-        My.Forms.frmlststokfisleri.baslikgoster()
+        My.Forms.frmlstirsaliye.baslikgoster()
     End Sub
 
     Private Sub frmstokgiris_Load(sender As Object, e As EventArgs) Handles MyBase.Load

@@ -53,7 +53,7 @@ Partial Public Class frmhrkirsaliyegiris
             txt_int_stokhareket_id.Text = -1
             stokfiskaydet()
             stokfisdetaygöster()
-            frmlststokfisleri.baslikgoster()
+            frmlstirsaliye.baslikgoster()
         End If
     End Sub
     ''' <summary>
@@ -455,7 +455,7 @@ Partial Public Class frmhrkirsaliyegiris
         txt_int_stokhareket_id.Text = -1
         stokfiskaydet()
         stokfisdetaygöster()
-        frmlststokfisleri.baslikgoster()
+        frmlstirsaliye.baslikgoster()
     End Sub
 
 

@@ -78,8 +78,8 @@ Public Class ReturnAndDispatchTests
     End Sub
 
     ''' <summary>
-    ''' The document opened by the list's "new" button gets the customer and two lines, one changed
-    ''' and one removed, and is saved; the list refuses to delete it while it has a line. Opened from
+    ''' The document opened by the list's "new" button gets the customer and two lines (the list, open
+    ''' again, shows it at once), one changed and one removed, and is saved; the list refuses to delete it while it has a line. Opened from
     ''' the list, its note is changed and saved. Opened again, its last line is removed, and the
     ''' list deletes it.
     ''' </summary>
@@ -90,10 +90,12 @@ Public Class ReturnAndDispatchTests
         menu().PerformClick()
         K(Of Button)(liste(), yeni).PerformClick()
         Dim form = editor()
+        menu().PerformClick()
         K(Of TextBox)(form, "txt_int_cari_id").Text = cari
         IkiSatir(form, stok, fiyat)
-        DegistirSil(form, fiyat)
         Dim id = K(Of TextBox)(form, "txt_int_" & kolon).Text
+        Assert.Contains(id, Satirlar(K(Of DataGridView)(liste(), grid)).Select(Function(r) CStr(r.Cells(kolon).Value)))
+        DegistirSil(form, fiyat)
         K(Of Button)(form, kaydet).PerformClick()
 
         Tikla(K(Of DataGridView)(liste(), grid), kolon, id)

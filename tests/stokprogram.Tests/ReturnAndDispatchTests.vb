@@ -79,7 +79,8 @@ Public Class ReturnAndDispatchTests
 
     ''' <summary>
     ''' The document opened by the list's "new" button gets the customer and two lines (the list, open
-    ''' again, shows it at once), one changed and one removed, and is saved; the list refuses to delete it while it has a line. Opened from
+    ''' again, shows it at once; the line search finds them by item name), one changed and one
+    ''' removed, and is saved; the list refuses to delete it while it has a line. Opened from
     ''' the list, its note is changed and saved. Opened again, its last line is removed, and the
     ''' list deletes it.
     ''' </summary>
@@ -95,6 +96,11 @@ Public Class ReturnAndDispatchTests
         IkiSatir(form, stok, fiyat)
         Dim id = K(Of TextBox)(form, "txt_int_" & kolon).Text
         Assert.Contains(id, Satirlar(K(Of DataGridView)(liste(), grid)).Select(Function(r) CStr(r.Cells(kolon).Value)))
+        Dim ara = K(Of TextBox)(form, "txtara")
+        ara.Text = "Yok"
+        Assert.Empty(Satirlar(K(Of DataGridView)(form, "dgv_tbl_stokhareket")))
+        ara.Text = "Test Stok"
+        Assert.Equal(2, Satirlar(K(Of DataGridView)(form, "dgv_tbl_stokhareket")).Count)
         DegistirSil(form, fiyat)
         K(Of Button)(form, kaydet).PerformClick()
 

@@ -53,7 +53,7 @@ Partial Public Class frmhrkirsaliyegiris
             txt_int_stokhareket_id.Text = -1
             stokfiskaydet()
             stokfisdetaygöster()
-            frmlststokfisleri.baslikgoster()
+            frmlstirsaliye.baslikgoster()
         End If
     End Sub
     ''' <summary>
@@ -165,7 +165,7 @@ Partial Public Class frmhrkirsaliyegiris
 
                 PurchaseInvoiceForm.txt_int_irsaliye_id.Text = irsaliyeID
                 PurchaseInvoiceForm.txt_int_fatura_id.Text = faturaid
-                PurchaseInvoiceForm.txt_nva_faturano.Text = SalesInvoiceForm.faturanoolustur()
+                PurchaseInvoiceForm.txt_nva_faturano.Text = PurchaseInvoiceForm.faturanoolustur()
                 PurchaseInvoiceForm.txt_int_cari_id.Text = _itemRow("cari_id")
 
                 PurchaseInvoiceForm.txt_nva_aciklama.Text = _itemRow("aciklama")
@@ -455,7 +455,7 @@ Partial Public Class frmhrkirsaliyegiris
         txt_int_stokhareket_id.Text = -1
         stokfiskaydet()
         stokfisdetaygöster()
-        frmlststokfisleri.baslikgoster()
+        frmlstirsaliye.baslikgoster()
     End Sub
 
 

@@ -37,13 +37,13 @@ Partial Public Class StockEntryForm
         ' The discount rate is set to 0 rather than left blank, so it starts out as a number.
         txt_int_iskonto.Text = 0
         txt_mny_tutar.Text = ""
-        txt_mny_toplamtutar.Text = ""
+        txt_mny_toplamtutar.Text = 0
         txt_mny_birimfiyat.Text = ""
-        txt_int_toplammiktar.Text = ""
-        txt_mny_toplamiskonto.Text = ""
-        txt_mny_toplamaratoplam.Text = ""
-        txt_mny_toplamkdvtutari.Text = ""
-        txt_mny_geneltoplam.Text = ""
+        txt_int_toplammiktar.Text = 0
+        txt_mny_toplamiskonto.Text = 0
+        txt_mny_toplamaratoplam.Text = 0
+        txt_mny_toplamkdvtutari.Text = 0
+        txt_mny_geneltoplam.Text = 0
         ' Setting 0 here resets each list to the item whose value is 0, if the list has one.
         ddl_int_birim_id.SelectedValue = 0
         ddl_int_depogiris_id.SelectedValue = 0

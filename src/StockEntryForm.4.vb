@@ -330,10 +330,9 @@ Partial Public Class StockEntryForm
         ' receipt has no lines.
         _currentRow = _dataTable.Rows(0)
         Dim ttf As Decimal
-        ' SUM gives NULL when the receipt has no lines; in that case the value already in the text
-        ' box is kept.
+        ' SUM gives NULL when the receipt has no lines; the total is then 0.
         If IsDBNull(_currentRow("ToplamTutar")) Then
-            ttf = txt_mny_toplamtutar.Text
+            ttf = 0
         Else
             For Each _currentRow In _dataTable.Rows
                 ttf = _currentRow("ToplamTutar")
@@ -347,9 +346,9 @@ Partial Public Class StockEntryForm
         _dataTable = tabloyaOku(sql, New SqlParameter("@fis_id", SqlDbType.Int) With {.Value = txt_int_fis_id.Text})
         _currentRow = _dataTable.Rows(0)
         Dim tmt As Integer
-        ' With no lines, the quantity in the text box is kept.
+        ' With no lines, the quantity is 0.
         If IsDBNull(_currentRow("ToplamMiktar")) Then
-            tmt = txt_int_toplammiktar.Text
+            tmt = 0
         Else
             For Each _currentRow In _dataTable.Rows
                 tmt = _currentRow("ToplamMiktar")
@@ -364,9 +363,9 @@ Partial Public Class StockEntryForm
         _dataTable = tabloyaOku(sql, New SqlParameter("@fis_id", SqlDbType.Int) With {.Value = txt_int_fis_id.Text})
         _currentRow = _dataTable.Rows(0)
         Dim tit As Decimal
-        ' With no lines, the discount total in the text box is kept.
+        ' With no lines, the discount total is 0.
         If IsDBNull(_currentRow("Toplamİndirim")) Then
-            tit = txt_mny_toplamiskonto.Text
+            tit = 0
         Else
             For Each _currentRow In _dataTable.Rows
                 tit = _currentRow("Toplamİndirim")
@@ -381,9 +380,9 @@ Partial Public Class StockEntryForm
         _dataTable = tabloyaOku(sql, New SqlParameter("@fis_id", SqlDbType.Int) With {.Value = txt_int_fis_id.Text})
         _currentRow = _dataTable.Rows(0)
         Dim tkt As Decimal
-        ' With no lines, the VAT total in the text box is kept.
+        ' With no lines, the VAT total is 0.
         If IsDBNull(_currentRow("ToplamKdv")) Then
-            tkt = txt_mny_toplamkdvtutari.Text
+            tkt = 0
         Else
             For Each _currentRow In _dataTable.Rows
                 tkt = _currentRow("ToplamKdv")

@@ -353,7 +353,7 @@ Partial Public Class StockExitForm
 #Region "TOPLAM TUTAR HESAPLA"
     ''' <summary>
     ''' Sums tutar over all lines of the current voucher. A voucher with no lines gives NULL, and
-    ''' then the value already in txt_mny_toplamtutar is returned. It overwrites the shared
+    ''' then 0 is returned. It overwrites the shared
     ''' _stockTable and _stockRow.
     ''' </summary>
     Public Function toplamtutarhesapla()
@@ -365,7 +365,7 @@ Partial Public Class StockExitForm
         _stockTable = _database.oku_tabloya(sql)
         _stockRow = _stockTable.Rows(0)
         If IsDBNull(_stockRow("ToplamTutar")) Then
-            toplamtutar = CDec(txt_mny_toplamtutar.Text)
+            toplamtutar = 0
         Else
             For Each _stockRow In _stockTable.Rows
                 toplamtutar = CDec(_stockRow("ToplamTutar"))
@@ -381,8 +381,7 @@ Partial Public Class StockExitForm
 #Region "Toplam Miktar Hesapla"
     Public Function toplammiktarhesapla()
 
-        ' Integer sum, so it follows miktar as stored in tbl_stokhareket. With no lines it falls
-        ' back to txt_int_toplammiktar.
+        ' Integer sum, so it follows miktar as stored in tbl_stokhareket. With no lines it is 0.
         Dim toplammiktar As Integer
         sql = "SELECT SUM(miktar) AS ToplamMiktar  FROM tbl_stokhareket WHERE fis_id=" & CInt(txt_int_fis_id.Text)
 
@@ -390,7 +389,7 @@ Partial Public Class StockExitForm
         _stockTable = _database.oku_tabloya(sql)
         _stockRow = _stockTable.Rows(0)
         If IsDBNull(_stockRow("ToplamMiktar")) Then
-            toplammiktar = CInt(txt_int_toplammiktar.Text)
+            toplammiktar = 0
         Else
             For Each _stockRow In _stockTable.Rows
                 toplammiktar = CInt(_stockRow("ToplamMiktar"))
@@ -406,8 +405,7 @@ Partial Public Class StockExitForm
 #Region "TOPLAM Indirim Hesapla"
     Public Function toplamindirimhesapla()
 
-        ' With no lines, it falls back to the current txt_mny_toplamiskonto value. A non-numeric
-        ' value there makes CDec throw to the caller.
+        ' With no lines, it is 0.
         Dim toplamıskonto As Decimal
         sql = "SELECT SUM(indirimtutari) AS Toplamİndirim  FROM tbl_stokhareket WHERE fis_id=" & CInt(txt_int_fis_id.Text)
 
@@ -415,7 +413,7 @@ Partial Public Class StockExitForm
         _stockTable = _database.oku_tabloya(sql)
         _stockRow = _stockTable.Rows(0)
         If IsDBNull(_stockRow("Toplamİndirim")) Then
-            toplamıskonto = CDec(txt_mny_toplamiskonto.Text)
+            toplamıskonto = 0
         Else
             For Each _stockRow In _stockTable.Rows
                 toplamıskonto = CDec(_stockRow("Toplamİndirim"))
@@ -439,7 +437,7 @@ Partial Public Class StockExitForm
         _stockTable = _database.oku_tabloya(sql)
         _stockRow = _stockTable.Rows(0)
         If IsDBNull(_stockRow("ToplamKdv")) Then
-            toplamkdv = CDec(txt_mny_toplamkdvtutari.Text)
+            toplamkdv = 0
         Else
             For Each _stockRow In _stockTable.Rows
                 toplamkdv = CDec(_stockRow("ToplamKdv"))

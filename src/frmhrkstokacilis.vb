@@ -156,6 +156,7 @@ Public Class frmhrkstokacilis
                 cmd.Connection.Close()
                 ' Shown in Turkish format, so 1312,5 becomes "1.312,50".
                 txt_mny_tutar.Text = tutarihesapla().ToString("N2", CultureInfo.GetCultureInfo("tr-TR"))
+                txt_mny_toplamtutar.Text = toplamtutarhesapla()
                 txt_int_toplammiktar.Text = toplammiktarhesapla()
             Else
                 lbluyari.Text = ""
@@ -326,8 +327,7 @@ Public Class frmhrkstokacilis
         Return tutari
     End Function
     ''' <summary>
-    ''' Sums the saved line amounts of this voucher. With no lines SUM is NULL, and the value
-    ''' already in the total box is returned instead.
+    ''' Sums the saved line amounts of this voucher. With no lines SUM is NULL, and 0 is returned.
     ''' </summary>
     Public Function toplamtutarhesapla() As Decimal
         Dim toplamtutar As Decimal
@@ -335,7 +335,7 @@ Public Class frmhrkstokacilis
         dt = parametreliTabloyaOku(sql, New SqlParameter("@fis_id", SqlDbType.Int) With {.Value = txt_int_fis_id.Text})
         dr = dt.Rows(0)
         If IsDBNull(dr("ToplamTutar")) Then
-            toplamtutar = txt_mny_toplamtutar.Text
+            toplamtutar = 0
         Else
             For Each dr In dt.Rows
                 toplamtutar = dr("ToplamTutar")
@@ -352,7 +352,7 @@ Public Class frmhrkstokacilis
         dt = parametreliTabloyaOku(sql, New SqlParameter("@fis_id", SqlDbType.Int) With {.Value = txt_int_fis_id.Text})
         dr = dt.Rows(0)
         If IsDBNull(dr("ToplamMiktar")) Then
-            toplammiktar = txt_int_toplammiktar.Text
+            toplammiktar = 0
         Else
             For Each dr In dt.Rows
                 toplammiktar = dr("ToplamMiktar")
@@ -475,8 +475,8 @@ Public Class frmhrkstokacilis
     ''' </summary>
     Private Sub txt_nva_barkod_TextChanged(sender As Object, e As EventArgs) Handles txt_nva_barkod.TextChanged
         Try
-            Dim stoksql As String = "select * from view_stok where stok_id=@stok_id"
-            dt = parametreliTabloyaOku(stoksql, New SqlParameter("@stok_id", SqlDbType.Int) With {.Value = txt_nva_barkod.Text})
+            Dim stoksql As String = "select * from view_stok where barkod=@barkod"
+            dt = parametreliTabloyaOku(stoksql, New SqlParameter("@barkod", SqlDbType.NVarChar) With {.Value = txt_nva_barkod.Text})
             dr = dt.Rows(0)
             If dr("stok_id") IsNot Nothing Then
                 For Each dr In dt.Rows

@@ -246,9 +246,10 @@ Public Class StockSlipTests
         K(f, "btnstokekle").PerformClick()
     End Sub
 
+    ' A stock of its own at 10, VAT 18, with a numeric barcode as the stock card makes them.
     Private Shared Function YeniStok() As Integer
         Dim kod = "S10-" & Guid.NewGuid().ToString("N").Substring(0, 8)
-        Return CInt(Oku("insert into tbl_stok(barkod,stokkodu,stokadi,birim_id,kdv,alisfiyati,satisfiyati) values(@p0,@p1,@p1,1,18,10,10) select SCOPE_IDENTITY()", "B" & kod, kod).Rows(0)(0))
+        Return CInt(Oku("insert into tbl_stok(barkod,stokkodu,stokadi,birim_id,kdv,alisfiyati,satisfiyati) values(@p0,@p1,@p1,1,18,10,10) select SCOPE_IDENTITY()", CStr(200000000000L + DateTime.Now.Ticks Mod 100000000000L), kod).Rows(0)(0))
     End Function
 
     Private Shared Function YeniCari() As Integer

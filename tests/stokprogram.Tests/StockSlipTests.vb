@@ -126,8 +126,11 @@ Public Class StockSlipTests
                        f = Form(tur)
                        Assert.Equal("açıklama " & tur, K(f, "txt_nva_aciklama").Text)
                        Assert.Equal(If(tur = "acilis", 2, 1), Satirlar(K(f, "dgv_tbl_stokhareket")))
-                       f.Close()
+                       K(f, "btnfisliste").PerformClick()
+                       Assert.False(f.Visible)
+                       Assert.True(Forms.frmlststokfisleri.Visible)
                    Next
+                   Forms.frmlststokfisleri.Close()
                End Sub)
     End Sub
 

@@ -23,7 +23,7 @@ Partial Public Class StockEntryForm
         msk_dat_fistarihi.Text = Now.ToShortDateString
         _database.tarihduzelt(msk_dat_fistarihi)
         msk_dat_fissaati.Text = Now.ToLongTimeString
-        ddl_int_bolum_id.Text = ""
+        ddl_int_bolum_id.SelectedIndex = -1
         txt_nva_aciklama.Text = ""
         txt_int_cari_id.Text = ""
         txt_nva_carikodu.Text = ""

@@ -26,7 +26,6 @@ Public Class StockSlipTests
                    Dim ilk = K(f, "txt_int_fis_id").Text
                    K(f, "NewButton").PerformClick()
                    ' The emptied section box is picked again, as a user picks it from its list.
-                   K(f, "ddl_int_bolum_id").SelectedIndex = -1
                    K(f, "ddl_int_bolum_id").SelectedValue = 1
                    K(f, "ddl_int_depogiris_id").SelectedValue = 2
                    K(f, "ddl_int_odeme").SelectedValue = 2

@@ -34,29 +34,9 @@ Public Class InvoiceTests
         Return CInt(Sorgu("insert into tbl_cari(carikodu,cariadi) values(@k,@a) select SCOPE_IDENTITY()", P("@k", kod), P("@a", "Fatura Carisi")))
     End Function
 
-    Private Shared Function K(Of T As Control)(f As Form, ad As String) As T
-        Return CType(f.Controls.Find(ad, True).Single(), T)
-    End Function
-
     Private Shared Sub Bas(f As Form, ad As String)
         K(Of Button)(f, ad).PerformClick()
     End Sub
-
-    Private Shared Function Acik(Of T As Form)() As T
-        Return Application.OpenForms.OfType(Of T)().Single()
-    End Function
-
-    ''' <summary>A user's click on a grid row: the row becomes current, then CellClick is raised.</summary>
-    Private Shared Sub Tikla(dgv As DataGridView, kolon As String, deger As String, Optional olay As String = "OnCellClick")
-        Dim satir = dgv.Rows.Cast(Of DataGridViewRow)().First(Function(r) Not r.IsNewRow AndAlso CStr(r.Cells(kolon).Value) = deger)
-        Dim hucre = satir.Cells.Cast(Of DataGridViewCell)().First(Function(c) c.Visible)
-        dgv.CurrentCell = hucre
-        GetType(DataGridView).GetMethod(olay, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(dgv, {New DataGridViewCellEventArgs(hucre.ColumnIndex, satir.Index)})
-    End Sub
-
-    Private Shared Function Satirlar(dgv As DataGridView) As List(Of DataGridViewRow)
-        Return dgv.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).ToList()
-    End Function
 
     Private Shared Function Sayi(f As Form, ad As String) As Decimal
         Return CDec(K(Of TextBox)(f, ad).Text)

@@ -13,28 +13,8 @@ Public Class LookupFormsTests
         GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(dgv, {New DataGridViewCellEventArgs(1, satir)})
     End Sub
 
-    ' A user's click on a day of the calendar.
-    Private Shared Sub GunSec(takvim As MonthCalendar, gun As Date)
-        takvim.SetDate(gun)
-        GetType(MonthCalendar).GetMethod("OnDateSelected", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(takvim, {New DateRangeEventArgs(gun, gun)})
-    End Sub
-
     Private Shared Function Satir(dgv As DataGridView, sutun As String, deger As String) As Integer
         Return dgv.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(sutun).Value) = deger).Index
-    End Function
-
-    Private Shared Function Acik(Of T As Form)() As T
-        Return Application.OpenForms.OfType(Of T)().Single()
-    End Function
-
-    Private Shared Function Oku(sql As String, ParamArray degerler() As Object) As Object
-        Using conn = New veritabani().CreateConnectionFromSettings(), cmd As New SqlCommand(sql, conn)
-            For i = 0 To degerler.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i, degerler(i))
-            Next
-            conn.Open()
-            Return cmd.ExecuteScalar()
-        End Using
     End Function
 
     Private Shared Function Ad(onek As String) As String
@@ -50,7 +30,7 @@ Public Class LookupFormsTests
         Ui.Run(Sub()
                    Ui.LogIn()
                    Dim kod = Ad("T4C")
-                   Oku("insert into tbl_cari(carikodu,cariadi) values(@p0,@p1)", kod, "Deneme Cari")
+                   Deger("insert into tbl_cari(carikodu,cariadi) values(@p0,@p1)", kod, "Deneme Cari")
                    Dim fis = Forms.StockEntryForm
                    fis.Show()
                    fis.btncarikartac.PerformClick()
@@ -118,7 +98,7 @@ Public Class LookupFormsTests
                    depo.btnguncelle.PerformClick()
                    Tikla(depo.dgv_sbt_depo, Satir(depo.dgv_sbt_depo, "depoadi", adi & "B"))
                    depo.btnsil.PerformClick()
-                   Assert.Equal(0, CInt(Oku("select count(*) from sbt_depo where depoadi like @p0", adi & "%")))
+                   Assert.Equal(0, CInt(Deger("select count(*) from sbt_depo where depoadi like @p0", adi & "%")))
                    depo.Close()
                    Forms.frmtblmalzemekayit.Close()
                End Sub)
@@ -155,7 +135,7 @@ Public Class LookupFormsTests
                    Dim adi = Ad("Grup")
                    grup.txt_nva_stokgrubu.Text = adi
                    grup.btnkaydet.PerformClick()
-                   Assert.Equal(0, CInt(Oku("select ust_id from sbt_stokgrubu where stokgrubu=@p0", adi)))
+                   Assert.Equal(0, CInt(Deger("select ust_id from sbt_stokgrubu where stokgrubu=@p0", adi)))
                    kart.Close()
                    Forms.frmtblmalzemekayit.Show()
                    Assert.Contains(adi, Gorunenler(Forms.frmtblmalzemekayit.ddl_int_stokgrubu_id))
@@ -169,8 +149,8 @@ Public Class LookupFormsTests
         Ui.Run(Sub()
                    Ui.LogIn()
                    Dim grupadi = Ad("Grup")
-                   Oku("insert into sbt_stokgrubu(stokgrubu,ust_id) values(@p0,0)", grupadi)
-                   Dim grup_id = CInt(Oku("select stokgrubu_id from sbt_stokgrubu where stokgrubu=@p0", grupadi))
+                   Deger("insert into sbt_stokgrubu(stokgrubu,ust_id) values(@p0,0)", grupadi)
+                   Dim grup_id = CInt(Deger("select stokgrubu_id from sbt_stokgrubu where stokgrubu=@p0", grupadi))
                    Dim kart = Forms.frmtblmalzemekayit
                    kart.Show()
                    kart.btnstokaltgrubu.PerformClick()

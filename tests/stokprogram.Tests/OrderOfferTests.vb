@@ -42,12 +42,6 @@ Public Class OrderOfferTests
         Tikla(grid, grid.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(kolon).Value) = id).Index, "OnCellDoubleClick")
     End Sub
 
-    ''' <summary>Picks the stock in the StockEntryListForm the form's stock button opened, as a click on its row.</summary>
-    Private Shared Sub StokSec(stok As Integer)
-        Dim g = Application.OpenForms.OfType(Of StockEntryListForm)().Last().dgv_tbl_malzemeliste
-        Tikla(g, g.Rows.Cast(Of DataGridViewRow)().First(Function(r) CInt(r.Cells("stok_id").Value) = stok).Index, "OnCellClick")
-    End Sub
-
     ''' <summary>A click on a day of the date picker the form's date button opened.</summary>
     Private Shared Sub GunSec(gun As Date)
         Dim takvim = Forms.DateTimeForm.MonthCalendar1

@@ -6,40 +6,13 @@ Imports stokprogram
 ' dispatch notes (from the dispatch note list), each driven through its list's buttons.
 <Collection("ui")>
 Public Class ReturnAndDispatchTests
-    Private Shared Function Oku(sql As String, ParamArray degerler() As Object) As Object
-        Using con = New veritabani().CreateConnectionFromSettings(), cmd As New SqlCommand(sql, con)
-            For i = 0 To degerler.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i, degerler(i))
-            Next
-            con.Open()
-            Return cmd.ExecuteScalar()
-        End Using
-    End Function
-
     ''' <summary>Logs in and adds a customer and an item (purchase 10, sales 20, VAT 18) of its own.</summary>
     Private Shared Function Hazirla(ByRef stok As Integer) As Integer
         Ui.LogIn()
         Dim kod = DateTime.Now.Ticks.ToString().Substring(8)
-        stok = CInt(Oku("insert into tbl_stok(barkod,stokkodu,stokadi,birim_id,kdv,alisfiyati,satisfiyati,alisparabirimi_id,satisparabirimi_id) values(@p0,@p1,@p2,1,18,10,20,1,1) select SCOPE_IDENTITY()",
+        stok = CInt(Deger("insert into tbl_stok(barkod,stokkodu,stokadi,birim_id,kdv,alisfiyati,satisfiyati,alisparabirimi_id,satisparabirimi_id) values(@p0,@p1,@p2,1,18,10,20,1,1) select SCOPE_IDENTITY()",
                         kod, "T" & kod, "Test Stok " & kod))
-        Return CInt(Oku("insert into tbl_cari(carikodu,cariadi) values(@p0,@p1) select SCOPE_IDENTITY()", "C" & kod, "Test Cari " & kod))
-    End Function
-
-    ''' <summary>A user's click on a grid row: the row becomes current, then the event is raised.</summary>
-    Private Shared Sub Tikla(grid As DataGridView, kolon As String, id As String, Optional olay As String = "OnCellClick")
-        Dim satir = grid.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(kolon).Value) = id)
-        grid.CurrentCell = satir.Cells(kolon)
-        GetType(DataGridView).GetMethod(olay, BindingFlags.NonPublic Or BindingFlags.Instance).
-            Invoke(grid, {New DataGridViewCellEventArgs(satir.Cells(kolon).ColumnIndex, satir.Index)})
-    End Sub
-
-    Private Shared Function Satirlar(grid As DataGridView) As List(Of DataGridViewRow)
-        Return grid.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).ToList()
-    End Function
-
-    ''' <summary>A control of the form by its designer name (both editors of a list share the names used here).</summary>
-    Private Shared Function K(Of T As Control)(form As Form, ad As String) As T
-        Return CType(form.Controls.Find(ad, True).Single(), T)
+        Return CInt(Deger("insert into tbl_cari(carikodu,cariadi) values(@p0,@p1) select SCOPE_IDENTITY()", "C" & kod, "Test Cari " & kod))
     End Function
 
     ''' <summary>Two lines of the item, 2 and 3 pieces; the grand total is price x 5 with 18% VAT.</summary>
@@ -115,7 +88,7 @@ Public Class ReturnAndDispatchTests
         Assert.Single(Satirlar(K(Of DataGridView)(form, "dgv_tbl_stokhareket")))
         K(Of TextBox)(form, "txt_nva_aciklama").Text = "düzeltildi"
         K(Of Button)(form, kaydet).PerformClick()
-        Assert.Equal("düzeltildi", Oku("select aciklama from " & tablo & " where " & kolon & "=@p0", CInt(id)))
+        Assert.Equal("düzeltildi", Deger("select aciklama from " & tablo & " where " & kolon & "=@p0", CInt(id)))
 
         Tikla(K(Of DataGridView)(liste(), grid), kolon, id)
         ac(K(Of DataGridView)(liste(), grid))
@@ -125,7 +98,7 @@ Public Class ReturnAndDispatchTests
 
         Tikla(K(Of DataGridView)(liste(), grid), kolon, id)
         K(Of Button)(liste(), sil).PerformClick()
-        Assert.Null(Oku("select " & kolon & " from " & tablo & " where " & kolon & "=@p0", CInt(id)))
+        Assert.Null(Deger("select " & kolon & " from " & tablo & " where " & kolon & "=@p0", CInt(id)))
         liste().Close()
     End Sub
 
@@ -176,9 +149,9 @@ Public Class ReturnAndDispatchTests
         Dim stok As Integer
         Dim cari = Hazirla(stok)
         Forms.onmuhasebe.IrsaliyeListesiToolStripMenuItem.PerformClick()
-        Dim enBuyuk = CInt(Oku("select coalesce(max(convert(int,faturano)),0) from tbl_fatura"))
-        Oku("insert into tbl_fatura(faturano,faturaislemturu_id,faturatarihi) values(@p0,@p1,@p2)", CStr(enBuyuk + 100), 5 - tur, Date.Today)
-        Dim beklenen = CStr(CInt(Oku("select coalesce(max(convert(int,faturano)),0) from tbl_fatura where faturaislemturu_id=@p0", tur)) + 1)
+        Dim enBuyuk = CInt(Deger("select coalesce(max(convert(int,faturano)),0) from tbl_fatura"))
+        Deger("insert into tbl_fatura(faturano,faturaislemturu_id,faturatarihi) values(@p0,@p1,@p2)", CStr(enBuyuk + 100), 5 - tur, Date.Today)
+        Dim beklenen = CStr(CInt(Deger("select coalesce(max(convert(int,faturano)),0) from tbl_fatura where faturaislemturu_id=@p0", tur)) + 1)
         K(Of Button)(Forms.frmlstirsaliye, yeni).PerformClick()
         Dim form = editor()
         K(Of TextBox)(form, "txt_int_cari_id").Text = cari
@@ -197,9 +170,9 @@ Public Class ReturnAndDispatchTests
         Assert.Equal(beklenen, K(Of TextBox)(f, "txt_nva_faturano").Text)
         Assert.Equal(2, Satirlar(K(Of DataGridView)(f, "dgv_tbl_stokhareket")).Count)
         K(Of Button)(f, "btnfaturaguncelle").PerformClick()
-        Dim faturaId = Oku("select fatura_id from tbl_fatura where faturano=@p0 and faturaislemturu_id=@p1", beklenen, tur)
-        Assert.Equal(2, CInt(Oku("select count(*) from tbl_stokhareket where irsaliye_id=@p0 and fatura_id=@p1", CInt(id), faturaId)))
-        Assert.Equal("F", Oku("select durumu from tbl_irsaliye where irsaliye_id=@p0", CInt(id)))
+        Dim faturaId = Deger("select fatura_id from tbl_fatura where faturano=@p0 and faturaislemturu_id=@p1", beklenen, tur)
+        Assert.Equal(2, CInt(Deger("select count(*) from tbl_stokhareket where irsaliye_id=@p0 and fatura_id=@p1", CInt(id), faturaId)))
+        Assert.Equal("F", Deger("select durumu from tbl_irsaliye where irsaliye_id=@p0", CInt(id)))
 
         ' Invoiced once, the note opens that same invoice again, with its type set.
         Forms.frmlstfaturaliste.Close()
@@ -238,12 +211,12 @@ Public Class ReturnAndDispatchTests
     Private Shared Function IkiBelge(tablo As String, ad As String, ByRef cariadi As String, ByRef stokadi As String) As Integer()
         Dim stok As Integer
         Dim cari = Hazirla(stok)
-        cariadi = CStr(Oku("select cariadi from tbl_cari where cari_id=@p0", cari))
-        stokadi = CStr(Oku("select stokadi from tbl_stok where stok_id=@p0", stok))
+        cariadi = CStr(Deger("select cariadi from tbl_cari where cari_id=@p0", cari))
+        stokadi = CStr(Deger("select stokadi from tbl_stok where stok_id=@p0", stok))
         Dim ekle = "set dateformat dmy insert into " & tablo & "(" & ad & "no," & ad & "tarihi," & ad & "saati,vadetarihi,depocikis_id,depogiris_id,cari_id," & ad & "islemturu_id) values(@p0,@p1,'10:00',@p1,@p2,@p3,@p4,@p5) select SCOPE_IDENTITY()"
-        Dim ilk = CInt(Oku(ekle, "9" & cari, "01.02.2026", 1, 0, cari, 2))
-        Dim ikinci = CInt(Oku(ekle, "8" & cari, "02.02.2026", 0, 2, cari, 3))
-        Oku("insert into tbl_stokhareket(stok_id," & ad & "_id) values(@p0,@p1)", stok, ilk)
+        Dim ilk = CInt(Deger(ekle, "9" & cari, "01.02.2026", 1, 0, cari, 2))
+        Dim ikinci = CInt(Deger(ekle, "8" & cari, "02.02.2026", 0, 2, cari, 3))
+        Deger("insert into tbl_stokhareket(stok_id," & ad & "_id) values(@p0,@p1)", stok, ilk)
         Return {ilk, ikinci}
     End Function
 
@@ -266,7 +239,7 @@ Public Class ReturnAndDispatchTests
                    Assert.Equal(2, Satirlar(grid).Count)
                    liste.txt_nva_malzemeadi.Text = stokadi
                    Assert.Equal({ids(0)}, Gorunen(grid, "iade_id", ids))
-                   liste.txt_nva_iadeno.Text = CStr(Oku("select iadeno from tbl_iade where iade_id=@p0", ids(1)))
+                   liste.txt_nva_iadeno.Text = CStr(Deger("select iadeno from tbl_iade where iade_id=@p0", ids(1)))
                    Assert.Equal({ids(1)}, Gorunen(grid, "iade_id", ids))
                    liste.msk_dat_faturatarihi.Text = "01.02.2026"
                    Assert.Equal({ids(0)}, Gorunen(grid, "iade_id", ids))
@@ -294,7 +267,7 @@ Public Class ReturnAndDispatchTests
                    Assert.Equal(2, Satirlar(grid).Count)
                    liste.txt_nva_stokadi.Text = stokadi
                    Assert.Equal({ids(0)}, Gorunen(grid, "irsaliye_id", ids))
-                   liste.txt_nva_irsaliyeno.Text = CStr(Oku("select irsaliyeno from tbl_irsaliye where irsaliye_id=@p0", ids(1)))
+                   liste.txt_nva_irsaliyeno.Text = CStr(Deger("select irsaliyeno from tbl_irsaliye where irsaliye_id=@p0", ids(1)))
                    Assert.Equal({ids(1)}, Gorunen(grid, "irsaliye_id", ids))
                    liste.msk_dat_fistarihi.Text = "01.02.2026"
                    Assert.Equal({ids(0)}, Gorunen(grid, "irsaliye_id", ids))
@@ -307,10 +280,6 @@ Public Class ReturnAndDispatchTests
                    liste.Close()
                End Sub)
     End Sub
-    Private Shared Function Acik(Of T As Form)() As T
-        Return Application.OpenForms.OfType(Of T)().Last()
-    End Function
-
     ''' <summary>
     ''' A sales return gets its customer and its item from the pickers, the item's wholesale and
     ''' retail sales prices from the price box's menu, the dollar rate of the day for a line in
@@ -321,14 +290,14 @@ Public Class ReturnAndDispatchTests
         Ui.Run(Sub()
                    Dim stok As Integer
                    Dim cari = Hazirla(stok)
-                   Oku("update tbl_stok set toptansatisfiyati=15 where stok_id=@p0", stok)
+                   Deger("update tbl_stok set toptansatisfiyati=15 where stok_id=@p0", stok)
                    Forms.onmuhasebe.IadeListesiToolStripMenuItem.PerformClick()
                    Forms.frmlstiade.btnalisfaturasi.PerformClick()
                    Dim iade = Forms.frmhrkiadesatistan
 
                    iade.btncarikartac.PerformClick()
                    Dim cariler = Acik(Of CustomerListForm)()
-                   cariler.txtara.Text = CStr(Oku("select carikodu from tbl_cari where cari_id=@p0", cari))
+                   cariler.txtara.Text = CStr(Deger("select carikodu from tbl_cari where cari_id=@p0", cari))
                    Tikla(cariler.dgv_view_cari, "cari_id", CStr(cari))
                    Assert.Equal(CStr(cari), iade.txt_int_cari_id.Text)
                    Assert.StartsWith("Test Cari", iade.txt_nva_cariadi.Text)
@@ -349,7 +318,7 @@ Public Class ReturnAndDispatchTests
                    End While
                    iade.btnstokekle.PerformClick()
                    ' Twenty dollars at the day's rate in stubs/tcmb/kurlar/today.xml (42.4914).
-                   Assert.Equal(849.828D, CDec(Oku("select tlbirimfiyat from tbl_stokhareket where iade_id=@p0", CInt(iade.txt_int_iade_id.Text))))
+                   Assert.Equal(849.828D, CDec(Deger("select tlbirimfiyat from tbl_stokhareket where iade_id=@p0", CInt(iade.txt_int_iade_id.Text))))
 
                    iade.btnfaturatarihsec.PerformClick()
                    GunSec(Acik(Of DateTimeForm)().MonthCalendar1, New Date(2026, 3, 5))
@@ -361,12 +330,6 @@ Public Class ReturnAndDispatchTests
                End Sub)
     End Sub
 
-    ''' <summary>A user's click on a day of the calendar.</summary>
-    Private Shared Sub GunSec(takvim As MonthCalendar, gun As Date)
-        takvim.SetDate(gun)
-        GetType(MonthCalendar).GetMethod("OnDateSelected", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(takvim, {New DateRangeEventArgs(gun, gun)})
-    End Sub
-
     ''' <summary>An incoming note takes the item typed by its barcode, with its purchase price.</summary>
     <Fact>
     Public Sub AlimIrsaliyesi_BarkodlaStokGelir()
@@ -376,7 +339,7 @@ Public Class ReturnAndDispatchTests
                    Forms.onmuhasebe.IrsaliyeListesiToolStripMenuItem.PerformClick()
                    Forms.frmlstirsaliye.btngirisfisi.PerformClick()
                    Dim irsaliye = Forms.frmhrkirsaliyegiris
-                   irsaliye.txt_nva_barkod.Text = CStr(Oku("select barkod from tbl_stok where stok_id=@p0", stok))
+                   irsaliye.txt_nva_barkod.Text = CStr(Deger("select barkod from tbl_stok where stok_id=@p0", stok))
                    Assert.Equal(CStr(stok), irsaliye.txt_int_stok_id.Text)
                    Assert.Equal(10D, CDec(irsaliye.txt_mny_birimfiyat.Text))
                    irsaliye.Close()
@@ -438,9 +401,9 @@ Public Class ReturnAndDispatchTests
                    Ui.LogIn()
                    For Each ad In {"iade", "irsaliye"}
                        Dim tablo = "tbl_" & ad
-                       Dim enBuyuk = CInt(Oku("select coalesce(max(convert(int," & ad & "no)),0) from " & tablo))
-                       Oku("insert into " & tablo & "(" & ad & "no," & ad & "islemturu_id," & ad & "tarihi,vadetarihi,aciklama) values(@p0,3,@p1,@p1,'')", CStr(enBuyuk + 100), Date.Today)
-                       Dim sonraki = CStr(CInt(Oku("select coalesce(max(convert(int," & ad & "no)),0) from " & tablo & " where " & ad & "islemturu_id=2")) + 1)
+                       Dim enBuyuk = CInt(Deger("select coalesce(max(convert(int," & ad & "no)),0) from " & tablo))
+                       Deger("insert into " & tablo & "(" & ad & "no," & ad & "islemturu_id," & ad & "tarihi,vadetarihi,aciklama) values(@p0,3,@p1,@p1,'')", CStr(enBuyuk + 100), Date.Today)
+                       Dim sonraki = CStr(CInt(Deger("select coalesce(max(convert(int," & ad & "no)),0) from " & tablo & " where " & ad & "islemturu_id=2")) + 1)
                        Dim no As String
                        If ad = "iade" Then
                            Forms.onmuhasebe.IadeListesiToolStripMenuItem.PerformClick()

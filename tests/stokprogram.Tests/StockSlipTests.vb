@@ -265,23 +265,8 @@ Public Class StockSlipTests
         GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(g.CurrentCell.ColumnIndex, r0.Index)})
     End Sub
 
-    Private Shared Sub StokSec(stok As Integer)
-        Tikla(Application.OpenForms.OfType(Of StockEntryListForm)().Last().dgv_tbl_malzemeliste, "stok_id", stok)
-    End Sub
-
     Private Shared Function Satirlar(g As DataGridView) As Integer
         Return g.Rows.Cast(Of DataGridViewRow)().Count(Function(r) Not r.IsNewRow)
     End Function
 
-    Private Shared Function Oku(sql As String, ParamArray degerler As Object()) As DataTable
-        Using cmd As New SqlCommand(sql, New veritabani().bag())
-            For i = 0 To degerler.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i, degerler(i))
-            Next
-            Dim dt As New DataTable
-            Dim da As New SqlDataAdapter(cmd)
-            da.Fill(dt)
-            Return dt
-        End Using
-    End Function
 End Class

@@ -105,4 +105,39 @@ Public Module Ui
         g.CurrentCell = satir.Cells("stokadi")
         GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(g.CurrentCell.ColumnIndex, satir.Index)})
     End Sub
+
+    ''' <summary>The first value a query gives; its values are @p0, @p1… as in Oku.</summary>
+    Public Function Deger(sql As String, ParamArray degerler As Object()) As Object
+        Dim dt = Oku(sql, degerler)
+        Return If(dt.Rows.Count = 0, Nothing, dt.Rows(0)(0))
+    End Function
+
+    ''' <summary>The open form of this class that was opened last.</summary>
+    Public Function Acik(Of T As Form)() As T
+        Return Application.OpenForms.OfType(Of T)().Last()
+    End Function
+
+    ''' <summary>A control of the form by its designer name.</summary>
+    Public Function K(Of T As Control)(f As Form, ad As String) As T
+        Return CType(f.Controls.Find(ad, True).Single(), T)
+    End Function
+
+    ''' <summary>A user's click on the grid row whose column holds this value: the row becomes current, then the event is raised.</summary>
+    Public Sub Tikla(grid As DataGridView, kolon As String, deger As String, Optional olay As String = "OnCellClick")
+        Dim satir = grid.Rows.Cast(Of DataGridViewRow)().First(Function(r) Not r.IsNewRow AndAlso CStr(r.Cells(kolon).Value) = deger)
+        Dim hucre = satir.Cells.Cast(Of DataGridViewCell)().First(Function(c) c.Visible)
+        grid.CurrentCell = hucre
+        GetType(DataGridView).GetMethod(olay, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New DataGridViewCellEventArgs(hucre.ColumnIndex, satir.Index)})
+    End Sub
+
+    ''' <summary>The grid's rows without the new-row line.</summary>
+    Public Function Satirlar(grid As DataGridView) As List(Of DataGridViewRow)
+        Return grid.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).ToList()
+    End Function
+
+    ''' <summary>A user's click on a day of the calendar.</summary>
+    Public Sub GunSec(takvim As MonthCalendar, gun As Date)
+        takvim.SetDate(gun)
+        GetType(MonthCalendar).GetMethod("OnDateSelected", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(takvim, {New DateRangeEventArgs(gun, gun)})
+    End Sub
 End Module

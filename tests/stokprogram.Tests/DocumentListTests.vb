@@ -5,16 +5,6 @@ Imports stokprogram
 ' reopened by double-click with its two lines.
 <Collection("ui")>
 Public Class DocumentListTests
-    Private Shared Function Ekle(sql As String, ParamArray prm() As SqlParameter) As Integer
-        Using con = New veritabani().CreateConnectionFromSettings()
-            Using cmd As New SqlCommand(sql & " select SCOPE_IDENTITY()", con)
-                cmd.Parameters.AddRange(prm)
-                con.Open()
-                Return CInt(cmd.ExecuteScalar())
-            End Using
-        End Using
-    End Function
-
     ''' <summary>Logs in and adds a customer and an item (price 10, VAT 18) of its own.</summary>
     Private Shared Function Hazirla(ByRef stok As Integer) As Integer
         Ui.LogIn()

@@ -7,16 +7,6 @@ Imports stokprogram
 ' controls alike, so a test reaches them by name.
 <Collection("ui")>
 Public Class InvoiceTests
-    Private Shared Function Sorgu(sql As String, ParamArray prm() As SqlParameter) As Object
-        Using con = New veritabani().CreateConnectionFromSettings()
-            Using cmd As New SqlCommand(sql, con)
-                cmd.Parameters.AddRange(prm)
-                con.Open()
-                Return cmd.ExecuteScalar()
-            End Using
-        End Using
-    End Function
-
     Private Shared Function P(ad As String, deger As Object) As SqlParameter
         Return New SqlParameter(ad, deger)
     End Function

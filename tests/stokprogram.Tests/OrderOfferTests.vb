@@ -6,16 +6,6 @@ Imports stokprogram
 ' with "New", saved, reopened from the list and converted; the result carries the same lines and totals.
 <Collection("ui")>
 Public Class OrderOfferTests
-    Private Shared Function Ekle(sql As String, ParamArray prm() As SqlParameter) As Integer
-        Using con = New veritabani().CreateConnectionFromSettings()
-            Using cmd As New SqlCommand(sql & " select SCOPE_IDENTITY()", con)
-                cmd.Parameters.AddRange(prm)
-                con.Open()
-                Return CInt(cmd.ExecuteScalar())
-            End Using
-        End Using
-    End Function
-
     ''' <summary>Logs in and adds a customer and an item (price 10, VAT 18) with its own name and barcode.</summary>
     Private Shared Function Hazirla(ByRef stok As Integer, ByRef barkod As String) As Integer
         Ui.LogIn()

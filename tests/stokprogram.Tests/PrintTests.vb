@@ -5,16 +5,6 @@ Imports stokprogram
 ' selected; a Tasarla button shows the registered columns.
 <Collection("ui")>
 Public Class PrintTests
-    Private Shared Function Sorgu(sql As String, ParamArray prm() As SqlParameter) As Object
-        Using con = New veritabani().CreateConnectionFromSettings()
-            Using cmd As New SqlCommand(sql, con)
-                cmd.Parameters.AddRange(prm)
-                con.Open()
-                Return cmd.ExecuteScalar()
-            End Using
-        End Using
-    End Function
-
     Private Shared Function Idler(sql As String, ParamArray prm() As SqlParameter) As List(Of Integer)
         Dim liste As New List(Of Integer)
         Using con = New veritabani().CreateConnectionFromSettings()

@@ -140,4 +140,20 @@ Public Module Ui
         takvim.SetDate(gun)
         GetType(MonthCalendar).GetMethod("OnDateSelected", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(takvim, {New DateRangeEventArgs(gun, gun)})
     End Sub
+
+    ''' <summary>The first value a query gives, with named parameters.</summary>
+    Public Function Sorgu(sql As String, ParamArray prm() As SqlClient.SqlParameter) As Object
+        Using con = New Global.stokprogram.veritabani().CreateConnectionFromSettings()
+            Using cmd As New SqlClient.SqlCommand(sql, con)
+                cmd.Parameters.AddRange(prm)
+                con.Open()
+                Return cmd.ExecuteScalar()
+            End Using
+        End Using
+    End Function
+
+    ''' <summary>Inserts a row and gives its new id.</summary>
+    Public Function Ekle(sql As String, ParamArray prm() As SqlClient.SqlParameter) As Integer
+        Return CInt(Sorgu(sql & " select SCOPE_IDENTITY()", prm))
+    End Function
 End Module

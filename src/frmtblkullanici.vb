@@ -186,7 +186,7 @@ Public Class frmtblkullanici
                     txt_nva_adres.Text = dr("adres").ToString()
 
                     txt_nva_email.Text = dr("email").ToString()
-                    ddl_int_kullaniciyetki_id.SelectedValue = dr("kullaniciyetki_id").ToString()
+                    ddl_int_kullaniciyetki_id.SelectedValue = dr("kullaniciyetki_id")
 
                 Next
 

@@ -289,9 +289,6 @@ Public Class frmtblmalzemekayit
             End If
         Catch ex As Exception
             lbluyari.Text = ex.Message
-            If lbluyari.Text <> "" Then
-                lbluyari.Text = ""
-            End If
         End Try
     End Sub
 
@@ -443,10 +440,10 @@ Public Class frmtblmalzemekayit
                     txt_nva_stokkodu.Text = drr("stokkodu").ToString
                     txt_nva_stokadi.Text = drr("stokadi").ToString
                     txt_nva_ozelkod.Text = drr("ozelkod").ToString
-                    ddl_int_stokgrubu_id.SelectedValue = drr("stokgrubu_id").ToString
-                    ddl_int_stokaltgrubu_id.SelectedValue = drr("stokaltgrubu_id").ToString
-                    ddl_int_birim_id.SelectedValue = drr("birim_id").ToString
-                    ddl_int_depo_id.SelectedValue = drr("depo_id").ToString
+                    ddl_int_stokgrubu_id.SelectedValue = drr("stokgrubu_id")
+                    ddl_int_stokaltgrubu_id.SelectedValue = drr("stokaltgrubu_id")
+                    ddl_int_birim_id.SelectedValue = drr("birim_id")
+                    ddl_int_depo_id.SelectedValue = drr("depo_id")
                     txt_nva_raf.Text = drr("raf").ToString
                     txt_nva_goz.Text = drr("goz").ToString
                     txt_int_minumumseviye.Text = drr("minumumseviye").ToString
@@ -498,7 +495,7 @@ Public Class frmtblmalzemekayit
                 Dim kmt As New SqlCommand
                 Dim mstream As New System.IO.MemoryStream
 
-                pcbxstok.Image.Save(mstream, pcbxstok.Image.RawFormat)
+                If pcbxstok.Image IsNot Nothing Then pcbxstok.Image.Save(mstream, pcbxstok.Image.RawFormat)
                 kmt.Connection = vtb.CreateConnectionFromSettings()
                 kmt.CommandText = "update tbl_stok set barkod=@barkod,stokkodu=@stokkodu,stokadi=@stokadi,birim_id=@birim_id,ozelkod=@ozelkod,stokgrubu_id=@stokgrubu_id,stokaltgrubu_id=@stokaltgrubu_id,raf=@raf,goz=@goz,depo_id=@depo_id,minumumseviye=@minumumseviye,alisfiyati=@alisfiyati,alisparabirimi_id=@alisparabirimi_id,tlalisfiyati=@tlalisfiyati,toptanalisfiyati=@toptanalisfiyati,satisfiyati=@satisfiyati,satisparabirimi_id=@satisparabirimi_id,tlsatisfiyati=@tlsatisfiyati,toptansatisfiyati=@toptansatisfiyati,kdv=@kdv,ozellikler=@ozellikler,resim1=@resim1 where stok_id=" & dgv_tbl_malzeme.CurrentRow.Cells("stok_id").Value.ToString & ""
                 kmt.Parameters.Add("@barkod", SqlDbType.NVarChar).Value = txt_nva_barkod.Text

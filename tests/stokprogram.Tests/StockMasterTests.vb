@@ -5,24 +5,6 @@ Imports stokprogram
 ' the main menu.
 <Collection("ui")>
 Public Class StockMasterTests
-    Friend Shared Function Oku(sql As String, ParamArray prm() As SqlParameter) As Object
-        Using con = New veritabani().CreateConnectionFromSettings()
-            Using cmd As New SqlCommand(sql, con)
-                cmd.Parameters.AddRange(prm)
-                con.Open()
-                Return cmd.ExecuteScalar()
-            End Using
-        End Using
-    End Function
-
-    ''' <summary>Clicks the grid row whose column holds the value, as a user clicks a cell.</summary>
-    Friend Shared Sub Tikla(grid As DataGridView, kolon As String, deger As Object)
-        Dim satir = grid.Rows.Cast(Of DataGridViewRow)().First(Function(r) Not r.IsNewRow AndAlso CStr(r.Cells(kolon).Value) = CStr(deger))
-        grid.CurrentCell = satir.Cells(kolon)
-        GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
-            Invoke(grid, {New DataGridViewCellEventArgs(satir.Cells(kolon).ColumnIndex, satir.Index)})
-    End Sub
-
     Friend Shared Function Satirlar(grid As DataGridView, kolon As String) As String()
         Return grid.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(kolon).Value)).ToArray()
     End Function
@@ -74,7 +56,7 @@ Public Class StockMasterTests
                    Assert.Equal("Merkez Depo", satir.Cells("depoadi").Value)
                    Assert.Equal(barkod, satir.Cells("barkod").Value)
                    Assert.NotEqual("", barkod)
-                   Dim resim1 = CType(Oku("select resim1 from tbl_stok where stok_id=@id", New SqlParameter("@id", satir.Cells("stok_id").Value)), Byte())
+                   Dim resim1 = CType(Sorgu("select resim1 from tbl_stok where stok_id=@id", New SqlParameter("@id", satir.Cells("stok_id").Value)), Byte())
                    Using m As New IO.MemoryStream(resim1), b As New Drawing.Bitmap(m)
                        Assert.Equal(Drawing.Color.Red.ToArgb(), b.GetPixel(1, 1).ToArgb())
                    End Using
@@ -88,7 +70,7 @@ Public Class StockMasterTests
                    Ui.LogIn()
                    ' A card saved without a picture, as the other screens' cards are.
                    Dim resimsiz = YeniAd("Resimsiz")
-                   Oku("insert into tbl_stok(barkod,stokadi,birim_id,stokgrubu_id,stokaltgrubu_id,depo_id,kdv) values(@b,@a,1,1,2,2,18)",
+                   Sorgu("insert into tbl_stok(barkod,stokadi,birim_id,stokgrubu_id,stokaltgrubu_id,depo_id,kdv) values(@b,@a,1,1,2,2,18)",
                        New SqlParameter("@b", resimsiz.Substring(resimsiz.Length - 6)), New SqlParameter("@a", resimsiz))
                    Forms.onmuhasebe.StokKartlariToolStripMenuItem.PerformClick()
                    Dim kart = Forms.frmtblmalzemekayit
@@ -123,7 +105,7 @@ Public Class StockMasterTests
                    Tikla(kart.dgv_tbl_malzeme, "stokadi", ad)
                    kart.btnsil.PerformClick()
                    Assert.Equal("", kart.lbluyari.Text)
-                   Assert.Equal(0, CInt(Oku("select count(*) from tbl_stok where stokadi=@a", New SqlParameter("@a", ad))))
+                   Assert.Equal(0, CInt(Sorgu("select count(*) from tbl_stok where stokadi=@a", New SqlParameter("@a", ad))))
 
                    ' Nothing left to delete: the failure is shown, not wiped.
                    kart.txtara.Text = ad
@@ -175,7 +157,7 @@ Public Class StockMasterTests
         Ui.Run(Sub()
                    Ui.LogIn()
                    Dim ad = YeniAd("Secim")
-                   Dim id = CInt(Oku("insert into tbl_stok(barkod,stokadi,birim_id,stokgrubu_id,stokaltgrubu_id,depo_id,kdv) values(@b,@a,1,1,2,2,18) select SCOPE_IDENTITY()",
+                   Dim id = CInt(Sorgu("insert into tbl_stok(barkod,stokadi,birim_id,stokgrubu_id,stokaltgrubu_id,depo_id,kdv) values(@b,@a,1,1,2,2,18) select SCOPE_IDENTITY()",
                                      New SqlParameter("@b", ad.Substring(ad.Length - 6)), New SqlParameter("@a", ad)))
                    For Each hedef In Hedefler
                        For Each karttan In {False, True}
@@ -202,7 +184,7 @@ Public Class StockMasterTests
         Ui.Run(Sub()
                    Ui.LogIn()
                    Dim ad = YeniAd("Liste")
-                   Oku("insert into tbl_stok(barkod,stokadi,birim_id,stokgrubu_id,stokaltgrubu_id,depo_id,kdv,alisfiyati,satisfiyati) values(@b,@a,1,1,2,2,18,1234.5,2000)",
+                   Sorgu("insert into tbl_stok(barkod,stokadi,birim_id,stokgrubu_id,stokaltgrubu_id,depo_id,kdv,alisfiyati,satisfiyati) values(@b,@a,1,1,2,2,18,1234.5,2000)",
                        New SqlParameter("@b", ad.Substring(ad.Length - 6)), New SqlParameter("@a", ad))
                    Forms.onmuhasebe.StokListesiToolStripMenuItem.PerformClick()
                    Dim rapor = Forms.rpstokliste
@@ -220,9 +202,9 @@ Public Class StockMasterTests
         Ui.Run(Sub()
                    Ui.LogIn()
                    Dim ad = YeniAd("Kalan")
-                   Dim id = CInt(Oku("insert into tbl_stok(barkod,stokadi,birim_id,stokgrubu_id,stokaltgrubu_id,depo_id,kdv) values(@b,@a,1,1,2,2,18) select SCOPE_IDENTITY()",
+                   Dim id = CInt(Sorgu("insert into tbl_stok(barkod,stokadi,birim_id,stokgrubu_id,stokaltgrubu_id,depo_id,kdv) values(@b,@a,1,1,2,2,18) select SCOPE_IDENTITY()",
                                      New SqlParameter("@b", ad.Substring(ad.Length - 6)), New SqlParameter("@a", ad)))
-                   Dim cari = Oku("insert into tbl_cari(carikodu,cariadi) values('K','Kalan Cari') select SCOPE_IDENTITY()")
+                   Dim cari = Sorgu("insert into tbl_cari(carikodu,cariadi) values('K','Kalan Cari') select SCOPE_IDENTITY()")
                    Forms.onmuhasebe.StokFisleriToolStripMenuItem.PerformClick()
                    Forms.frmlststokfisleri.btngirisfisi.PerformClick()
                    Dim giris = Forms.StockEntryForm
@@ -257,7 +239,7 @@ Public Class StockMasterTests
                    Ui.LogIn()
                    Dim ek = DateTime.Now.Ticks.ToString().Substring(8)
                    For Each ad In {"Vida " & ek, "Somun Vida " & ek}
-                       Oku("insert into tbl_stok(barkod,stokadi,birim_id,stokgrubu_id,stokaltgrubu_id,depo_id,kdv) values('1',@a,1,1,2,2,18)", New SqlParameter("@a", ad))
+                       Sorgu("insert into tbl_stok(barkod,stokadi,birim_id,stokgrubu_id,stokaltgrubu_id,depo_id,kdv) values('1',@a,1,1,2,2,18)", New SqlParameter("@a", ad))
                    Next
                    Forms.onmuhasebe.StokDurumuToolStripMenuItem.PerformClick()
                    Dim liste = Forms.StockEntryListForm

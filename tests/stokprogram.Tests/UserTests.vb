@@ -21,7 +21,7 @@ Public Class UserTests
     End Function
 
     Private Shared Function Bul(kod As String) As Object
-        Return StockMasterTests.Oku("select count(*) from view_kullanicionmuhasebe where kullanicikod=@k", New SqlParameter("@k", kod))
+        Return Sorgu("select count(*) from view_kullanicionmuhasebe where kullanicikod=@k", New SqlParameter("@k", kod))
     End Function
 
     <Fact>
@@ -45,7 +45,7 @@ Public Class UserTests
                    Dim kod = YeniKullanici()
                    Dim k = Forms.frmtblkullanici
                    k.txtara.Text = kod
-                   StockMasterTests.Tikla(k.dgv_tbl_carikart, "kod", kod)
+                   Tikla(k.dgv_tbl_carikart, "kod", kod)
                    k.txt_nva_ad.Text = "Fatma"
                    k.btnguncelle.PerformClick()
                    Assert.Equal("", k.lbluyari.Text)
@@ -61,7 +61,7 @@ Public Class UserTests
                    Dim kod = YeniKullanici()
                    Dim k = Forms.frmtblkullanici
                    k.txtara.Text = kod
-                   StockMasterTests.Tikla(k.dgv_tbl_carikart, "kod", kod)
+                   Tikla(k.dgv_tbl_carikart, "kod", kod)
                    k.btnsil.PerformClick()
                    Assert.Equal(0, CInt(Bul(kod)))
                    Assert.Equal(1, CInt(Bul("1")))

@@ -61,6 +61,12 @@ Public Class frmtblmalzemekayit
         ddl_int_stokgrubu_id.SelectedValue = 0
         ddl_int_stokaltgrubu_id.SelectedValue = 0
         ddl_int_birim_id.SelectedValue = 0
+        ' Under Mono a value that no item holds only moves the list to its first item; choosing no
+        ' item a second time empties the box.
+        ddl_int_depo_id.SelectedIndex = -1
+        ddl_int_stokgrubu_id.SelectedIndex = -1
+        ddl_int_stokaltgrubu_id.SelectedIndex = -1
+        ddl_int_birim_id.SelectedIndex = -1
         pcbxstok.Image = My.Resources.resimyok
         pcbxstok.SizeMode = PictureBoxSizeMode.Zoom
         txt_nva_barkod.Focus()

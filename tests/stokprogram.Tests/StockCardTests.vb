@@ -27,4 +27,25 @@ Public Class StockCardTests
                    kart.Close()
                End Sub)
     End Sub
+
+    <Fact>
+    Public Sub NewAfterACardFromTheSecondWarehouseEmptiesItsCombosSoSearchListsEveryCard()
+        Ui.Run(Sub()
+                   Ui.LogIn()
+                   Dim ad = "Merkez " & Guid.NewGuid().ToString("N").Substring(0, 8)
+                   Ui.Oku("insert into tbl_stok(stokkodu,stokadi,stokgrubu_id,stokaltgrubu_id,birim_id,depo_id) values(@p0,@p0,1,2,1,2)", ad)
+                   Forms.onmuhasebe.StokKartlariToolStripMenuItem.PerformClick()
+                   Dim kart = Forms.frmtblmalzemekayit
+                   kart.txtara.Text = ad
+                   Ui.Tikla(kart.dgv_tbl_malzeme, "stokadi", ad)
+                   Assert.Equal("Merkez Depo", kart.ddl_int_depo_id.Text)
+                   kart.btnyeni.PerformClick()
+                   For Each kutu In {kart.ddl_int_depo_id, kart.ddl_int_stokgrubu_id, kart.ddl_int_stokaltgrubu_id, kart.ddl_int_birim_id}
+                       Assert.True(kutu.SelectedIndex = -1 AndAlso kutu.Text = "", kutu.Name)
+                   Next
+                   kart.btnara.PerformClick()
+                   Assert.Equal(CInt(Ui.Deger("select count(*) from tbl_stok")), Ui.Satirlar(kart.dgv_tbl_malzeme).Count)
+                   kart.Close()
+               End Sub)
+    End Sub
 End Class

@@ -427,4 +427,44 @@ Public Class ReturnAndDispatchTests
                    Next
                End Sub)
     End Sub
+
+    ''' <summary>
+    ''' Issue 17: a document begun with the form's own "new" button (after one opened from its list)
+    ''' takes the warehouse, customer and two lines as one document: the grid, the stored lines and,
+    ''' once saved, the stored totals hold both, and no line is left under header id -1.
+    ''' </summary>
+    <Theory>
+    <InlineData("IadeListesiToolStripMenuItem", "btnsatisfaturasi", "frmhrkiadealistan", "btnyenifatura", "ddl_int_depocikis_id", "txt_int_iade_id", "tbl_iade", "iade_id", "tbl_stokhareket", 10)>
+    <InlineData("IadeListesiToolStripMenuItem", "btnalisfaturasi", "frmhrkiadesatistan", "btnyenifatura", "ddl_int_depogiris_id", "txt_int_iade_id", "tbl_iade", "iade_id", "tbl_stokhareket", 20)>
+    <InlineData("IrsaliyeListesiToolStripMenuItem", "btngirisfisi", "frmhrkirsaliyegiris", "btnyeni", "ddl_int_depogiris_id", "txt_int_irsaliye_id", "tbl_irsaliye", "irsaliye_id", "tbl_stokhareket", 10)>
+    <InlineData("IrsaliyeListesiToolStripMenuItem", "btncikisfisi", "frmhrkirsaliyecikis", "btnyeni", "ddl_int_depocikis_id", "txt_int_irsaliye_id", "tbl_irsaliye", "irsaliye_id", "tbl_stokhareket", 20)>
+    <InlineData("SiparisListesiToolStripMenuItem", "btnalinansiparis", "ReceivedOrderForm", "btnyenifatura", "ddl_int_depocikis_id", "txt_int_siparis_id", "tbl_siparisbaslik", "siparisbaslik_id", "tbl_siparisdetay", 10)>
+    <InlineData("SiparisListesiToolStripMenuItem", "btnverilensiparis", "ExchangeRateForm", "btnyenifatura", "ddl_int_depogiris_id", "txt_int_siparis_id", "tbl_siparisbaslik", "siparisbaslik_id", "tbl_siparisdetay", 20)>
+    <InlineData("TeklifListesiToolStripMenuItem", "btnverilenteklif", "DeliveredOfferForm", "btnyenifatura", "ddl_int_depocikis_id", "txt_int_teklifbaslik_id", "tbl_teklifbaslik", "teklifbaslik_id", "tbl_teklifdetay", 10)>
+    <InlineData("TeklifListesiToolStripMenuItem", "btnalinanteklif", "OrderInvoiceForm", "btnyenifatura", "ddl_int_depogiris_id", "txt_int_teklifbaslik_id", "tbl_teklifbaslik", "teklifbaslik_id", "tbl_teklifdetay", 20)>
+    Public Sub YeniDugmesi_IkiSatirBirBelgedeToplanir(menu As String, listeYeni As String, formAdi As String, yeni As String, depo As String,
+                                                      baslikKutusu As String, tablo As String, kolon As String, satirTablosu As String, fiyat As Integer)
+        Ui.Run(Sub()
+                   Dim stok As Integer
+                   Dim cari = Hazirla(stok)
+                   CType(GetType(onmuhasebe).GetProperty(menu, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(Forms.onmuhasebe), ToolStripMenuItem).PerformClick()
+                   Dim liste = Application.OpenForms.Cast(Of Form)().Last(Function(f) f.Controls.Find(listeYeni, True).Length > 0)
+                   K(Of Button)(liste, listeYeni).PerformClick()
+                   Dim form = Application.OpenForms.Cast(Of Form)().Last(Function(f) f.GetType().Name = formAdi)
+                   K(Of Button)(form, yeni).PerformClick()
+                   ' "New" empties the warehouse and payment boxes; the user chooses them again.
+                   For Each kutu In {depo, "ddl_int_odeme", "ddl_int_odemeturu"}.SelectMany(Function(ad) form.Controls.Find(ad, True))
+                       CType(kutu, ComboBox).SelectedValue = 2
+                   Next
+                   K(Of TextBox)(form, "txt_int_cari_id").Text = cari
+                   IkiSatir(form, stok, fiyat)
+                   Dim id = CInt(K(Of TextBox)(form, baslikKutusu).Text)
+                   Assert.Equal(2, Satirlar(K(Of DataGridView)(form, "dgv_tbl_stokhareket")).Count)
+                   Assert.Equal(2, CInt(Deger("select count(*) from " & satirTablosu & " where stok_id=@p0 and " & kolon & "=@p1", stok, id)))
+                   Assert.Equal(0, CInt(Deger("select count(*) from " & satirTablosu & " where stok_id=@p0 and " & kolon & "=-1", stok)))
+                   form.Controls.Find("btnfaturaguncelle", True).Concat(form.Controls.Find("btnfisguncelle", True)).Cast(Of Button)().Single().PerformClick()
+                   Assert.Equal(fiyat * 5 * 1.18D, CDec(Deger("select geneltoplam from " & tablo & " where " & kolon & "=@p0", id)))
+                   form.Close()
+               End Sub)
+    End Sub
 End Class

@@ -62,6 +62,7 @@ Public Class frmlstfaturaliste
                     PurchaseInvoiceForm.txt_int_cari_id.Text = dr("cari_id")
                     PurchaseInvoiceForm.ddl_int_faturaislemturu_id.SelectedValue = dr("faturaislemturu_id")
                     PurchaseInvoiceForm.ddl_int_hareket_id.SelectedValue = 2
+                    PurchaseInvoiceForm.VatInclusionComboBox.SelectedValue = 2
                 End If
                 If islemturu = 3 Then
                     SalesInvoiceForm.txt_int_fatura_id.Text = id
@@ -87,6 +88,7 @@ Public Class frmlstfaturaliste
                     SalesInvoiceForm.txt_int_cari_id.Text = dr("cari_id")
                     SalesInvoiceForm.ddl_int_faturaislemturu_id.SelectedValue = dr("faturaislemturu_id")
                     SalesInvoiceForm.ddl_int_hareket_id.SelectedValue = 3
+                    SalesInvoiceForm.ddl_int_kdvdahilharic_id.SelectedValue = 2
                 End If
                 Me.Close()
             End If

@@ -199,6 +199,7 @@ Public Class frmlstiade
                     frmhrkiadealistan.txt_int_cari_id.Text = dr("cari_id")
                     frmhrkiadealistan.ddl_int_faturaislemturu_id.SelectedValue = dr("iadeislemturu_id")
                     frmhrkiadealistan.ddl_int_hareket_id.SelectedValue = 3
+                    frmhrkiadealistan.VatInclusionComboBox.SelectedValue = 2
                 End If
                 If islemturu = 3 Then
                     frmhrkiadesatistan.txt_int_iade_id.Text = id
@@ -223,6 +224,7 @@ Public Class frmlstiade
                     frmhrkiadesatistan.txt_int_cari_id.Text = dr("cari_id")
                     frmhrkiadesatistan.ddl_int_faturaislemturu_id.SelectedValue = dr("iadeislemturu_id")
                     frmhrkiadesatistan.ddl_int_hareket_id.SelectedValue = 2
+                    frmhrkiadesatistan.ddl_int_kdvdahilharic_id.SelectedValue = 2
                 End If
             End If
 

@@ -553,6 +553,13 @@ Public Class frmlstirsaliye
                         frmhrkirsaliyecikis.ddl_int_hareket_id.SelectedValue = 3
                     End If
                 End If
+                ' Whichever block opened the note, its VAT box is set as the new-note buttons set it.
+                If irsaliyeislemturu_id = 2 Then
+                    frmhrkirsaliyegiris.ddl_int_kdvdahilharic_id.SelectedValue = 2
+                End If
+                If irsaliyeislemturu_id = 3 Then
+                    frmhrkirsaliyecikis.TaxInclusionCombo.SelectedValue = 2
+                End If
             End If
 
 

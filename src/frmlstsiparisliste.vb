@@ -58,6 +58,7 @@ Public Class frmlstsiparisliste
                     ReceivedOrderForm.ddl_int_depocikis_id.SelectedValue = dr("depocikis_id")
                     ReceivedOrderForm.txt_int_cari_id.Text = dr("cari_id")
                     ReceivedOrderForm.ddl_int_faturaislemturu_id.SelectedValue = dr("siparisislemturu_id")
+                    ReceivedOrderForm.VatIncludedComboBox.SelectedValue = 2
                 End If
                 If islemturu = 3 Then
                     ExchangeRateForm.txt_int_siparis_id.Text = id
@@ -79,6 +80,7 @@ Public Class frmlstsiparisliste
                     ExchangeRateForm.ddl_int_depogiris_id.SelectedValue = dr("depogiris_id")
                     ExchangeRateForm.txt_int_cari_id.Text = dr("cari_id")
                     ExchangeRateForm.ddl_int_faturaislemturu_id.SelectedValue = dr("siparisislemturu_id")
+                    ExchangeRateForm.VatInclusiveDropDown.SelectedValue = 2
                 End If
                 Me.Close()
             End If

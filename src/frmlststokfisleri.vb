@@ -59,6 +59,7 @@ Public Class frmlststokfisleri
                     StockEntryForm.txt_int_cari_id.Text = dr("cari_id")
                     StockEntryForm.ddl_int_fisislemturu_id.SelectedValue = dr("fisislemturu_id")
                     StockEntryForm.ddl_int_hareket_id.SelectedValue = 2
+                    StockEntryForm.VatIncludedComboBox.SelectedValue = 2
                 End If
                 If islemturu = 3 Then
                     StockExitForm.txt_int_fis_id.Text = id
@@ -81,6 +82,7 @@ Public Class frmlststokfisleri
                     StockExitForm.txt_int_cari_id.Text = dr("cari_id")
                     StockExitForm.ddl_int_fisislemturu_id.SelectedValue = dr("fisislemturu_id")
                     StockExitForm.ddl_int_hareket_id.SelectedValue = 3
+                    StockExitForm.VatInclusiveComboBox.SelectedValue = 2
                 End If
                 If islemturu = 4 Then
                     frmhrkstokacilis.txt_int_fis_id.Text = id

@@ -58,6 +58,7 @@ Public Class frmlstteklif
                     DeliveredOfferForm.ddl_int_depocikis_id.SelectedValue = dr("depocikis_id")
                     DeliveredOfferForm.txt_int_cari_id.Text = dr("cari_id")
                     DeliveredOfferForm.ddl_int_faturaislemturu_id.SelectedValue = dr("teklifislemturu_id")
+                    DeliveredOfferForm.VatInclusiveComboBox.SelectedValue = 2
                 End If
                 If islemturu = 3 Then
                     OrderInvoiceForm.txt_int_teklifbaslik_id.Text = id
@@ -79,6 +80,7 @@ Public Class frmlstteklif
                     OrderInvoiceForm.ddl_int_depogiris_id.SelectedValue = dr("depogiris_id")
                     OrderInvoiceForm.txt_int_cari_id.Text = dr("cari_id")
                     OrderInvoiceForm.ddl_int_faturaislemturu_id.SelectedValue = dr("teklifislemturu_id")
+                    OrderInvoiceForm.ddl_int_kdvdahilharic_id.SelectedValue = 2
                 End If
                 Me.Close()
             End If

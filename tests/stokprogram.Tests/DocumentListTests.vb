@@ -146,4 +146,48 @@ Public Class DocumentListTests
                    satis.Close()
                End Sub)
     End Sub
+
+    ''' <summary>
+    ''' Issue 18: a document saved with one line and reopened from its list takes a line typed by
+    ''' barcode, as a new one does: it shows in the grid and is stored on the document.
+    ''' </summary>
+    <Theory>
+    <InlineData("FaturaListesiToolStripMenuItem", "btnalisfaturasi", "PurchaseInvoiceForm", "dgv_tbl_faturaliste", "fatura_id", "txt_int_fatura_id")>
+    <InlineData("FaturaListesiToolStripMenuItem", "btnsatisfaturasi", "SalesInvoiceForm", "dgv_tbl_faturaliste", "fatura_id", "txt_int_fatura_id")>
+    <InlineData("IadeListesiToolStripMenuItem", "btnsatisfaturasi", "frmhrkiadealistan", "dgv_tbl_faturaliste", "iade_id", "txt_int_iade_id")>
+    <InlineData("IadeListesiToolStripMenuItem", "btnalisfaturasi", "frmhrkiadesatistan", "dgv_tbl_faturaliste", "iade_id", "txt_int_iade_id")>
+    <InlineData("IrsaliyeListesiToolStripMenuItem", "btngirisfisi", "frmhrkirsaliyegiris", "dgv_tbl_stokfisliste", "irsaliye_id", "txt_int_irsaliye_id")>
+    <InlineData("IrsaliyeListesiToolStripMenuItem", "btncikisfisi", "frmhrkirsaliyecikis", "dgv_tbl_stokfisliste", "irsaliye_id", "txt_int_irsaliye_id")>
+    <InlineData("SiparisListesiToolStripMenuItem", "btnalinansiparis", "ReceivedOrderForm", "dgv_tbl_siparisliste", "siparisbaslik_id", "txt_int_siparis_id")>
+    <InlineData("SiparisListesiToolStripMenuItem", "btnverilensiparis", "ExchangeRateForm", "dgv_tbl_siparisliste", "siparisbaslik_id", "txt_int_siparis_id")>
+    <InlineData("TeklifListesiToolStripMenuItem", "btnverilenteklif", "DeliveredOfferForm", "dgv_tbl_teklifliste", "teklifbaslik_id", "txt_int_teklifbaslik_id")>
+    <InlineData("TeklifListesiToolStripMenuItem", "btnalinanteklif", "OrderInvoiceForm", "dgv_tbl_teklifliste", "teklifbaslik_id", "txt_int_teklifbaslik_id")>
+    Public Sub AcilanBelgeBarkodlaSatirAlir(menu As String, listeYeni As String, formAdi As String, grid As String, kolon As String, kutu As String)
+        Ui.Run(Sub()
+                   Dim stok As Integer
+                   Dim cari = Hazirla(stok)
+                   Dim menuAc = Sub() CType(GetType(onmuhasebe).GetProperty(menu, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Forms.onmuhasebe), ToolStripMenuItem).PerformClick()
+                   Dim liste = Function() Application.OpenForms.Cast(Of Form)().Last(Function(f) f.Controls.Find(listeYeni, True).Length > 0)
+                   Dim belge = Function() Application.OpenForms.Cast(Of Form)().Last(Function(f) f.GetType().Name = formAdi)
+                   menuAc()
+                   K(Of Button)(liste(), listeYeni).PerformClick()
+                   K(Of TextBox)(belge(), "txt_int_cari_id").Text = cari
+                   K(Of TextBox)(belge(), "txt_int_stok_id").Text = stok
+                   K(Of Button)(belge(), "btnstokekle").PerformClick()
+                   Dim id = K(Of TextBox)(belge(), kutu).Text
+                   belge().Controls.Find("btnfaturaguncelle", True).Concat(belge().Controls.Find("btnfisguncelle", True)).Cast(Of Button)().Single().PerformClick()
+                   If Not Application.OpenForms.Cast(Of Form)().Any(Function(f) f.Controls.Find(listeYeni, True).Length > 0) Then menuAc()
+
+                   CiftTikla(K(Of DataGridView)(liste(), grid), kolon, id)
+                   Dim f2 = belge()
+                   K(Of TextBox)(f2, "txt_nva_barkod").Text = CStr(Deger("select barkod from tbl_stok where stok_id=@p0", stok))
+                   K(Of TextBox)(f2, "txt_int_miktar").Text = 4
+                   K(Of Button)(f2, "btnstokekle").PerformClick()
+                   Assert.Equal(id, K(Of TextBox)(f2, kutu).Text)
+                   Assert.Equal(2, Satirlar(K(Of DataGridView)(f2, "dgv_tbl_stokhareket")))
+                   Dim satirTablosu = If(kolon.StartsWith("siparis"), "tbl_siparisdetay", If(kolon.StartsWith("teklif"), "tbl_teklifdetay", "tbl_stokhareket"))
+                   Assert.Equal(5, CInt(Deger("select sum(miktar) from " & satirTablosu & " where " & kolon & "=@p0", CInt(id))))
+                   f2.Close()
+               End Sub)
+    End Sub
 End Class

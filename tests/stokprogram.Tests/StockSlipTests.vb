@@ -101,7 +101,7 @@ Public Class StockSlipTests
     End Sub
 
     <Fact>
-    Public Sub BaslikKaydedilirListeAcilirVeFisSatirlariylaGeriGelir()
+    Public Sub BaslikKaydedilirListeAcilirVeFisSatirlariylaGeriGelipBarkodlaSatirAlir()
         Ui.Run(Sub()
                    Ui.LogIn()
                    For Each tur In Turler
@@ -125,6 +125,14 @@ Public Class StockSlipTests
                        f = Form(tur)
                        Assert.Equal("açıklama " & tur, K(f, "txt_nva_aciklama").Text)
                        Assert.Equal(If(tur = "acilis", 2, 1), Satirlar(K(f, "dgv_tbl_stokhareket")))
+                       ' The reopened slip takes a line typed by barcode: shown, stored and in the totals.
+                       K(f, "txt_nva_barkod").Text = CStr(Deger("select barkod from tbl_stok where stok_id=@p0", stok))
+                       K(f, "txt_int_miktar").Text = 4
+                       K(f, "btnstokekle").PerformClick()
+                       Dim toplam = If(tur = "acilis", 7, 6)
+                       Assert.Equal(If(tur = "acilis", 3, 2), Satirlar(K(f, "dgv_tbl_stokhareket")))
+                       Assert.Equal(toplam, CInt(Deger("select sum(miktar) from tbl_stokhareket where fis_id=@p0", CInt(id))))
+                       Assert.Equal(toplam, CInt(K(f, "txt_int_toplammiktar").Text))
                        K(f, "btnfisliste").PerformClick()
                        Assert.False(f.Visible)
                        Assert.True(Forms.frmlststokfisleri.Visible)

@@ -166,17 +166,16 @@ Public Class DocumentListTests
         Ui.Run(Sub()
                    Dim stok As Integer
                    Dim cari = Hazirla(stok)
-                   Dim menuAc = Sub() CType(GetType(onmuhasebe).GetProperty(menu, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Forms.onmuhasebe), ToolStripMenuItem).PerformClick()
-                   Dim liste = Function() Application.OpenForms.Cast(Of Form)().Last(Function(f) f.Controls.Find(listeYeni, True).Length > 0)
-                   Dim belge = Function() Application.OpenForms.Cast(Of Form)().Last(Function(f) f.GetType().Name = formAdi)
-                   menuAc()
+                   Dim liste = Function() Acik(Function(f) f.Controls.Find(listeYeni, True).Length > 0)
+                   Dim belge = Function() Acik(Function(f) f.GetType().Name = formAdi)
+                   MenuTikla(menu)
                    K(Of Button)(liste(), listeYeni).PerformClick()
                    K(Of TextBox)(belge(), "txt_int_cari_id").Text = cari
                    K(Of TextBox)(belge(), "txt_int_stok_id").Text = stok
                    K(Of Button)(belge(), "btnstokekle").PerformClick()
                    Dim id = K(Of TextBox)(belge(), kutu).Text
-                   belge().Controls.Find("btnfaturaguncelle", True).Concat(belge().Controls.Find("btnfisguncelle", True)).Cast(Of Button)().Single().PerformClick()
-                   If Not Application.OpenForms.Cast(Of Form)().Any(Function(f) f.Controls.Find(listeYeni, True).Length > 0) Then menuAc()
+                   Kaydet(belge())
+                   If Not Application.OpenForms.Cast(Of Form)().Any(Function(f) f.Controls.Find(listeYeni, True).Length > 0) Then MenuTikla(menu)
 
                    CiftTikla(K(Of DataGridView)(liste(), grid), kolon, id)
                    Dim f2 = belge()

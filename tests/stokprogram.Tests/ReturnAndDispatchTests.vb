@@ -447,10 +447,10 @@ Public Class ReturnAndDispatchTests
         Ui.Run(Sub()
                    Dim stok As Integer
                    Dim cari = Hazirla(stok)
-                   CType(GetType(onmuhasebe).GetProperty(menu, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(Forms.onmuhasebe), ToolStripMenuItem).PerformClick()
-                   Dim liste = Application.OpenForms.Cast(Of Form)().Last(Function(f) f.Controls.Find(listeYeni, True).Length > 0)
+                   MenuTikla(menu)
+                   Dim liste = Acik(Function(f) f.Controls.Find(listeYeni, True).Length > 0)
                    K(Of Button)(liste, listeYeni).PerformClick()
-                   Dim form = Application.OpenForms.Cast(Of Form)().Last(Function(f) f.GetType().Name = formAdi)
+                   Dim form = Acik(Function(f) f.GetType().Name = formAdi)
                    K(Of Button)(form, yeni).PerformClick()
                    ' "New" empties the warehouse and payment boxes; the user chooses them again.
                    For Each kutu In {depo, "ddl_int_odeme", "ddl_int_odemeturu"}.SelectMany(Function(ad) form.Controls.Find(ad, True))
@@ -462,7 +462,7 @@ Public Class ReturnAndDispatchTests
                    Assert.Equal(2, Satirlar(K(Of DataGridView)(form, "dgv_tbl_stokhareket")).Count)
                    Assert.Equal(2, CInt(Deger("select count(*) from " & satirTablosu & " where stok_id=@p0 and " & kolon & "=@p1", stok, id)))
                    Assert.Equal(0, CInt(Deger("select count(*) from " & satirTablosu & " where stok_id=@p0 and " & kolon & "=-1", stok)))
-                   form.Controls.Find("btnfaturaguncelle", True).Concat(form.Controls.Find("btnfisguncelle", True)).Cast(Of Button)().Single().PerformClick()
+                   Kaydet(form)
                    Assert.Equal(fiyat * 5 * 1.18D, CDec(Deger("select geneltoplam from " & tablo & " where " & kolon & "=@p0", id)))
                    form.Close()
                End Sub)

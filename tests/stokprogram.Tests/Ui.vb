@@ -117,6 +117,21 @@ Public Module Ui
         Return Application.OpenForms.OfType(Of T)().Last()
     End Function
 
+    ''' <summary>The main menu's item, by its designer name, clicked.</summary>
+    Public Sub MenuTikla(ad As String)
+        CType(GetType(Global.stokprogram.onmuhasebe).GetProperty(ad, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Forms.onmuhasebe), ToolStripMenuItem).PerformClick()
+    End Sub
+
+    ''' <summary>The open form opened last that matches.</summary>
+    Public Function Acik(kosul As Func(Of Form, Boolean)) As Form
+        Return Application.OpenForms.Cast(Of Form)().Last(kosul)
+    End Function
+
+    ''' <summary>A document's save button (its invoice-style or slip-style one), clicked.</summary>
+    Public Sub Kaydet(f As Form)
+        f.Controls.Find("btnfaturaguncelle", True).Concat(f.Controls.Find("btnfisguncelle", True)).Cast(Of Button)().Single().PerformClick()
+    End Sub
+
     ''' <summary>A control of the form by its designer name.</summary>
     Public Function K(Of T As Control)(f As Form, ad As String) As T
         Return CType(f.Controls.Find(ad, True).Single(), T)

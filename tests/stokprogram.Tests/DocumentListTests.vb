@@ -1,8 +1,8 @@
 Imports System.Data.SqlClient
 Imports stokprogram
 
-' Each list: a new document from the list's button, two lines, saved, found in the list, then
-' reopened by double-click with its two lines.
+' Each list: a new document from the list's button, its lines, saved, found in the list, then
+' reopened by double-click with its lines and customer.
 <Collection("ui")>
 Public Class DocumentListTests
     ''' <summary>Logs in and adds a customer and an item (price 10, VAT 18) of its own.</summary>
@@ -37,28 +37,6 @@ Public Class DocumentListTests
     End Function
 
     <Fact>
-    Public Sub FaturaListesi_AlisFaturasiKaydedilirVeSatirlariylaAcilir()
-        Ui.Run(Sub()
-                   Dim stok As Integer
-                   Dim cari = Hazirla(stok)
-                   Forms.onmuhasebe.FaturaListesiToolStripMenuItem.PerformClick()
-                   Forms.frmlstfaturaliste.btnalisfaturasi.PerformClick()
-                   Dim fatura = Forms.PurchaseInvoiceForm
-                   fatura.txt_int_cari_id.Text = cari
-                   IkiSatir(fatura.txt_int_stok_id, fatura.txt_int_miktar, fatura.btnstokekle, stok)
-                   Dim id = fatura.txt_int_fatura_id.Text
-                   fatura.btnfaturaguncelle.PerformClick()
-
-                   CiftTikla(Forms.frmlstfaturaliste.dgv_tbl_faturaliste, "fatura_id", id)
-                   fatura = Forms.PurchaseInvoiceForm
-                   Assert.Equal(id, fatura.txt_int_fatura_id.Text)
-                   Assert.Equal(2, Satirlar(fatura.dgv_tbl_stokhareket))
-                   Assert.Equal(CStr(cari), fatura.txt_int_cari_id.Text)
-                   fatura.Close()
-               End Sub)
-    End Sub
-
-    <Fact>
     Public Sub StokFisleri_GirisFisiKaydedilirVeSatirlariylaAcilir()
         Ui.Run(Sub()
                    Dim stok As Integer
@@ -78,50 +56,6 @@ Public Class DocumentListTests
                    Assert.Equal(2, Satirlar(fis.dgv_tbl_stokhareket))
                    Assert.Equal(CStr(cari), fis.txt_int_cari_id.Text)
                    fis.Close()
-               End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub SiparisListesi_AlinanSiparisKaydedilirVeSatirlariylaAcilir()
-        Ui.Run(Sub()
-                   Dim stok As Integer
-                   Dim cari = Hazirla(stok)
-                   Forms.onmuhasebe.SiparisListesiToolStripMenuItem.PerformClick()
-                   Forms.frmlstsiparisliste.btnalinansiparis.PerformClick()
-                   Dim siparis = Forms.ReceivedOrderForm
-                   siparis.txt_int_cari_id.Text = cari
-                   IkiSatir(siparis.txt_int_stok_id, siparis.txt_int_miktar, siparis.btnstokekle, stok)
-                   Dim id = siparis.txt_int_siparis_id.Text
-                   siparis.btnfaturaguncelle.PerformClick()
-
-                   CiftTikla(Forms.frmlstsiparisliste.dgv_tbl_siparisliste, "siparisbaslik_id", id)
-                   siparis = Forms.ReceivedOrderForm
-                   Assert.Equal(id, siparis.txt_int_siparis_id.Text)
-                   Assert.Equal(2, Satirlar(siparis.dgv_tbl_stokhareket))
-                   Assert.Equal(CStr(cari), siparis.txt_int_cari_id.Text)
-                   siparis.Close()
-               End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub TeklifListesi_VerilenTeklifKaydedilirVeSatirlariylaAcilir()
-        Ui.Run(Sub()
-                   Dim stok As Integer
-                   Dim cari = Hazirla(stok)
-                   Forms.onmuhasebe.TeklifListesiToolStripMenuItem.PerformClick()
-                   Forms.frmlstteklif.btnverilenteklif.PerformClick()
-                   Dim teklif = Forms.DeliveredOfferForm
-                   teklif.txt_int_cari_id.Text = cari
-                   IkiSatir(teklif.txt_int_stok_id, teklif.txt_int_miktar, teklif.btnstokekle, stok)
-                   Dim id = teklif.txt_int_teklifbaslik_id.Text
-                   teklif.btnfaturaguncelle.PerformClick()
-
-                   CiftTikla(Forms.frmlstteklif.dgv_tbl_teklifliste, "teklifbaslik_id", id)
-                   teklif = Forms.DeliveredOfferForm
-                   Assert.Equal(id, teklif.txt_int_teklifbaslik_id.Text)
-                   Assert.Equal(2, Satirlar(teklif.dgv_tbl_stokhareket))
-                   Assert.Equal(CStr(cari), teklif.txt_int_cari_id.Text)
-                   teklif.Close()
                End Sub)
     End Sub
 
@@ -148,8 +82,9 @@ Public Class DocumentListTests
     End Sub
 
     ''' <summary>
-    ''' Issue 18: a document saved with one line and reopened from its list takes a line typed by
-    ''' barcode, as a new one does: it shows in the grid and is stored on the document.
+    ''' A document saved with one line and reopened from its list comes back with its line and
+    ''' customer, and takes a line typed by barcode as a new one does (issue 18): it shows in the
+    ''' grid and is stored on the document.
     ''' </summary>
     <Theory>
     <InlineData("FaturaListesiToolStripMenuItem", "btnalisfaturasi", "PurchaseInvoiceForm", "dgv_tbl_faturaliste", "fatura_id", "txt_int_fatura_id")>
@@ -162,7 +97,7 @@ Public Class DocumentListTests
     <InlineData("SiparisListesiToolStripMenuItem", "btnverilensiparis", "ExchangeRateForm", "dgv_tbl_siparisliste", "siparisbaslik_id", "txt_int_siparis_id")>
     <InlineData("TeklifListesiToolStripMenuItem", "btnverilenteklif", "DeliveredOfferForm", "dgv_tbl_teklifliste", "teklifbaslik_id", "txt_int_teklifbaslik_id")>
     <InlineData("TeklifListesiToolStripMenuItem", "btnalinanteklif", "OrderInvoiceForm", "dgv_tbl_teklifliste", "teklifbaslik_id", "txt_int_teklifbaslik_id")>
-    Public Sub AcilanBelgeBarkodlaSatirAlir(menu As String, listeYeni As String, formAdi As String, grid As String, kolon As String, kutu As String)
+    Public Sub AcilanBelgeSatiriVeCarisiyleGelirBarkodlaSatirAlir(menu As String, listeYeni As String, formAdi As String, grid As String, kolon As String, kutu As String)
         Ui.Run(Sub()
                    Dim stok As Integer
                    Dim cari = Hazirla(stok)
@@ -179,6 +114,9 @@ Public Class DocumentListTests
 
                    CiftTikla(K(Of DataGridView)(liste(), grid), kolon, id)
                    Dim f2 = belge()
+                   Assert.Equal(id, K(Of TextBox)(f2, kutu).Text)
+                   Assert.Equal(1, Satirlar(K(Of DataGridView)(f2, "dgv_tbl_stokhareket")))
+                   Assert.Equal(CStr(cari), K(Of TextBox)(f2, "txt_int_cari_id").Text)
                    K(Of TextBox)(f2, "txt_nva_barkod").Text = CStr(Deger("select barkod from tbl_stok where stok_id=@p0", stok))
                    K(Of TextBox)(f2, "txt_int_miktar").Text = 4
                    K(Of Button)(f2, "btnstokekle").PerformClick()

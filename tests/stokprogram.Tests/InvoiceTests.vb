@@ -315,9 +315,9 @@ Public Class InvoiceTests
                    Next
                End Sub)
     End Sub
-    ''' <summary>An invoice made from a stock slip (purchase), a dispatch note and an order (sales) takes the document's lines when saved.</summary>
+    ''' <summary>An invoice made from a stock slip (purchase) and from an order (sales) takes the document's lines when saved; ReturnAndDispatchTests does the same for the dispatch notes.</summary>
     <Fact>
-    Public Sub FisIrsaliyeVeSiparistenYapilanFaturaSatirlariAlir()
+    Public Sub FisVeSiparistenYapilanFaturaSatirlariAlir()
         Ui.Run(Sub()
                    Ui.LogIn()
                    Dim barkod As String = Nothing, kod As String = Nothing
@@ -340,22 +340,6 @@ Public Class InvoiceTests
                    Assert.Equal(2, CInt(Sorgu("select faturaislemturu_id from tbl_fatura where fatura_id=@f", P("@f", alisId))))
                    Assert.Equal(2, CInt(Sorgu("select toplammiktar from tbl_fatura where fatura_id=@f", P("@f", alisId))))
 
-                   Forms.onmuhasebe.IrsaliyeListesiToolStripMenuItem.PerformClick()
-                   Forms.frmlstirsaliye.OutgoingSlipButton.PerformClick()
-                   Dim irsaliye = Forms.frmhrkirsaliyecikis
-                   irsaliye.txt_int_cari_id.Text = cari
-                   irsaliye.txt_int_stok_id.Text = stok
-                   irsaliye.txt_int_miktar.Text = 3
-                   irsaliye.btnstokekle.PerformClick()
-                   Dim irsaliyeId = CInt(irsaliye.txt_int_irsaliye_id.Text)
-                   irsaliye.btnfaturalandir.PerformClick()
-                   Dim satis = Forms.SalesInvoiceForm
-                   Assert.Equal(1, Satirlar(satis.dgv_tbl_stokhareket).Count)
-                   satis.btnfaturaguncelle.PerformClick()
-                   Dim satisId = CInt(Sorgu("select fatura_id from tbl_stokhareket where irsaliye_id=@i", P("@i", irsaliyeId)))
-                   Assert.Equal(3, CInt(Sorgu("select faturaislemturu_id from tbl_fatura where fatura_id=@f", P("@f", satisId))))
-                   Assert.Equal(3, CInt(Sorgu("select toplammiktar from tbl_fatura where fatura_id=@f", P("@f", satisId))))
-
                    Forms.onmuhasebe.SiparisListesiToolStripMenuItem.PerformClick()
                    Forms.frmlstsiparisliste.btnalinansiparis.PerformClick()
                    Dim siparis = Forms.ReceivedOrderForm
@@ -364,7 +348,7 @@ Public Class InvoiceTests
                    siparis.txt_int_miktar.Text = 4
                    siparis.btnstokekle.PerformClick()
                    siparis.btnfaturalandir.PerformClick()
-                   satis = Forms.SalesInvoiceForm
+                   Dim satis = Forms.SalesInvoiceForm
                    Assert.Equal(1, Satirlar(satis.dgv_tbl_stokhareket).Count)
                    Dim siparisFaturasi = CInt(satis.txt_int_fatura_id.Text)
                    satis.btnfaturaguncelle.PerformClick()

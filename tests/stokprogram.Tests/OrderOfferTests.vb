@@ -2,8 +2,9 @@ Imports System.Data.SqlClient
 Imports stokprogram
 
 ' The order and offer documents, each made from its list as a user does: lines added (stock by
-' barcode or from the stock list), changed, removed, searched and blanked, a second document begun
-' with "New", saved, reopened from the list and converted; the result carries the same lines and totals.
+' barcode or from the stock list), changed, removed, searched and blanked, saved, reopened from the
+' list and converted; the result carries the same lines and totals. ReturnAndDispatchTests covers
+' each form's own "New" button.
 <Collection("ui")>
 Public Class OrderOfferTests
     ''' <summary>Logs in and adds a customer and an item (price 10, VAT 18) with its own name and barcode.</summary>
@@ -91,12 +92,6 @@ Public Class OrderOfferTests
                    Assert.Equal(CStr(stok), s.txt_int_stok_id.Text)
                    Satirlar(s.dgv_tbl_stokhareket, s.txt_int_miktar, s.btnstokekle, s.btnstokcikar, s.txtara, s.btnyenistok, s.txt_int_stokhareket_id, s.txt_mny_geneltoplam, s.lbluyari)
                    Dim id = s.txt_int_siparis_id.Text
-                   s.btnyenifatura.PerformClick()
-                   s.txt_int_cari_id.Text = cari
-                   s.ddl_int_depocikis_id.SelectedValue = 2
-                   s.txt_nva_barkod.Text = barkod
-                   s.btnstokekle.PerformClick()
-                   Assert.NotEqual(id, s.txt_int_siparis_id.Text)
                    s.btnfaturaguncelle.PerformClick()
 
                    Ac(Forms.frmlstsiparisliste.dgv_tbl_siparisliste, "siparisbaslik_id", id)
@@ -125,13 +120,6 @@ Public Class OrderOfferTests
                    StokSec(stok)
                    Satirlar(s.dgv_tbl_stokhareket, s.txt_int_miktar, s.btnstokekle, s.btnstokcikar, s.txtara, s.btnyenistok, s.txt_int_stokhareket_id, s.txt_mny_geneltoplam, s.lbluyari)
                    Dim id = s.txt_int_siparis_id.Text
-                   s.btnyenifatura.PerformClick()
-                   s.txt_int_cari_id.Text = cari
-                   s.ddl_int_depogiris_id.SelectedValue = 2
-                   s.txt_nva_barkod.Text = barkod
-                   s.txt_int_miktar.Text = 1
-                   s.btnstokekle.PerformClick()
-                   Assert.NotEqual(id, s.txt_int_siparis_id.Text)
                    s.btnfaturaguncelle.PerformClick()
 
                    Ac(Forms.frmlstsiparisliste.dgv_tbl_siparisliste, "siparisbaslik_id", id)
@@ -159,13 +147,6 @@ Public Class OrderOfferTests
                    t.txt_nva_barkod.Text = barkod
                    Satirlar(t.dgv_tbl_stokhareket, t.txt_int_miktar, t.btnstokekle, t.btnstokcikar, t.txtara, t.btnyenistok, t.txt_int_teklifdetay_id, t.txt_mny_geneltoplam, t.lbluyari)
                    Dim id = t.txt_int_teklifbaslik_id.Text
-                   t.btnyenifatura.PerformClick()
-                   t.txt_int_cari_id.Text = cari
-                   t.ddl_int_depocikis_id.SelectedValue = 2
-                   t.txt_nva_barkod.Text = barkod
-                   t.txt_int_miktar.Text = 1
-                   t.btnstokekle.PerformClick()
-                   Assert.NotEqual(id, t.txt_int_teklifbaslik_id.Text)
                    t.btnfaturaguncelle.PerformClick()
 
                    Ac(Forms.frmlstteklif.dgv_tbl_teklifliste, "teklifbaslik_id", id)
@@ -188,13 +169,6 @@ Public Class OrderOfferTests
                    StokSec(stok)
                    Satirlar(t.dgv_tbl_stokhareket, t.txt_int_miktar, t.btnstokekle, t.btnstokcikar, t.txtara, t.btnyenistok, t.txt_int_teklifdetay_id, t.txt_mny_geneltoplam, t.lbluyari)
                    Dim id = t.txt_int_teklifbaslik_id.Text
-                   t.btnyenifatura.PerformClick()
-                   t.txt_int_cari_id.Text = cari
-                   t.ddl_int_depogiris_id.SelectedValue = 2
-                   t.txt_nva_barkod.Text = barkod
-                   t.txt_int_miktar.Text = 1
-                   t.btnstokekle.PerformClick()
-                   Assert.NotEqual(id, t.txt_int_teklifbaslik_id.Text)
                    t.btnfaturaguncelle.PerformClick()
 
                    Ac(Forms.frmlstteklif.dgv_tbl_teklifliste, "teklifbaslik_id", id)

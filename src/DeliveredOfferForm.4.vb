@@ -37,14 +37,17 @@ Partial Public Class DeliveredOfferForm
                 cmstkbaslik.Parameters.Add("@toplamaratoplam", SqlDbType.Money).Value = txt_mny_toplamaratoplam.Text
                 cmstkbaslik.Parameters.Add("@toplamkdvtutari", SqlDbType.Money).Value = txt_mny_toplamkdvtutari.Text
                 cmstkbaslik.Parameters.Add("@geneltoplam", SqlDbType.Money).Value = txt_mny_geneltoplam.Text
-                cmstkbaslik.Connection.Open()
-                ' SCOPE_IDENTITY returns the identity of the header just inserted. Storing it
-                ' here lets the later steps link the copied lines to this header and reload
-                ' it.
-                txt_int_siparis_id.Text = CInt(cmstkbaslik.ExecuteScalar())
-                cmstkbaslik.Connection.Close()
+                Using baslikbaglanti = cmstkbaslik.Connection
+                    baslikbaglanti.Open()
+                    ' SCOPE_IDENTITY returns the identity of the header just inserted. Storing it
+                    ' here lets the later steps link the copied lines to this header and reload
+                    ' it.
+                    txt_int_siparis_id.Text = CInt(cmstkbaslik.ExecuteScalar())
+                    baslikbaglanti.Close()
+                End Using
             Catch ex As Exception
                 lbluyari.Text = ex.Message
+                Exit Sub
             End Try
             Try
                 sql = "select * from tbl_teklifdetay where teklifbaslik_id=" & CInt(txt_int_teklifbaslik_id.Text) & ""
@@ -254,7 +257,7 @@ Partial Public Class DeliveredOfferForm
         _quoteDetailRow = _mainTable.Rows(0)
         Dim thesapla As Decimal
         If IsDBNull(_quoteDetailRow("ToplamGeneltutar")) Then
-            thesapla = txt_int_toplammiktar.Text
+            thesapla = txt_mny_geneltoplam.Text
         Else
             For Each _quoteDetailRow In _mainTable.Rows
                 thesapla = _quoteDetailRow("ToplamGeneltutar")

@@ -61,8 +61,11 @@ Partial Public Class DeliveredOfferForm
                     komut.Parameters.Add("@geneltutar", SqlDbType.Float).Value = tutarihesapla() - indirimhesapla()
                 End If
                 komut.Connection.Open()
-                komut.ExecuteNonQuery()
-                komut.Connection.Close()
+                Try
+                    komut.ExecuteNonQuery()
+                Finally
+                    komut.Connection.Close()
+                End Try
                 ' The header totals are refreshed after the line is saved. This lets the next
                 ' faturakaydet write totals that include this line.
                 faturaaltbasliklariguncelle()
@@ -106,8 +109,11 @@ Partial Public Class DeliveredOfferForm
                     komut.Parameters.Add("@geneltutar", SqlDbType.Float).Value = tutarihesapla() - indirimhesapla()
                 End If
                 komut.Connection.Open()
-                komut.ExecuteNonQuery()
-                komut.Connection.Close()
+                Try
+                    komut.ExecuteNonQuery()
+                Finally
+                    komut.Connection.Close()
+                End Try
                 faturaaltbasliklariguncelle()
             End If
         Catch ex As Exception
@@ -150,8 +156,11 @@ Partial Public Class DeliveredOfferForm
             ' throws, and the message is shown in lbluyari.
             komut.Parameters.Add("@teklifdetay_id", SqlDbType.Int).Value = dgv_tbl_stokhareket.CurrentRow.Cells.Item("teklifdetay_id").Value
             komut.Connection.Open()
-            komut.ExecuteNonQuery()
-            komut.Connection.Close()
+            Try
+                komut.ExecuteNonQuery()
+            Finally
+                komut.Connection.Close()
+            End Try
 
             ' The quote list form is refreshed so it shows the line count and totals after the
             ' delete.
@@ -208,8 +217,11 @@ Partial Public Class DeliveredOfferForm
                 ' SCOPE_IDENTITY returns the new header id. Writing it back to the text box
                 ' makes every later call take the update branch instead of inserting a second
                 ' header.
-                txt_int_teklifbaslik_id.Text = CInt(komut.ExecuteScalar)
-                komut.Connection.Close()
+                Try
+                    txt_int_teklifbaslik_id.Text = CInt(komut.ExecuteScalar)
+                Finally
+                    komut.Connection.Close()
+                End Try
             Else
                 lbluyari.Text = ""
                 Dim komut As New SqlCommand
@@ -237,8 +249,11 @@ Partial Public Class DeliveredOfferForm
                 komut.Parameters.Add("@toplamkdvtutari", SqlDbType.Money).Value = txt_mny_toplamkdvtutari.Text
                 komut.Parameters.Add("@geneltoplam", SqlDbType.Money).Value = txt_mny_geneltoplam.Text
                 komut.Connection.Open()
-                komut.ExecuteNonQuery()
-                komut.Connection.Close()
+                Try
+                    komut.ExecuteNonQuery()
+                Finally
+                    komut.Connection.Close()
+                End Try
             End If
         Catch ex As Exception
             lbluyari.Text = ex.Message

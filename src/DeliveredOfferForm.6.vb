@@ -80,18 +80,21 @@ Partial Public Class DeliveredOfferForm
             komut.Parameters.Add("@toplamkdvtutari", SqlDbType.Money).Value = Me.txt_mny_toplamkdvtutari.Text
             komut.Parameters.Add("@geneltoplam", SqlDbType.Money).Value = Me.txt_mny_geneltoplam.Text
             komut.Parameters.Add("@teklifbaslik_id", SqlDbType.Int).Value = Me.txt_int_teklifbaslik_id.Text
-            komut.Connection.Open()
-            komut.ExecuteNonQuery()
-            komut.Connection.Close()
+            Using komut.Connection
+                komut.Connection.Open()
+                komut.ExecuteNonQuery()
+                komut.Connection.Close()
+            End Using
 
         Catch ex As Exception
-            ' The error only reaches the label, so callers carry on as if the update worked.
+            ' The error only reaches the label, which callers check before carrying on.
             Me.lbluyari.Text = ex.Message
         End Try
     End Sub
     Private Sub btnfaturaguncelle_Click(sender As Object, e As EventArgs) Handles btnfaturaguncelle.Click
         faturakaydet()
         faturaguncelle()
+        If lbluyari.Text <> "" Then Exit Sub
         frmlstteklif.baslikgoster()
         frmlstteklif.Show()
         Me.Close()
@@ -172,8 +175,11 @@ Partial Public Class DeliveredOfferForm
                 lbldoviz.Text = String.Format("{0} → TRY : {1} TL", selectedCurrency, node.InnerText.Trim())
                 ' Swaps the dot for a comma so comma-decimal cultures can parse it, for example
                 ' "34.5678" becomes "34,5678".
-                dolarkuru = node.InnerText.Replace(".", ",").Trim()
-                eurokuru = node.InnerText.Replace(".", ",").Trim()
+                If rates = "USD" Then
+                    dolarkuru = node.InnerText.Replace(".", ",").Trim()
+                Else
+                    eurokuru = node.InnerText.Replace(".", ",").Trim()
+                End If
             Else
                 lbluyari.Text = "Kur bulunamadı"
             End If

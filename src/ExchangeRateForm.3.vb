@@ -36,9 +36,9 @@ Partial Public Class ExchangeRateForm
         ' opens the saved invoice.
         If txt_int_fatura_id.Text = -1 Then
 
+            Dim cmd As New SqlCommand
             Try
 
-                Dim cmd As New SqlCommand
                 cmd.Connection = _database.CreateConnectionFromSettings()
                 ' The insert returns no rows, so ExecuteScalar reads the SCOPE_IDENTITY() value,
                 ' the id made by this batch. CInt turns that numeric result into an Integer.
@@ -50,7 +50,7 @@ Partial Public Class ExchangeRateForm
                 ' The invoice, shipment and due dates all take today's date, and the time takes
                 ' the current clock time.
                 cmd.Parameters.Add("@faturatarihi", SqlDbType.Date).Value = Now.ToShortDateString
-                cmd.Parameters.Add("@faturasaati", SqlDbType.Time).Value = Now.ToLongTimeString()
+                cmd.Parameters.Add("@faturasaati", SqlDbType.Time).Value = Now.TimeOfDay
                 cmd.Parameters.Add("@sevktarihi", SqlDbType.Date).Value = Now.ToShortDateString
                 cmd.Parameters.Add("@vadetarihi", SqlDbType.Date).Value = Now.ToShortDateString
                 cmd.Parameters.Add("@depogiris_id", SqlDbType.Int).Value = ddl_int_depogiris_id.SelectedValue
@@ -73,6 +73,9 @@ Partial Public Class ExchangeRateForm
 
             Catch ex As Exception
                 lbluyari.Text = ex.Message
+                Exit Sub
+            Finally
+                If cmd.Connection IsNot Nothing Then cmd.Connection.Close()
             End Try
 
             Try
@@ -158,7 +161,7 @@ Partial Public Class ExchangeRateForm
         Try
 
 
-            sql = "select * from tbl_stokhareket where siparis_id=" & CInt(txt_int_siparis_id.Text)
+            sql = "select * from tbl_stokhareket where siparis_id=" & CInt(txt_int_siparis_id.Text) & " order by fatura_id desc"
             _orderDetailTable = _database.oku_tabloya(sql)
             ' This throws if the order has no movements, so the invoice form is then not opened
             ' and this form stays open.
@@ -274,6 +277,7 @@ Partial Public Class ExchangeRateForm
 
             Catch ex As Exception
                 lbluyari.Text = ex.Message
+                Exit Sub
             End Try
 
             Try
@@ -351,7 +355,7 @@ Partial Public Class ExchangeRateForm
 
 
             ' This reads the order's first movement row to find which delivery note to open.
-            sql = "select * from tbl_stokhareket where siparis_id=" & CInt(txt_int_siparis_id.Text)
+            sql = "select * from tbl_stokhareket where siparis_id=" & CInt(txt_int_siparis_id.Text) & " order by irsaliye_id desc"
             _orderDetailTable = _database.oku_tabloya(sql)
             _currentRow = _orderDetailTable.Rows(0)
 

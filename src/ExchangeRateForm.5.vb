@@ -13,8 +13,11 @@ Partial Public Class ExchangeRateForm
             ' lbluyari. Nothing is deleted in that case.
             cmt.Parameters.Add("@siparisdetay_id", SqlDbType.Int).Value = dgv_tbl_stokhareket.CurrentRow.Cells("siparisdetay_id").Value
             cmt.Connection.Open()
-            cmt.ExecuteNonQuery()
-            cmt.Connection.Close()
+            Try
+                cmt.ExecuteNonQuery()
+            Finally
+                cmt.Connection.Close()
+            End Try
             frmlstfaturaliste.baslikgoster()
         Catch ex As Exception
             lbluyari.Text = ex.Message
@@ -45,8 +48,11 @@ Partial Public Class ExchangeRateForm
             cmt.Parameters.Add("@siparisbaslik_id", SqlDbType.Int).Value = txt_int_siparis_id.Text
             cmt.Parameters.Add("@fatura_id", SqlDbType.Int).Value = txt_int_fatura_id.Text
             cmt.Connection.Open()
-            cmt.ExecuteNonQuery()
-            cmt.Connection.Close()
+            Try
+                cmt.ExecuteNonQuery()
+            Finally
+                cmt.Connection.Close()
+            End Try
             ' The totals are recomputed here because the set of lines under the header has just
             ' changed.
             faturaaltbasliklariguncelle()
@@ -87,10 +93,13 @@ Partial Public Class ExchangeRateForm
                 cmt.Parameters.Add("@toplamkdvtutari", SqlDbType.Money).Value = txt_mny_toplamkdvtutari.Text
                 cmt.Parameters.Add("@geneltoplam", SqlDbType.Money).Value = txt_mny_geneltoplam.Text
                 cmt.Connection.Open()
-                ' The new id is stored back in the form, so the next save updates this header
-                ' instead of inserting another one.
-                txt_int_siparis_id.Text = CInt(cmt.ExecuteScalar())
-                cmt.Connection.Close()
+                Try
+                    ' The new id is stored back in the form, so the next save updates this header
+                    ' instead of inserting another one.
+                    txt_int_siparis_id.Text = CInt(cmt.ExecuteScalar())
+                Finally
+                    cmt.Connection.Close()
+                End Try
             Else
                 lbluyari.Text = ""
                 Dim cmt As New SqlCommand

@@ -64,8 +64,11 @@ Partial Public Class ExchangeRateForm
             If selNode IsNot Nothing AndAlso Not String.IsNullOrWhiteSpace(selNode.InnerText) Then
                 lbldoviz.Text = $"{dovizadi} → TRY : {selNode.InnerText.Trim()} TL"
                 ' The feed uses a dot as decimal separator; the stored rate uses a comma.
-                dolarkuru = selNode.InnerText.Replace(".", ",").Trim()
-                eurokuru = selNode.InnerText.Replace(".", ",").Trim()
+                If dovizkodu = "USD" Then
+                    dolarkuru = selNode.InnerText.Replace(".", ",").Trim()
+                Else
+                    eurokuru = selNode.InnerText.Replace(".", ",").Trim()
+                End If
             Else
                 lbluyari.Text = "Kur bulunamadı"
             End If

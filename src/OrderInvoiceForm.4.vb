@@ -46,11 +46,15 @@ Partial Public Class OrderInvoiceForm
                 ' ExecuteScalar returns the new header id from SCOPE_IDENTITY(). Writing it back
                 ' here matters because the detail link and the reload query read the header id
                 ' from this text box.
-                txt_int_siparis_id.Text = CInt(ekle.ExecuteScalar())
-                ekle.Connection.Close()
+                Try
+                    txt_int_siparis_id.Text = CInt(ekle.ExecuteScalar())
+                Finally
+                    ekle.Connection.Close()
+                End Try
 
             Catch ex As Exception
                 lbluyari.Text = ex.Message
+                Exit Sub
             End Try
 
             Try
@@ -93,8 +97,11 @@ Partial Public Class OrderInvoiceForm
                     ' The same güncelle command runs whichever text was chosen. Both texts use the
                     ' two parameters added above.
                     güncelle.Connection.Open()
-                    güncelle.ExecuteNonQuery()
-                    güncelle.Connection.Close()
+                    Try
+                        güncelle.ExecuteNonQuery()
+                    Finally
+                        güncelle.Connection.Close()
+                    End Try
                 Else
 
 
@@ -174,8 +181,11 @@ Partial Public Class OrderInvoiceForm
             güncelle3.Parameters.Add("@durumu", SqlDbType.NVarChar).Value = txt_nva_durumu.Text
             güncelle3.Parameters.Add("@teklifbaslik_id", SqlDbType.Int).Value = txt_int_teklifbaslik_id.Text
             güncelle3.Connection.Open()
-            güncelle3.ExecuteNonQuery()
-            güncelle3.Connection.Close()
+            Try
+                güncelle3.ExecuteNonQuery()
+            Finally
+                güncelle3.Connection.Close()
+            End Try
             Me.Close()
             ExchangeRateForm.Show()
             ' These lines run after Close. _currentRow still holds the order header row read

@@ -65,8 +65,11 @@ Partial Public Class OrderInvoiceForm
                 End If
 
                 cmd.Connection.Open()
-                cmd.ExecuteNonQuery()
-                cmd.Connection.Close()
+                Try
+                    cmd.ExecuteNonQuery()
+                Finally
+                    cmd.Connection.Close()
+                End Try
                 ' This runs only after ExecuteNonQuery returns. A failed save jumps to the Catch
                 ' and leaves the totals as they were.
                 faturaaltbasliklariguncelle()
@@ -117,8 +120,11 @@ Partial Public Class OrderInvoiceForm
                 cmd2.Parameters.Add("@teklifdetay_id", SqlDbType.Int).Value = txt_int_teklifdetay_id.Text
 
                 cmd2.Connection.Open()
-                cmd2.ExecuteNonQuery()
-                cmd2.Connection.Close()
+                Try
+                    cmd2.ExecuteNonQuery()
+                Finally
+                    cmd2.Connection.Close()
+                End Try
                 faturaaltbasliklariguncelle()
 
             End If
@@ -137,13 +143,15 @@ Partial Public Class OrderInvoiceForm
             If verikontrol() = True Then
                 faturakaydet()
                 stokhareketekle()
-                ' Reset to -1 so the next add inserts a new line instead of overwriting the one
-                ' just saved.
-                txt_int_teklifdetay_id.Text = -1
-                ' The header is saved again so the total boxes, as they stand after the line is
-                ' written, are stored on the header row.
-                faturakaydet()
-                stokhareketgösterkdv()
+                If lbluyari.Text = "" Then
+                    ' Reset to -1 so the next add inserts a new line instead of overwriting the one
+                    ' just saved.
+                    txt_int_teklifdetay_id.Text = -1
+                    ' The header is saved again so the total boxes, as they stand after the line is
+                    ' written, are stored on the header row.
+                    faturakaydet()
+                    stokhareketgösterkdv()
+                End If
 
             End If
             ' This refresh runs even when verikontrol rejects the input.
@@ -176,9 +184,10 @@ Partial Public Class OrderInvoiceForm
         End Try
     End Sub
     Private Sub btnstokcikar_Click(sender As Object, e As EventArgs) Handles btnstokcikar.Click
-        ' stokhareketcikar handles its own errors, so the steps below still run after a failed
-        ' delete.
+        ' stokhareketcikar handles its own errors and clears lbluyari first, so a failed delete
+        ' leaves its message there and the steps below are skipped.
         stokhareketcikar()
+        If lbluyari.Text <> "" Then Exit Sub
         faturaaltbasliklariguncelle()
         ' Reset so the form no longer refers to a possibly deleted line, then store the header
         ' totals again.
@@ -218,10 +227,13 @@ Partial Public Class OrderInvoiceForm
                 cmd.Parameters.Add("@toplamkdvtutari", SqlDbType.Money).Value = txt_mny_toplamkdvtutari.Text
                 cmd.Parameters.Add("@geneltoplam", SqlDbType.Money).Value = txt_mny_geneltoplam.Text
                 cmd.Connection.Open()
-                ' SCOPE_IDENTITY returns the new header id. Writing it back turns every later
-                ' faturakaydet call on this quotation into an update.
-                txt_int_teklifbaslik_id.Text = CInt(cmd.ExecuteScalar)
-                cmd.Connection.Close()
+                Try
+                    ' SCOPE_IDENTITY returns the new header id. Writing it back turns every later
+                    ' faturakaydet call on this quotation into an update.
+                    txt_int_teklifbaslik_id.Text = CInt(cmd.ExecuteScalar)
+                Finally
+                    cmd.Connection.Close()
+                End Try
             Else
                 lbluyari.Text = ""
                 Dim cmd2 As SqlCommand = New SqlCommand
@@ -246,8 +258,11 @@ Partial Public Class OrderInvoiceForm
                 cmd2.Parameters.Add("@geneltoplam", SqlDbType.Money).Value = txt_mny_geneltoplam.Text
                 cmd2.Parameters.Add("@teklifbaslik_id", SqlDbType.Int).Value = txt_int_teklifbaslik_id.Text
                 cmd2.Connection.Open()
-                cmd2.ExecuteNonQuery()
-                cmd2.Connection.Close()
+                Try
+                    cmd2.ExecuteNonQuery()
+                Finally
+                    cmd2.Connection.Close()
+                End Try
             End If
 
         Catch ex As Exception
@@ -347,13 +362,13 @@ Partial Public Class OrderInvoiceForm
     Private Sub txt_nva_barkod_TextChanged(sender As Object, e As EventArgs) Handles txt_nva_barkod.TextChanged
         Try
             ' Only all-digit text reaches the query, and the text is joined into the query
-            ' unquoted. An empty box passes this check; the query then fails and is ignored by the
-            ' Catch below.
+            ' unquoted. An empty box passes this check; the query then fails and the Catch below
+            ' clears the stock id.
             If Not txt_nva_barkod.Text.All(AddressOf Char.IsDigit) Then Exit Sub
             Dim sorgu As String = "select * from view_stok where barkod=" & txt_nva_barkod.Text
             dtmalzeme = _database.oku_tabloya(sorgu)
-            ' Rows(0) throws when no product has this barcode. The empty Catch then leaves
-            ' txt_int_stok_id unchanged.
+            ' Rows(0) throws when no product has this barcode. The Catch then clears
+            ' txt_int_stok_id.
             drmalzeme = dtmalzeme.Rows(0)
             If Not drmalzeme("stok_id") Is Nothing Then
                 ' The loop reassigns drmalzeme, so with several matches the last row's stok_id is
@@ -364,6 +379,7 @@ Partial Public Class OrderInvoiceForm
             End If
 
         Catch
+            txt_int_stok_id.Text = ""
         End Try
 
     End Sub

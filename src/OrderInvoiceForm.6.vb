@@ -12,8 +12,8 @@ Partial Public Class OrderInvoiceForm
         Try
             Dim sorgu As String
             ' Integer.Parse throws on empty or partial text, and Rows(0) throws when no stock
-            ' matches. The empty Catch swallows both, so the fields keep their previous values
-            ' while typing.
+            ' matches. The Catch clears the product fields in both cases, so no values from the
+            ' previous stock stay on screen; the barcode stays, as the user may be typing it.
             sorgu = "select * from view_stok where stok_id=" + Integer.Parse(txt_int_stok_id.Text).ToString()
             dtmalzeme = _database.oku_tabloya(sorgu)
             drmalzeme = dtmalzeme.Rows(0)
@@ -49,7 +49,10 @@ Partial Public Class OrderInvoiceForm
                 Next
             End If
         Catch ex As Exception
-
+            txt_nva_stokkodu.Text = ""
+            txt_nva_stokadi.Text = ""
+            txt_int_kdv.Text = ""
+            txt_mny_birimfiyat.Text = ""
         End Try
     End Sub
     Private Sub txt_int_fatura_id_TextChanged(sender As Object, e As EventArgs)
@@ -101,8 +104,11 @@ Partial Public Class OrderInvoiceForm
             com.Parameters.Add("@geneltoplam", SqlDbType.Money).Value = txt_mny_geneltoplam.Text
             com.Parameters.Add("@teklifbaslik_id", SqlDbType.Int).Value = txt_int_teklifbaslik_id.Text
             com.Connection.Open()
-            com.ExecuteNonQuery()
-            com.Connection.Close()
+            Try
+                com.ExecuteNonQuery()
+            Finally
+                com.Connection.Close()
+            End Try
 
         Catch ex As Exception
             lbluyari.Text = ex.Message
@@ -113,6 +119,7 @@ Partial Public Class OrderInvoiceForm
         ' finished.
         faturakaydet()
         faturaguncelle()
+        If lbluyari.Text <> "" Then Exit Sub
 
         frmlstteklif.baslikgoster()
         frmlstteklif.Show()
@@ -214,8 +221,11 @@ Partial Public Class OrderInvoiceForm
                 ' The feed writes decimals with ".". Replacing it with "," lets CDec parse the
                 ' value under a culture with a comma decimal separator, so "32.1234" becomes
                 ' "32,1234".
-                dolarkuru = CDec(RateNode.InnerText.Replace(".", ",").Trim())
-                eurokuru = CDec(RateNode.InnerText.Replace(".", ",").Trim())
+                If CurrencyCode = "USD" Then
+                    dolarkuru = CDec(RateNode.InnerText.Replace(".", ",").Trim())
+                Else
+                    eurokuru = CDec(RateNode.InnerText.Replace(".", ",").Trim())
+                End If
             Else
                 ' When the node is missing or empty, the stored rates keep their previous values.
                 lbluyari.Text = "Kur bulunamadı"

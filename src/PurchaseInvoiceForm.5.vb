@@ -66,11 +66,13 @@ Partial Public Class PurchaseInvoiceForm
                     sorgu.Parameters.Add("@geneltutar", SqlDbType.Float).Value = tutarihesapla() - indirimhesapla()
                 End If
 
-                ' Each command opens and closes the shared connection itself. An exception before
-                ' Close leaves it open.
+                ' Each command opens and closes its own connection, also when the command throws.
                 sorgu.Connection.Open()
-                sorgu.ExecuteNonQuery()
-                sorgu.Connection.Close()
+                Try
+                    sorgu.ExecuteNonQuery()
+                Finally
+                    sorgu.Connection.Close()
+                End Try
                 ' This runs only after the row is written, so it sees the saved line.
                 faturaaltbasliklariguncelle()
             Else
@@ -129,8 +131,11 @@ Partial Public Class PurchaseInvoiceForm
                 End If
 
                 sorgu.Connection.Open()
-                sorgu.ExecuteNonQuery()
-                sorgu.Connection.Close()
+                Try
+                    sorgu.ExecuteNonQuery()
+                Finally
+                    sorgu.Connection.Close()
+                End Try
                 faturaaltbasliklariguncelle()
             End If
 
@@ -143,6 +148,7 @@ Partial Public Class PurchaseInvoiceForm
         Try
             If verikontrol() = True Then
                 faturakaydet()
+                If txt_int_fatura_id.Text = -1 Then Exit Sub
                 stokhareketekle()
                 ' Going back to -1 makes the next add insert a new line instead of overwriting the
                 ' one just loaded for editing.
@@ -266,8 +272,11 @@ Partial Public Class PurchaseInvoiceForm
                 sorgu.Connection.Open()
                 ' Writing the SCOPE_IDENTITY value back switches every later call, and the line
                 ' saves, onto this invoice id.
-                txt_int_fatura_id.Text = CInt(sorgu.ExecuteScalar())
-                sorgu.Connection.Close()
+                Try
+                    txt_int_fatura_id.Text = CInt(sorgu.ExecuteScalar())
+                Finally
+                    sorgu.Connection.Close()
+                End Try
             Else
                 lbluyari.Text = ""
 
@@ -296,8 +305,11 @@ Partial Public Class PurchaseInvoiceForm
                 sorgu.Parameters.Add("@geneltoplam", SqlDbType.Money).Value = txt_mny_geneltoplam.Text
 
                 sorgu.Connection.Open()
-                sorgu.ExecuteNonQuery()
-                sorgu.Connection.Close()
+                Try
+                    sorgu.ExecuteNonQuery()
+                Finally
+                    sorgu.Connection.Close()
+                End Try
 
 
             End If

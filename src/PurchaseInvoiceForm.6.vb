@@ -77,8 +77,11 @@ Partial Public Class PurchaseInvoiceForm
             komut.Parameters.Add("@fatura_id", SqlDbType.Int).Value = txt_int_fatura_id.Text
 
             komut.Connection.Open()
-            komut.ExecuteNonQuery()
-            komut.Connection.Close()
+            Try
+                komut.ExecuteNonQuery()
+            Finally
+                komut.Connection.Close()
+            End Try
         Catch ex As Exception
             lbluyari.Text = ex.Message
         End Try
@@ -153,8 +156,8 @@ Partial Public Class PurchaseInvoiceForm
                 lbldoviz.Text = $"{seciliSembol} → TRY : {node.InnerText.Trim()} TL"
                 ' The feed uses a dot as the decimal separator. Swapping it for a comma turns
                 ' "32.1234" into "32,1234".
-                dolarkuru = node.InnerText.Replace(".", ",").Trim
-                eurokuru = node.InnerText.Replace(".", ",").Trim
+                If hedefKod = "USD" Then dolarkuru = node.InnerText.Replace(".", ",").Trim
+                If hedefKod = "EUR" Then eurokuru = node.InnerText.Replace(".", ",").Trim
             Else
                 lbluyari.Text = "Kur bulunamadı"
             End If

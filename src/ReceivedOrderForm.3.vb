@@ -50,12 +50,15 @@ Partial Public Class ReceivedOrderForm
                 kmt.Connection.Open()
                 ' SCOPE_IDENTITY in the same batch gives the id of this insert only. The id is
                 ' written back into the box because the stock movement step reads the invoice id
-                ' from there. If the insert throws, the box keeps -1 and the next block still runs
-                ' with that value.
-                txt_int_fatura_id.Text = CInt(kmt.ExecuteScalar)
-                kmt.Connection.Close()
+                ' from there. If the insert throws, the box keeps -1 and the method stops here.
+                Try
+                    txt_int_fatura_id.Text = CInt(kmt.ExecuteScalar)
+                Finally
+                    kmt.Connection.Close()
+                End Try
             Catch ex As Exception
                 lbluyari.Text = ex.Message
+                Exit Sub
             End Try
 
             Try
@@ -106,8 +109,11 @@ Partial Public Class ReceivedOrderForm
                     End If
 
                     kmt.Connection.Open()
-                    kmt.ExecuteNonQuery()
-                    kmt.Connection.Close()
+                    Try
+                        kmt.ExecuteNonQuery()
+                    Finally
+                        kmt.Connection.Close()
+                    End Try
                 Else
                     Dim cmd_stok_hareket As New SqlCommand
                     cmd_stok_hareket.Connection = _database.bag()
@@ -122,8 +128,11 @@ Partial Public Class ReceivedOrderForm
                     kmt.CommandText = sql_islem
                     cmd_stok_hareket.Connection.Close()
                     kmt.Connection.Open()
-                    kmt.ExecuteNonQuery()
-                    kmt.Connection.Close()
+                    Try
+                        kmt.ExecuteNonQuery()
+                    Finally
+                        kmt.Connection.Close()
+                    End Try
 
                 End If
                 Dim kmt_6 As New SqlCommand
@@ -142,10 +151,10 @@ Partial Public Class ReceivedOrderForm
         End If
 
         Try
-            ' This reads back whichever movement row comes first for the order and takes its
+            ' This reads back the order's movement row with the highest invoice id and takes its
             ' invoice id. If the order has no movement rows, Rows(0) throws and nothing is copied
             ' into the invoice screen.
-            sql = "select * from tbl_stokhareket where siparis_id=" + CInt(txt_int_siparis_id.Text).ToString
+            sql = "select * from tbl_stokhareket where siparis_id=" + CInt(txt_int_siparis_id.Text).ToString + " order by fatura_id desc"
             _itemTable = _database.oku_tabloya(sql)
             _itemRow = _itemTable.Rows(0)
 
@@ -290,10 +299,14 @@ Partial Public Class ReceivedOrderForm
                 kmt.Parameters.Add("@geneltoplam", SqlDbType.Money).Value = txt_mny_geneltoplam.Text
 
                 kmt.Connection.Open()
-                txt_int_irsaliye_id.Text = CInt(kmt.ExecuteScalar)
-                kmt.Connection.Close()
+                Try
+                    txt_int_irsaliye_id.Text = CInt(kmt.ExecuteScalar)
+                Finally
+                    kmt.Connection.Close()
+                End Try
             Catch ex As Exception
                 lbluyari.Text = ex.Message
+                Exit Sub
             End Try
 
             Try
@@ -333,8 +346,11 @@ Partial Public Class ReceivedOrderForm
                     End If
 
                     kmt.Connection.Open()
-                    kmt.ExecuteNonQuery()
-                    kmt.Connection.Close()
+                    Try
+                        kmt.ExecuteNonQuery()
+                    Finally
+                        kmt.Connection.Close()
+                    End Try
                 Else
                     Dim cmd_stok_hareket As New SqlCommand
                     cmd_stok_hareket.Connection = _database.bag()
@@ -349,8 +365,11 @@ Partial Public Class ReceivedOrderForm
                     kmt.CommandText = sql_islem
                     cmd_stok_hareket.Connection.Close()
                     kmt.Connection.Open()
-                    kmt.ExecuteNonQuery()
-                    kmt.Connection.Close()
+                    Try
+                        kmt.ExecuteNonQuery()
+                    Finally
+                        kmt.Connection.Close()
+                    End Try
 
                 End If
                 Dim kmt_6 As New SqlCommand
@@ -368,9 +387,9 @@ Partial Public Class ReceivedOrderForm
 
         End If
         Try
-            ' Same first-row read-back as the invoice path. If the order has no movement rows, the
-            ' dispatch screen is never shown.
-            sql = "select * from tbl_stokhareket where siparis_id=" + CInt(txt_int_siparis_id.Text).ToString
+            ' Same read-back as the invoice path, taking the row with the highest dispatch id. If the
+            ' order has no movement rows, the dispatch screen is never shown.
+            sql = "select * from tbl_stokhareket where siparis_id=" + CInt(txt_int_siparis_id.Text).ToString + " order by irsaliye_id desc"
             _itemTable = _database.oku_tabloya(sql)
             _itemRow = _itemTable.Rows(0)
 

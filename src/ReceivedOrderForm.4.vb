@@ -48,8 +48,11 @@ Partial Public Class ReceivedOrderForm
             cmd.Parameters.Add("@faturalanmadurumu", SqlDbType.NVarChar).Value = txt_nva_durumu.Text
             cmd.Parameters.Add("@siparisbaslik_id", SqlDbType.Int).Value = txt_int_siparis_id.Text
             cmd.Connection.Open()
-            cmd.ExecuteNonQuery()
-            cmd.Connection.Close()
+            Try
+                cmd.ExecuteNonQuery()
+            Finally
+                cmd.Connection.Close()
+            End Try
             ' The order header is set to "F", while the invoice form starts with its own status
             ' "S".
             SalesInvoiceForm.txt_nva_durumu.Text = "S"
@@ -312,8 +315,11 @@ Partial Public Class ReceivedOrderForm
                     stokekle.Parameters.Add("@geneltutar", SqlDbType.Float).Value = tutarihesapla() - indirimhesapla()
                 End If
                 stokekle.Connection.Open()
-                stokekle.ExecuteNonQuery()
-                stokekle.Connection.Close()
+                Try
+                    stokekle.ExecuteNonQuery()
+                Finally
+                    stokekle.Connection.Close()
+                End Try
 
                 ' The totals come from sums in the database, so they must be refreshed after
                 ' ExecuteNonQuery to include this line.
@@ -363,8 +369,11 @@ Partial Public Class ReceivedOrderForm
                     stoktaguncelle.Parameters.Add("@geneltutar", SqlDbType.Float).Value = tutarihesapla() - indirimhesapla()
                 End If
                 stoktaguncelle.Connection.Open()
-                stoktaguncelle.ExecuteNonQuery()
-                stoktaguncelle.Connection.Close()
+                Try
+                    stoktaguncelle.ExecuteNonQuery()
+                Finally
+                    stoktaguncelle.Connection.Close()
+                End Try
 
                 ' Refreshed after the update for the same reason as after the insert.
                 faturaaltbasliklariguncelle()

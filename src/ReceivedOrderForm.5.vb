@@ -36,8 +36,11 @@ Partial Public Class ReceivedOrderForm
             ' message shown.
             satirkomut.Parameters.Add("@siparisdetay_id", SqlDbType.Int).Value = dgv_tbl_stokhareket.CurrentRow.Cells("siparisdetay_id").Value
             satirkomut.Connection.Open()
-            satirkomut.ExecuteNonQuery()
-            satirkomut.Connection.Close()
+            Try
+                satirkomut.ExecuteNonQuery()
+            Finally
+                satirkomut.Connection.Close()
+            End Try
             frmlstfaturaliste.baslikgoster()
         Catch ex As Exception
             lbluyari.Text = ex.Message
@@ -66,8 +69,11 @@ Partial Public Class ReceivedOrderForm
             satirkomut.Parameters.Add("@siparisbaslik_id", SqlDbType.Int).Value = txt_int_siparis_id.Text
             satirkomut.Parameters.Add("@fatura_id", SqlDbType.Int).Value = txt_int_fatura_id.Text
             satirkomut.Connection.Open()
-            satirkomut.ExecuteNonQuery()
-            satirkomut.Connection.Close()
+            Try
+                satirkomut.ExecuteNonQuery()
+            Finally
+                satirkomut.Connection.Close()
+            End Try
             faturaaltbasliklariguncelle()
         Catch ex As Exception
             lbluyari.Text = ex.Message
@@ -105,8 +111,11 @@ Partial Public Class ReceivedOrderForm
                 ' SCOPE_IDENTITY returns the new header id as a decimal. Storing it here makes
                 ' every later call take the update branch and gives the order lines a header to
                 ' point to.
-                txt_int_siparis_id.Text = CInt(baslikkomut.ExecuteScalar())
-                baslikkomut.Connection.Close()
+                Try
+                    txt_int_siparis_id.Text = CInt(baslikkomut.ExecuteScalar())
+                Finally
+                    baslikkomut.Connection.Close()
+                End Try
             Else
                 lbluyari.Text = ""
                 Dim baslikkomut As New SqlCommand
@@ -131,8 +140,11 @@ Partial Public Class ReceivedOrderForm
                 baslikkomut.Parameters.Add("@geneltoplam", SqlDbType.Money).Value = txt_mny_geneltoplam.Text
                 baslikkomut.Parameters.Add("@siparisbaslik_id", SqlDbType.Int).Value = txt_int_siparis_id.Text
                 baslikkomut.Connection.Open()
-                baslikkomut.ExecuteNonQuery()
-                baslikkomut.Connection.Close()
+                Try
+                    baslikkomut.ExecuteNonQuery()
+                Finally
+                    baslikkomut.Connection.Close()
+                End Try
             End If
 
         Catch ex As Exception
@@ -344,8 +356,11 @@ Partial Public Class ReceivedOrderForm
         ' faturakaydet runs first so a new header gets its id before faturaguncelle and
         ' stokhareketguncelle use txt_int_siparis_id.
         faturakaydet()
+        If lbluyari.Text <> "" Then Return
         faturaguncelle()
+        If lbluyari.Text <> "" Then Return
         stokhareketguncelle()
+        If lbluyari.Text <> "" Then Return
         ' The header, its totals and its lines are all written before the list is refreshed and
         ' this form closes.
         frmlstsiparisliste.baslikgoster()

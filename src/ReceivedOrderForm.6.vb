@@ -53,10 +53,10 @@ Partial Public Class ReceivedOrderForm
 
             If node IsNot Nothing AndAlso Not String.IsNullOrWhiteSpace(node.InnerText) Then
                 lbldoviz.Text = $"{birim} → TRY : {node.InnerText.Trim()} TL"
-                ' CDec reads numbers using the current culture's decimal separator, and the rate
-                ' arrives with a dot, so the dot is replaced by a comma before converting.
-                dolarkuru = CDec(node.InnerText.Replace(".", ",").Trim())
-                eurokuru = CDec(node.InnerText.Replace(".", ",").Trim())
+                ' The rate arrives with a dot as decimal separator, so it is read with the
+                ' invariant culture rather than the current one.
+                Dim kur As Decimal = Decimal.Parse(node.InnerText.Trim(), System.Globalization.CultureInfo.InvariantCulture)
+                If kod = "USD" Then dolarkuru = kur Else eurokuru = kur
             Else
                 lbluyari.Text = "Kur bulunamadı"
             End If

@@ -386,7 +386,7 @@ Partial Public Class RetailInvoiceForm
         _currentRow = _itemTable.Rows(0)
         Dim toplamgeneltutar As Decimal
         If IsDBNull(_currentRow("ToplamGeneltutar")) Then
-            toplamgeneltutar = txt_int_toplammiktar.Text
+            toplamgeneltutar = Decimal.Parse(txt_mny_geneltoplam.Text, System.Globalization.CultureInfo.GetCultureInfo("tr-TR"))
         Else
             For Each _currentRow In _itemTable.Rows
                 toplamgeneltutar = _currentRow("ToplamGeneltutar")

@@ -70,8 +70,11 @@ Partial Public Class RetailInvoiceForm
                 End If
 
                 cmd.Connection.Open()
-                cmd.ExecuteNonQuery()
-                cmd.Connection.Close()
+                Try
+                    cmd.ExecuteNonQuery()
+                Finally
+                    cmd.Connection.Close()
+                End Try
                 ' This is reached only when the write succeeded, because an exception goes
                 ' straight to the Catch.
                 faturaaltbasliklariguncelle()
@@ -133,8 +136,11 @@ Partial Public Class RetailInvoiceForm
                 End If
 
                 cmd.Connection.Open()
-                cmd.ExecuteNonQuery()
-                cmd.Connection.Close()
+                Try
+                    cmd.ExecuteNonQuery()
+                Finally
+                    cmd.Connection.Close()
+                End Try
                 faturaaltbasliklariguncelle()
 
             End If
@@ -153,17 +159,19 @@ Partial Public Class RetailInvoiceForm
             If verikontrol() = True Then
                 ' Saving the header first gives a new invoice its fatura_id, which the stock line
                 ' then stores. faturakaydet shows errors in lbluyari instead of throwing, so the
-                ' steps below still run after a failed save.
+                ' steps below are skipped when a new invoice got no id.
                 faturakaydet()
-                stokhareketekle()
+                If txt_int_fatura_id.Text <> -1 Then
+                    stokhareketekle()
 
-                ' Resetting to -1 makes the next add insert a fresh line instead of overwriting
-                ' the one just saved.
-                txt_int_stokhareket_id.Text = -1
-                ' Now that fatura_id is set, this second save runs as an update and writes the
-                ' header total boxes again after the line was added.
-                faturakaydet()
-                stokhareketgösterkdv()
+                    ' Resetting to -1 makes the next add insert a fresh line instead of overwriting
+                    ' the one just saved.
+                    txt_int_stokhareket_id.Text = -1
+                    ' Now that fatura_id is set, this second save runs as an update and writes the
+                    ' header total boxes again after the line was added.
+                    faturakaydet()
+                    stokhareketgösterkdv()
+                End If
 
             End If
             ' The invoice list is refreshed whether or not validation passed.
@@ -184,8 +192,11 @@ Partial Public Class RetailInvoiceForm
             ' deleted.
             cmd.Parameters.Add("@stokhareket_id", SqlDbType.Int).Value = dgv_tbl_stokhareket.CurrentRow.Cells("stokhareket_id").Value
             cmd.Connection.Open()
-            cmd.ExecuteNonQuery()
-            cmd.Connection.Close()
+            Try
+                cmd.ExecuteNonQuery()
+            Finally
+                cmd.Connection.Close()
+            End Try
 
             frmlstfaturaliste.baslikgoster()
         Catch ex As Exception
@@ -281,10 +292,13 @@ Partial Public Class RetailInvoiceForm
                 cmd.Parameters.Add("@toplamkdvtutari", SqlDbType.Money).Value = txt_mny_toplamkdvtutari.Text
                 cmd.Parameters.Add("@geneltoplam", SqlDbType.Money).Value = txt_mny_geneltoplam.Text
                 cmd.Connection.Open()
-                ' SCOPE_IDENTITY returns a numeric value, and CInt converts it to an integer
-                ' before it is put in the text box.
-                txt_int_fatura_id.Text = CInt(cmd.ExecuteScalar())
-                cmd.Connection.Close()
+                Try
+                    ' SCOPE_IDENTITY returns a numeric value, and CInt converts it to an integer
+                    ' before it is put in the text box.
+                    txt_int_fatura_id.Text = CInt(cmd.ExecuteScalar())
+                Finally
+                    cmd.Connection.Close()
+                End Try
             Else
 
                 lbluyari.Text = ""
@@ -311,8 +325,11 @@ Partial Public Class RetailInvoiceForm
                 cmd.Parameters.Add("@geneltoplam", SqlDbType.Money).Value = txt_mny_geneltoplam.Text
 
                 cmd.Connection.Open()
-                cmd.ExecuteNonQuery()
-                cmd.Connection.Close()
+                Try
+                    cmd.ExecuteNonQuery()
+                Finally
+                    cmd.Connection.Close()
+                End Try
 
             End If
         Catch ex As Exception

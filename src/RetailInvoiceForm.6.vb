@@ -75,9 +75,11 @@ Partial Public Class RetailInvoiceForm
             com.Parameters.Add("@geneltoplam", SqlDbType.Money).Value = txt_mny_geneltoplam.Text
             com.Parameters.Add("@odeme_id", SqlDbType.Int).Value = ddl_int_odeme.SelectedValue
             com.Parameters.Add("@odemeturu_id", SqlDbType.Int).Value = ddl_int_odemeturu.SelectedValue
-            com.Connection.Open()
-            com.ExecuteNonQuery()
-            com.Connection.Close()
+            Using com.Connection
+                com.Connection.Open()
+                com.ExecuteNonQuery()
+                com.Connection.Close()
+            End Using
         Catch ex As Exception
             lbluyari.Text = ex.Message
         End Try
@@ -106,6 +108,13 @@ Partial Public Class RetailInvoiceForm
                 sorgu.Parameters.AddWithValue("@ara", txtara.Text & str)
                 baglan.Open()
                 Dim oku = sorgu.ExecuteReader
+                Do While FlowLayoutPanel1.Controls.Count > 0
+                    Dim eski As Control = FlowLayoutPanel1.Controls(0)
+                    For Each c As Control In eski.Controls
+                        If TypeOf c Is PictureBox AndAlso CType(c, PictureBox).Image IsNot Nothing Then CType(c, PictureBox).Image.Dispose()
+                    Next
+                    eski.Dispose()
+                Loop
                 FlowLayoutPanel1.Controls.Clear() ' Önce mevcut kartları temizle
 
                 Do While (oku.Read)
@@ -236,9 +245,11 @@ Partial Public Class RetailInvoiceForm
                         If VatIncludedComboBox.SelectedValue = 3 Then
                             com.Parameters.Add("@geneltutar", SqlDbType.Float).Value = tutarihesapla() - indirimhesapla()
                         End If
-                        com.Connection.Open()
-                        com.ExecuteNonQuery()
-                        com.Connection.Close()
+                        Using com.Connection
+                            com.Connection.Open()
+                            com.ExecuteNonQuery()
+                            com.Connection.Close()
+                        End Using
                         ' Runs only after a successful write; a failure skips it through the
                         ' catch.
                         faturaaltbasliklariguncelle()
@@ -291,9 +302,11 @@ Partial Public Class RetailInvoiceForm
                         If VatIncludedComboBox.SelectedValue = 3 Then
                             com2.Parameters.Add("@geneltutar", SqlDbType.Float).Value = tutarihesapla() - indirimhesapla()
                         End If
-                        com2.Connection.Open()
-                        com2.ExecuteNonQuery()
-                        com2.Connection.Close()
+                        Using com2.Connection
+                            com2.Connection.Open()
+                            com2.ExecuteNonQuery()
+                            com2.Connection.Close()
+                        End Using
                         faturaaltbasliklariguncelle()
                     End If
 
@@ -338,11 +351,12 @@ Partial Public Class RetailInvoiceForm
     ''' <summary>
     ''' The order matters here: faturakaydet runs before the header update, and the movement updates
     ''' follow. Delivery-note movements are updated only when an irsaliye id other than -1 is set.
-    ''' Report errors are caught, so the form is still cleared and a new invoice number is made.
+    ''' Header and report errors are caught and shown, and the form is then left as it is.
     ''' </summary>
     Private Sub btnfaturaguncelle_Click(sender As Object, e As EventArgs) Handles btnfaturaguncelle.Click
         faturakaydet()
         faturaguncelle()
+        Dim hata As String = lbluyari.Text
         If txt_int_irsaliye_id.Text <> -1 Then
             stokhareketirsaliyeguncelle()
         End If
@@ -362,7 +376,12 @@ Partial Public Class RetailInvoiceForm
             rapor.Show()
         Catch ex As Exception
             lbluyari.Text = ex.Message
+            hata = ex.Message
         End Try
+        If hata <> "" Then
+            lbluyari.Text = hata
+            Return
+        End If
         temizle()
         faturanoolustur()
         lbluyari.Text = ""

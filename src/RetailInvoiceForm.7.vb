@@ -60,8 +60,11 @@ Partial Public Class RetailInvoiceForm
                 lbldoviz.Text = $"{CurrencyText} → TRY : {SellingNode.InnerText.Trim()} TL"
                 ' The feed uses a dot decimal, e.g. "38.1234"; it becomes "38,1234" before
                 ' CDec, which parses with the current culture.
-                dolarkuru = CDec(SellingNode.InnerText.Replace(".", ",").Trim())
-                eurokuru = CDec(SellingNode.InnerText.Replace(".", ",").Trim())
+                If CurrencyCode = "USD" Then
+                    dolarkuru = CDec(SellingNode.InnerText.Replace(".", ",").Trim())
+                Else
+                    eurokuru = CDec(SellingNode.InnerText.Replace(".", ",").Trim())
+                End If
             Else
                 lbluyari.Text = "Kur bulunamadı"
             End If

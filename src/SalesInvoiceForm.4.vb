@@ -393,7 +393,7 @@ Partial Public Class SalesInvoiceForm
         dt = vtb.oku_tabloya(sql)
         dr = dt.Rows.Item(0)
         If IsDBNull(dr("ToplamGeneltutar")) Then
-            tdecimal = CDec(txt_int_toplammiktar.Text)
+            tdecimal = Decimal.Parse(txt_mny_geneltoplam.Text, NumberStyles.Number, CultureInfo.GetCultureInfo("tr-TR"))
         Else
             For Each dr In dt.Rows
                 tdecimal = dr("ToplamGeneltutar")

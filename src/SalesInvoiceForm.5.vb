@@ -57,9 +57,12 @@ Partial Public Class SalesInvoiceForm
                 If ddl_int_kdvdahilharic_id.SelectedValue = 3 Then
                     komut.Parameters.Add("@geneltutar", SqlDbType.Float).Value = tutarihesapla() - indirimhesapla()
                 End If
-                komut.Connection.Open()
-                komut.ExecuteNonQuery()
-                komut.Connection.Close()
+                Try
+                    komut.Connection.Open()
+                    komut.ExecuteNonQuery()
+                Finally
+                    komut.Connection.Close()
+                End Try
                 ' Runs only after the line is written, so the invoice figures include this line.
                 faturaaltbasliklariguncelle()
             Else
@@ -124,6 +127,7 @@ Partial Public Class SalesInvoiceForm
                 ' Saves the header first so a new invoice gets its fatura_id before the line
                 ' insert reads txt_int_fatura_id.
                 faturakaydet()
+                If txt_int_fatura_id.Text = -1 Then Exit Sub
                 stokhareketekle()
                 ' Resets the line id so the next add inserts a new line instead of updating this
                 ' one.
@@ -152,9 +156,12 @@ Partial Public Class SalesInvoiceForm
             ' Deletes the grid's current line; with no current row the exception is shown in
             ' lbluyari and nothing is deleted.
             komut.Parameters.Add("@stokhareket_id", SqlDbType.Int).Value = dgv_tbl_stokhareket.CurrentRow.Cells("stokhareket_id").Value
-            komut.Connection.Open()
-            komut.ExecuteNonQuery()
-            komut.Connection.Close()
+            Try
+                komut.Connection.Open()
+                komut.ExecuteNonQuery()
+            Finally
+                komut.Connection.Close()
+            End Try
             frmlstfaturaliste.baslikgoster()
 
 
@@ -226,12 +233,15 @@ Partial Public Class SalesInvoiceForm
                 komut.Parameters.Add("@toplamaratoplam", SqlDbType.Money).Value = txt_mny_toplamaratoplam.Text
                 komut.Parameters.Add("@toplamkdvtutari", SqlDbType.Money).Value = txt_mny_toplamkdvtutari.Text
                 komut.Parameters.Add("@geneltoplam", SqlDbType.Money).Value = txt_mny_geneltoplam.Text
-                komut.Connection.Open()
+                Try
+                    komut.Connection.Open()
 
-                ' SCOPE_IDENTITY returns the new invoice's id; writing it back here makes later
-                ' calls take the update branch and lets the line insert use it.
-                txt_int_fatura_id.Text = CInt(komut.ExecuteScalar)
-                komut.Connection.Close()
+                    ' SCOPE_IDENTITY returns the new invoice's id; writing it back here makes later
+                    ' calls take the update branch and lets the line insert use it.
+                    txt_int_fatura_id.Text = CInt(komut.ExecuteScalar)
+                Finally
+                    komut.Connection.Close()
+                End Try
             Else
                 lbluyari.Text = ""
 
@@ -313,7 +323,7 @@ Partial Public Class SalesInvoiceForm
             dt = vtb.oku_tabloya(sorgu)
             dr = dt.Rows(0)
             For Each dr As DataRow In dt.Rows
-                txt_int_stokhareket_id.Text = dr("siparisdetay_id").ToString
+                txt_int_stokhareket_id.Text = -1
                 txt_int_siparis_id.Text = dr("siparisbaslik_id")
                 txt_int_stok_id.Text = dr("stok_id").ToString
                 txt_nva_stokkodu.Text = dr("stokkodu")

@@ -122,8 +122,12 @@ Partial Public Class SalesInvoiceForm
             kmt.Parameters.Add("@fatura_id", SqlDbType.Int).Value = txt_int_fatura_id.Text
 
             kmt.Connection.Open()
-            kmt.ExecuteNonQuery()
-            kmt.Connection.Close()
+            Try
+                kmt.ExecuteNonQuery()
+            Finally
+                kmt.Connection.Close()
+                kmt.Dispose()
+            End Try
         Catch ex As Exception
             lbluyari.Text = ex.Message
         End Try
@@ -140,24 +144,30 @@ Partial Public Class SalesInvoiceForm
             kmt.Parameters.Add("@fatura_id", SqlDbType.Int).Value = txt_int_fatura_id.Text
             kmt.Parameters.Add("@irsaliye_id", SqlDbType.Int).Value = txt_int_irsaliye_id.Text
             kmt.Connection.Open()
-            kmt.ExecuteNonQuery()
-            kmt.Connection.Close()
+            Try
+                kmt.ExecuteNonQuery()
+            Finally
+                kmt.Connection.Close()
+                kmt.Dispose()
+            End Try
             faturaaltbasliklariguncelle()
         Catch ex As Exception
             lbluyari.Text = ex.Message
         End Try
     End Sub
     ''' <summary>
-    ''' Errors in faturaguncelle and stokhareketirsaliyeguncelle are caught inside them, so later
-    ''' steps still run and the form closes regardless of a message in lbluyari.
+    ''' Errors in faturaguncelle and stokhareketirsaliyeguncelle are caught inside them and leave
+    ''' a message in lbluyari; the click then stops and the form stays open to show it.
     ''' </summary>
     Private Sub btnfaturaguncelle_Click(sender As Object, e As EventArgs) Handles btnfaturaguncelle.Click
         faturakaydet()
         faturaguncelle()
+        If lbluyari.Text <> "" Then Exit Sub
         ' -1 marks an invoice with no delivery note; the text must convert to a number or the
         ' comparison throws.
         If txt_int_irsaliye_id.Text <> -1 Then
             stokhareketirsaliyeguncelle()
+            If lbluyari.Text <> "" Then Exit Sub
         End If
         stokhareketguncelle()
 
@@ -222,8 +232,8 @@ Partial Public Class SalesInvoiceForm
                 lbldoviz.Text = $"{paraBirimi} → TRY : {kurNode.InnerText.Trim()} TL"
                 ' The feed uses a dot as decimal separator; it is switched to a comma, so 32.5
                 ' becomes 32,5.
-                dolarkuru = kurNode.InnerText.Replace(".", ",").Trim
-                eurokuru = kurNode.InnerText.Replace(".", ",").Trim
+                If dovizKodu = "USD" Then dolarkuru = kurNode.InnerText.Replace(".", ",").Trim
+                If dovizKodu = "EUR" Then eurokuru = kurNode.InnerText.Replace(".", ",").Trim
             Else
                 lbluyari.Text = "Kur bulunamadı"
             End If

@@ -82,10 +82,13 @@ Partial Public Class StockEntryForm
                 cmd.Parameters.Add("@odeme_id", SqlDbType.Int).Value = ddl_int_odeme.SelectedValue
                 cmd.Parameters.Add("@odemeturu_id", SqlDbType.Int).Value = ddl_int_odemeturu.SelectedValue
                 cmd.Connection.Open()
-                ' SCOPE_IDENTITY returns the new fis_id from this insert. Writing it back here
-                ' makes the next save an update of the same row instead of a second insert.
-                txt_int_fis_id.Text = CInt(cmd.ExecuteScalar)
-                cmd.Connection.Close()
+                Try
+                    ' SCOPE_IDENTITY returns the new fis_id from this insert. Writing it back here
+                    ' makes the next save an update of the same row instead of a second insert.
+                    txt_int_fis_id.Text = CInt(cmd.ExecuteScalar)
+                Finally
+                    cmd.Connection.Close()
+                End Try
             Else
                 lbluyari.Text = ""
                 Dim cmdgun As New SqlCommand
@@ -111,8 +114,11 @@ Partial Public Class StockEntryForm
                 cmdgun.Parameters.Add("@odemeturu_id", SqlDbType.Int).Value = ddl_int_odemeturu.SelectedValue
                 cmdgun.Parameters.Add("@fis_id", SqlDbType.Int).Value = CInt(txt_int_fis_id.Text)
                 cmdgun.Connection.Open()
-                cmdgun.ExecuteNonQuery()
-                cmdgun.Connection.Close()
+                Try
+                    cmdgun.ExecuteNonQuery()
+                Finally
+                    cmdgun.Connection.Close()
+                End Try
             End If
         Catch ex As Exception
             ' A failed insert or update only shows its message here. The receipt id and form
@@ -150,8 +156,8 @@ Partial Public Class StockEntryForm
         ' again here rather than reusing the values shown above.
         txt_mny_toplamaratoplam.Text = toplamtutarhesapla() - toplamindirimhesapla()
         txt_mny_toplamkdvtutari.Text = toplamkdvhesapla()
-        ' Only the grand total uses Turkish number formatting, e.g. 1234.5 shows as "1.234,50".
+        ' Only the grand total uses two-decimal number formatting in the current culture, e.g. 1234.5 shows as "1.234,50" in Turkish.
         ' The other totals use the current culture's default format.
-        txt_mny_geneltoplam.Text = toplamgeneltutarhesapla.ToString("N2", System.Globalization.CultureInfo.GetCultureInfo("tr-TR"))
+        txt_mny_geneltoplam.Text = toplamgeneltutarhesapla.ToString("N2")
     End Sub
 End Class

@@ -213,8 +213,11 @@ Partial Public Class StockEntryForm
             txt_nva_durumu.Text = "F"
             cmd.Parameters.Add("@faturalanmadurumu", SqlDbType.NVarChar).Value = txt_nva_durumu.Text
             cmd.Connection.Open()
-            cmd.ExecuteNonQuery()
-            cmd.Connection.Close()
+            Try
+                cmd.ExecuteNonQuery()
+            Finally
+                cmd.Connection.Close()
+            End Try
             PurchaseInvoiceForm.txt_nva_durumu.Text = "S"
             ' The form closes only after the status update succeeds. Any exception before this
             ' keeps it open with the message on lbluyari.
@@ -274,8 +277,11 @@ Partial Public Class StockEntryForm
             cmd.Parameters.Add("@odeme_id", SqlDbType.Int).Value = ddl_int_odeme.SelectedValue
             cmd.Parameters.Add("@odemeturu_id", SqlDbType.Int).Value = ddl_int_odemeturu.SelectedValue
             cmd.Connection.Open()
-            cmd.ExecuteNonQuery()
-            cmd.Connection.Close()
+            Try
+                cmd.ExecuteNonQuery()
+            Finally
+                cmd.Connection.Close()
+            End Try
             fisaltbasliklariguncelle()
         Catch ex As Exception
             lbluyari.Text = ex.Message
@@ -286,6 +292,9 @@ Partial Public Class StockEntryForm
 
         ' The update runs before the list reload, so the list shows the saved values.
         stokfisguncelle()
+        If lbluyari.Text <> "" Then
+            Exit Sub
+        End If
         frmlststokfisleri.baslikgoster()
         frmlststokfisleri.Show()
         Close()

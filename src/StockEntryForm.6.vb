@@ -6,6 +6,8 @@ Partial Public Class StockEntryForm
 
     'private metod ya da değişkenler declare edilir.
 
+    Private _kurIstekNo As Integer
+
     '##########################################################################################################
 
 
@@ -66,10 +68,15 @@ Partial Public Class StockEntryForm
             Dim sql As String
 
             ' This runs on every keystroke, and single quotes are doubled to stay inside the SQL
-            ' literal. With no match, Rows(0) throws, the error is swallowed and the stock id is
-            ' kept.
+            ' literal. With no match, the stock id and the product fields are cleared.
             sql = "select * from view_stok where barkod='" & txt_nva_barkod.Text.Replace("'", "''") & "'" 'stok tablosattan ilgili barkod değerini sorgula
             _dataTable = _database.oku_tabloya(sql)
+            If _dataTable.Rows.Count = 0 Then
+                txt_int_stok_id.Text = ""
+                txt_nva_stokkodu.Text = ""
+                txt_nva_stokadi.Text = ""
+                Return
+            End If
             _currentRow = _dataTable.Rows(0)
             If _currentRow("stok_id") IsNot Nothing Then
                 ' If several rows share the barcode, the last row's stok_id wins. Setting it
@@ -172,6 +179,8 @@ Partial Public Class StockEntryForm
 
     Private Async Function GetRateAsync() As Task
         Try
+            _kurIstekNo += 1
+            Dim istekNo As Integer = _kurIstekNo
             If ddl_int_parabirimi_id.SelectedItem Is Nothing Then
                 lbluyari.Text = "Para birimi seçiniz"
                 Return
@@ -205,6 +214,10 @@ Partial Public Class StockEntryForm
                 xmlVeri = Await istemci.DownloadStringTaskAsync(url)
             End Using
 
+            If istekNo <> _kurIstekNo Then
+                Return
+            End If
+
             If String.IsNullOrWhiteSpace(xmlVeri) Then
                 lbluyari.Text = "Veri alınamadı"
                 Return
@@ -225,8 +238,11 @@ Partial Public Class StockEntryForm
                 ' The feed writes rates with a dot, such as 32.1234. CDec parses with the current
                 ' culture, so the dot is swapped for a comma and the value reads correctly where
                 ' the comma is the decimal separator.
-                dolarkuru = CDec(dugum.InnerText.Replace(".", ",").Trim())
-                eurokuru = CDec(dugum.InnerText.Replace(".", ",").Trim())
+                If kurKodu = "USD" Then
+                    dolarkuru = CDec(dugum.InnerText.Replace(".", ",").Trim())
+                Else
+                    eurokuru = CDec(dugum.InnerText.Replace(".", ",").Trim())
+                End If
             Else
                 lbluyari.Text = "Kur bulunamadı"
             End If

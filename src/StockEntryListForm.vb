@@ -30,7 +30,7 @@ Public Class StockEntryListForm
             dgv_tbl_malzemeliste.DataSource = dt
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
@@ -73,6 +73,14 @@ Public Class StockEntryListForm
                 Dim reader As SqlDataReader = cmd.ExecuteReader()
                 ' Old cards are cleared only after the query has run, so a failing query leaves
                 ' the previous cards on screen.
+                For i As Integer = FlowLayoutPanel1.Controls.Count - 1 To 0 Step -1
+                    Dim eski As Control = FlowLayoutPanel1.Controls(i)
+                    For Each c As Control In eski.Controls
+                        If TypeOf c Is PictureBox AndAlso DirectCast(c, PictureBox).Image IsNot Nothing Then DirectCast(c, PictureBox).Image.Dispose()
+                        If TypeOf c Is Button Then RemoveHandler DirectCast(c, Button).Click, AddressOf SepeteEkle
+                    Next
+                    eski.Dispose()
+                Next
                 FlowLayoutPanel1.Controls.Clear()
 
                 While reader.Read()
@@ -230,13 +238,13 @@ Public Class StockEntryListForm
     Private Sub frmlststokgirisliste_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
 
-            ' Both loads share one Try, so an error while building cards skips the grid fill as
-            ' well.
-            VeritabanindanResimleriGetir()
+            ' Both loads share one Try; the grid is filled first, so an error while building cards
+            ' does not skip it.
             doldur()
+            VeritabanindanResimleriGetir()
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
 
 
@@ -357,7 +365,7 @@ Public Class StockEntryListForm
             dgv_tbl_malzemeliste.DataSource = dt
             VeritabanindanResimleriGetir()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 

@@ -89,10 +89,13 @@ Partial Public Class StockExitForm
                 kmt.Parameters.Add("@toplamkdvtutari", SqlDbType.Money).Value = txt_mny_toplamkdvtutari.Text
                 kmt.Parameters.Add("@geneltoplam", SqlDbType.Money).Value = txt_mny_geneltoplam.Text
                 kmt.Connection.Open()
-                ' Storing the new id sends later saves of the same slip to the update branch, so
-                ' the header is not inserted twice.
-                txt_int_fis_id.Text = CInt(kmt.ExecuteScalar())
-                kmt.Connection.Close()
+                Try
+                    ' Storing the new id sends later saves of the same slip to the update branch, so
+                    ' the header is not inserted twice.
+                    txt_int_fis_id.Text = CInt(kmt.ExecuteScalar())
+                Finally
+                    kmt.Connection.Close()
+                End Try
             Else
                 lbluyari.Text = ""
                 Dim kmt As New SqlCommand
@@ -117,8 +120,11 @@ Partial Public Class StockExitForm
                 kmt.Parameters.Add("@geneltoplam", SqlDbType.Money).Value = txt_mny_geneltoplam.Text
                 kmt.Parameters.Add("@fis_id", SqlDbType.Int).Value = txt_int_fis_id.Text
                 kmt.Connection.Open()
-                kmt.ExecuteNonQuery()
-                kmt.Connection.Close()
+                Try
+                    kmt.ExecuteNonQuery()
+                Finally
+                    kmt.Connection.Close()
+                End Try
             End If
         Catch ex As Exception
             ' Failures are shown on the form rather than rethrown, so callers cannot tell whether
@@ -136,7 +142,7 @@ Partial Public Class StockExitForm
         Dim grandTotal As Decimal
         ' The sum is NULL when no line items match this fis_id.
         If IsDBNull(_stockRow("ToplamGeneltutar")) Then
-            grandTotal = CDec(txt_int_toplammiktar.Text)
+            grandTotal = 0
         Else
             ' The aggregate returns a single row, so this loop assigns once.
             For Each _stockRow In _stockTable.Rows
@@ -161,9 +167,9 @@ Partial Public Class StockExitForm
         ' here, so it is evaluated twice.
         txt_mny_toplamaratoplam.Text = toplamtutarhesapla() - toplamindirimhesapla()
         txt_mny_toplamkdvtutari.Text = toplamkdvhesapla()
-        ' Only the grand total uses Turkish formatting: 1234.5 is shown as "1.234,50". The other
+        ' Only the grand total is formatted, with two decimals in the current culture. The other
         ' fields use the default conversion.
-        txt_mny_geneltoplam.Text = toplamgeneltutarhesapla.ToString("N2", CultureInfo.GetCultureInfo("tr-TR"))
+        txt_mny_geneltoplam.Text = toplamgeneltutarhesapla.ToString("N2")
     End Sub
 
 

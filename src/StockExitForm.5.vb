@@ -301,6 +301,7 @@ Partial Public Class StockExitForm
 
     Private Sub btnfisguncelle_Click(sender As Object, e As EventArgs) Handles btnfisguncelle.Click
         stokfisguncelle()
+        If lbluyari.Text <> "" Then Return
         frmlststokfisleri.baslikgoster()
         frmlststokfisleri.Show()
         Me.Close()

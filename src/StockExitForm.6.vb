@@ -56,11 +56,12 @@ Partial Public Class StockExitForm
 
             If (_stockRow("stok_id") IsNot Nothing) Then
                 For Each _stockRow In _stockTable.Rows
-                    ' Setting the barcode fires its TextChanged handler, which reloads
-                    ' _stockTable and _stockRow by barcode and writes stok_id back. The id
-                    ' text is unchanged, so the chain stops there, and the lines below read
-                    ' the row that handler loaded.
-                    txt_nva_barkod.Text = _stockRow("barkod")
+                    ' The barcode TextChanged handler is detached while the barcode is set,
+                    ' so it does not reload _stockTable and _stockRow by barcode, and the
+                    ' lines below read the row chosen by stok_id.
+                    RemoveHandler txt_nva_barkod.TextChanged, AddressOf txt_nva_barkod_TextChanged
+                    txt_nva_barkod.Text = _stockRow("barkod").ToString()
+                    AddHandler txt_nva_barkod.TextChanged, AddressOf txt_nva_barkod_TextChanged
                     txt_nva_stokkodu.Text = _stockRow("stokkodu")
                     txt_nva_stokadi.Text = _stockRow("stokadi")
                     txt_int_kdv.Text = _stockRow("kdv")
@@ -145,8 +146,11 @@ Partial Public Class StockExitForm
                 ' The feed writes decimals with a dot, and the dot is swapped for a comma
                 ' before CDec, so this assumes the current culture uses a comma as its decimal
                 ' separator: "34.1234" becomes "34,1234", which parses as 34.1234.
-                dolarkuru = CDec(RateNode.InnerText.Replace(".", ",").Trim)
-                eurokuru = CDec(RateNode.InnerText.Replace(".", ",").Trim)
+                If CurrencyCode = "USD" Then
+                    dolarkuru = CDec(RateNode.InnerText.Replace(".", ",").Trim)
+                Else
+                    eurokuru = CDec(RateNode.InnerText.Replace(".", ",").Trim)
+                End If
             Else
                 lbluyari.Text = "Kur bulunamadı"
             End If

@@ -229,9 +229,8 @@ Partial Public Class frmhrkiadealistan
         _dataRow = _dataTable.Rows(0)
         Dim toplamtutartl As Decimal
         If IsDBNull(_dataRow("ToplamTutar")) Then
-            ' With no lines, the figure already in the total box is kept. It must hold a number
-            ' here, or the conversion throws; temizle leaves it empty.
-            toplamtutartl = txt_mny_toplamtutar.Text
+            ' With no lines, the total is zero.
+            toplamtutartl = 0
         Else
             For Each _dataRow In _dataTable.Rows
                 toplamtutartl = _dataRow("ToplamTutar")

@@ -205,7 +205,7 @@ Partial Public Class frmhrkiadealistan
         _dataRow = _dataTable.Rows(0)
         Dim toplam As Decimal
         If IsDBNull(_dataRow("ToplamGeneltutar")) Then
-            toplam = txt_int_toplammiktar.Text
+            toplam = Decimal.Parse(txt_mny_geneltoplam.Text, NumberStyles.Number, CultureInfo.GetCultureInfo("tr-TR"))
         Else
             For Each _dataRow In _dataTable.Rows
                 toplam = _dataRow("ToplamGeneltutar")
@@ -286,10 +286,13 @@ Partial Public Class frmhrkiadealistan
                 End If
 
                 ' The connection is opened only for this one statement and closed straight after.
-                ' An exception skips the Close and lands in the Catch.
-                cmd.Connection.Open()
-                cmd.ExecuteNonQuery()
-                cmd.Connection.Close()
+                ' An exception still closes it and then lands in the Catch.
+                Try
+                    cmd.Connection.Open()
+                    cmd.ExecuteNonQuery()
+                Finally
+                    cmd.Connection.Close()
+                End Try
                 faturaaltbasliklariguncelle()
             Else
                 lbluyari.Text = ""
@@ -334,9 +337,12 @@ Partial Public Class frmhrkiadealistan
                 If VatInclusionComboBox.SelectedValue = 3 Then
                     cmd.Parameters.Add("@geneltutar", SqlDbType.Float).Value = tutarihesapla() - indirimhesapla()
                 End If
-                cmd.Connection.Open()
-                cmd.ExecuteNonQuery()
-                cmd.Connection.Close()
+                Try
+                    cmd.Connection.Open()
+                    cmd.ExecuteNonQuery()
+                Finally
+                    cmd.Connection.Close()
+                End Try
                 faturaaltbasliklariguncelle()
             End If
         Catch ex As Exception

@@ -1,4 +1,5 @@
 Imports System.Data.SqlClient
+Imports System.Globalization
 Imports System.Net
 Imports System.Xml
 
@@ -40,10 +41,13 @@ Partial Public Class frmhrkiadealistan
                 kmt.Parameters.Add("@toplamkdvtutari", SqlDbType.Money).Value = txt_mny_toplamkdvtutari.Text
                 kmt.Parameters.Add("@geneltoplam", SqlDbType.Money).Value = txt_mny_geneltoplam.Text
                 kmt.Connection.Open()
-                ' Assigning the new identity fires txt_int_fatura_id_TextChanged, which rebinds
-                ' the grid to this return's lines.
-                txt_int_iade_id.Text = CInt(kmt.ExecuteScalar())
-                kmt.Connection.Close()
+                Try
+                    ' Assigning the new identity fires txt_int_fatura_id_TextChanged, which rebinds
+                    ' the grid to this return's lines.
+                    txt_int_iade_id.Text = CInt(kmt.ExecuteScalar())
+                Finally
+                    kmt.Connection.Close()
+                End Try
             Else
 
                 Dim kmt As New SqlCommand
@@ -73,8 +77,11 @@ Partial Public Class frmhrkiadealistan
                 kmt.Parameters.Add("@iade_id", SqlDbType.Int).Value = txt_int_iade_id.Text
 
                 kmt.Connection.Open()
-                kmt.ExecuteNonQuery()
-                kmt.Connection.Close()
+                Try
+                    kmt.ExecuteNonQuery()
+                Finally
+                    kmt.Connection.Close()
+                End Try
 
             End If
 
@@ -311,8 +318,11 @@ Partial Public Class frmhrkiadealistan
             kmt.Parameters.Add("@iade_id", SqlDbType.Int).Value = txt_int_iade_id.Text
 
             kmt.Connection.Open()
-            kmt.ExecuteNonQuery()
-            kmt.Connection.Close()
+            Try
+                kmt.ExecuteNonQuery()
+            Finally
+                kmt.Connection.Close()
+            End Try
         Catch ex As Exception
             lbluyari.Text = ex.Message
         End Try
@@ -325,6 +335,7 @@ Partial Public Class frmhrkiadealistan
     ''' </summary>
     Private Sub btnfaturaguncelle_Click(sender As Object, e As EventArgs) Handles btnfaturaguncelle.Click
         faturakaydet()
+        If txt_int_iade_id.Text = -1 Then Exit Sub
         faturaguncelle()
         stokhareketguncelle()
         frmlstiade.baslikgoster()
@@ -381,11 +392,13 @@ Partial Public Class frmhrkiadealistan
 
             If sellingNode IsNot Nothing AndAlso Not String.IsNullOrWhiteSpace(sellingNode.InnerText) Then
                 lbldoviz.Text = String.Format("{0} → TRY : {1} TL", currencyText, sellingNode.InnerText.Trim())
-                ' The rate file uses a dot as decimal separator. CDec parses with the current
-                ' culture, so the dot is swapped for a comma to match a comma-decimal culture. For
-                ' example, "32.5" becomes 32,5.
-                dolarkuru = CDec(sellingNode.InnerText.Replace(".", ",").Trim())
-                eurokuru = CDec(sellingNode.InnerText.Replace(".", ",").Trim())
+                ' The rate file uses a dot as decimal separator, so the value is parsed with the
+                ' invariant culture. For example, "32.5" becomes 32.5 in any culture.
+                If currencyCode = "USD" Then
+                    dolarkuru = Decimal.Parse(sellingNode.InnerText.Trim(), CultureInfo.InvariantCulture)
+                Else
+                    eurokuru = Decimal.Parse(sellingNode.InnerText.Trim(), CultureInfo.InvariantCulture)
+                End If
             Else
                 lbluyari.Text = "Kur bulunamadı"
             End If

@@ -249,8 +249,8 @@ Partial Public Class frmhrkiadesatistan
         _resultTable = _database.oku_tabloya(sql)
         _resultRow = _resultTable.Rows(0)
         If IsDBNull(_resultRow("ToplamGeneltutar")) Then
-            ' On NULL this falls back to the quantity total box, not the grand total box.
-            toplamgeneltutarhesapla = txt_int_toplammiktar.Text
+            ' On NULL there are no lines, so the grand total is zero.
+            toplamgeneltutarhesapla = 0
         Else
             For Each _resultRow In _resultTable.Rows
                 toplamgeneltutarhesapla = _resultRow("ToplamGeneltutar")
@@ -335,8 +335,11 @@ Partial Public Class frmhrkiadesatistan
                 End If
 
                 cmd.Connection.Open()
-                cmd.ExecuteNonQuery()
-                cmd.Connection.Close()
+                Try
+                    cmd.ExecuteNonQuery()
+                Finally
+                    cmd.Connection.Close()
+                End Try
                 ' Invoice totals are refreshed only after the row is written, since they are
                 ' summed from the table.
                 faturaaltbasliklariguncelle()
@@ -399,8 +402,11 @@ Partial Public Class frmhrkiadesatistan
 
 
                 cmd.Connection.Open()
-                cmd.ExecuteNonQuery()
-                cmd.Connection.Close()
+                Try
+                    cmd.ExecuteNonQuery()
+                Finally
+                    cmd.Connection.Close()
+                End Try
                 faturaaltbasliklariguncelle()
 
 

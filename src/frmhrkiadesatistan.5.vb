@@ -2,6 +2,8 @@ Imports System.Data.SqlClient
 Partial Public Class frmhrkiadesatistan
     Inherits System.Windows.Forms.Form
 
+    Private _barkodaramasiz As Boolean
+
     ''' <summary>
     ''' Inserts when txt_int_iade_id holds -1, otherwise updates the row with that id. Non-numeric
     ''' id text, a value that cannot be converted or a failed command ends in the catch, and the
@@ -36,10 +38,13 @@ Partial Public Class frmhrkiadesatistan
                 komutkaydet.Parameters.Add("@toplamkdvtutari", SqlDbType.Money).Value = txt_mny_toplamkdvtutari.Text
                 komutkaydet.Parameters.Add("@geneltoplam", SqlDbType.Money).Value = txt_mny_geneltoplam.Text
                 komutkaydet.Connection.Open()
-                ' Assigning the new id fires txt_int_fatura_id_TextChanged, which reloads the line
-                ' grid for this return.
-                txt_int_iade_id.Text = CInt(komutkaydet.ExecuteScalar)
-                komutkaydet.Connection.Close()
+                Try
+                    ' Assigning the new id fires txt_int_fatura_id_TextChanged, which reloads the line
+                    ' grid for this return.
+                    txt_int_iade_id.Text = CInt(komutkaydet.ExecuteScalar)
+                Finally
+                    komutkaydet.Connection.Close()
+                End Try
             Else
                 'başlık,faturalar
                 Dim komutguncelle As New SqlCommand
@@ -66,8 +71,11 @@ Partial Public Class frmhrkiadesatistan
                 komutguncelle.Parameters.Add("@odemeturu_id", SqlDbType.Int).Value = ddl_int_odemeturu.SelectedValue
                 komutguncelle.Parameters.Add("@iade_id", SqlDbType.Int).Value = txt_int_iade_id.Text
                 komutguncelle.Connection.Open()
-                komutguncelle.ExecuteNonQuery()
-                komutguncelle.Connection.Close()
+                Try
+                    komutguncelle.ExecuteNonQuery()
+                Finally
+                    komutguncelle.Connection.Close()
+                End Try
             End If
 
         Catch ex As Exception
@@ -170,7 +178,7 @@ Partial Public Class frmhrkiadesatistan
     Private Sub txt_nva_barkod_TextChanged(sender As Object, e As EventArgs) Handles txt_nva_barkod.TextChanged
         Dim barkod As String
         Try
-            If txt_nva_barkod.Text = "" Then
+            If txt_nva_barkod.Text = "" OrElse _barkodaramasiz Then
             Else
                 ' Quotes are doubled so the barcode stays one SQL string literal. The lookup runs
                 ' on every text change. An unmatched barcode makes Rows(0) throw, the error is
@@ -208,9 +216,14 @@ Partial Public Class frmhrkiadesatistan
                     For Each drmalzeme In dtmalzeme.Rows
                         txt_nva_stokkodu.Text = drmalzeme.Item("stokkodu") 'kullanilmak üzere alindi
                         txt_nva_stokadi.Text = drmalzeme.Item("stokadi") 'kullanilmak üzere alindi
-                        ' Setting the barcode fires txt_nva_barkod_TextChanged, which looks the
-                        ' product up again by barcode.
-                        txt_nva_barkod.Text = drmalzeme.Item("barkod") 'kullanilmak üzere alindi
+                        ' Setting the barcode fires txt_nva_barkod_TextChanged, which skips its
+                        ' barcode lookup while this value is being shown.
+                        _barkodaramasiz = True
+                        Try
+                            txt_nva_barkod.Text = drmalzeme.Item("barkod") 'kullanilmak üzere alindi
+                        Finally
+                            _barkodaramasiz = False
+                        End Try
                         txt_int_kdv.Text = drmalzeme.Item("kdv") 'kullanilmak üzere alindi
                         ddl_int_birim_id.SelectedValue = drmalzeme.Item("birim_id") 'kullanilmak üzere alindi
                         ' The price is taken from the purchase or sale column according to the
@@ -295,8 +308,11 @@ Partial Public Class frmhrkiadesatistan
             komutguncelle.Parameters.Add("@odemeturu_id", SqlDbType.Int).Value = ddl_int_odemeturu.SelectedValue
             komutguncelle.Parameters.Add("@iade_id", SqlDbType.Int).Value = txt_int_iade_id.Text
             komutguncelle.Connection.Open()
-            komutguncelle.ExecuteNonQuery()
-            komutguncelle.Connection.Close()
+            Try
+                komutguncelle.ExecuteNonQuery()
+            Finally
+                komutguncelle.Connection.Close()
+            End Try
 
         Catch ex As Exception
             lbluyari.Text = ex.Message
@@ -306,12 +322,16 @@ Partial Public Class frmhrkiadesatistan
     ''' Order matters. For a new return faturakaydet inserts without the payment columns and puts
     ''' the new id in txt_int_iade_id, then faturaguncelle writes odeme_id and odemeturu_id against
     ''' that id. For an existing return the same update runs twice. Each step catches its own
-    ''' errors, so the later steps and the close still run after one fails.
+    ''' errors; when the insert or update leaves a message in lbluyari, the click stops there and
+    ''' the form stays open.
     ''' </summary>
     Private Sub btnfaturaguncelle_Click(sender As Object, e As EventArgs) Handles btnfaturaguncelle.Click
         'fatura kaydet fakat guncellet
+        lbluyari.Text = ""
         faturakaydet()
+        If lbluyari.Text <> "" Then Exit Sub
         faturaguncelle()
+        If lbluyari.Text <> "" Then Exit Sub
         stokhareketguncelle()
         frmlstiade.baslikgoster()
         frmlstiade.Show()

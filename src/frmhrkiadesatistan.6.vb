@@ -56,8 +56,11 @@ Partial Public Class frmhrkiadesatistan
             If node IsNot Nothing AndAlso Not String.IsNullOrWhiteSpace(node.InnerText) Then
                 lbldoviz.Text = $"{secilen} → TRY : {node.InnerText.Trim()} TL"
 
-                dolarkuru = CDec(node.InnerText.Replace(".", ",").Trim())
-                eurokuru = CDec(node.InnerText.Replace(".", ",").Trim())
+                If kod = "USD" Then
+                    dolarkuru = CDec(node.InnerText.Replace(".", ",").Trim())
+                Else
+                    eurokuru = CDec(node.InnerText.Replace(".", ",").Trim())
+                End If
             Else
                 lbluyari.Text = "Kur bulunamadı"
             End If

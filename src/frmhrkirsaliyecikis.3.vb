@@ -86,10 +86,13 @@ Partial Public Class frmhrkirsaliyecikis
                 komut.Parameters.Add("@toplamkdvtutari", SqlDbType.Money).Value = txt_mny_toplamkdvtutari.Text
                 komut.Parameters.Add("@geneltoplam", SqlDbType.Money).Value = txt_mny_geneltoplam.Text
                 komut.Connection.Open()
-                ' Keeping the new id means later saves of the same slip go down the update path
-                ' rather than inserting a duplicate.
-                txt_int_irsaliye_id.Text = CInt(komut.ExecuteScalar())
-                komut.Connection.Close()
+                Try
+                    ' Keeping the new id means later saves of the same slip go down the update path
+                    ' rather than inserting a duplicate.
+                    txt_int_irsaliye_id.Text = CInt(komut.ExecuteScalar())
+                Finally
+                    komut.Connection.Close()
+                End Try
             Else
                 lbluyari.Text = ""
                 Dim komut As New SqlCommand
@@ -139,7 +142,7 @@ Partial Public Class frmhrkirsaliyecikis
         Dim toplamgeneltutar As Decimal
         ' SUM gives NULL when no stock lines match the slip.
         If IsDBNull(CurrentRow.Item("ToplamGeneltutar")) Then
-            toplamgeneltutar = txt_int_toplammiktar.Text
+            toplamgeneltutar = 0
         Else
             ' There is only one row, so the loop assigns its value once.
             For Each CurrentRow In StockTable.Rows
@@ -160,9 +163,9 @@ Partial Public Class frmhrkirsaliyecikis
         ' The subtotal is total minus discount; for example, 1000 - 150 = 850.
         txt_mny_toplamaratoplam.Text = toplamtutarhesapla() - toplamindirimhesapla()
         txt_mny_toplamkdvtutari.Text = toplamkdvhesapla()
-        ' The tr-TR N2 format uses a dot for thousands and a comma for decimals, so 1234.5 is
-        ' shown as "1.234,50".
-        txt_mny_geneltoplam.Text = toplamgeneltutarhesapla().ToString("N2", CultureInfo.GetCultureInfo("tr-TR"))
+        ' The N2 format uses the current culture's separators, so the save reads the same text
+        ' back as the same amount.
+        txt_mny_geneltoplam.Text = toplamgeneltutarhesapla().ToString("N2", CultureInfo.CurrentCulture)
     End Sub
 
 End Class

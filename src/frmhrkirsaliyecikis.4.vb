@@ -77,8 +77,11 @@ Partial Public Class frmhrkirsaliyecikis
                 End If
 
                 komut.Connection.Open()
-                komut.ExecuteNonQuery()
-                komut.Connection.Close()
+                Try
+                    komut.ExecuteNonQuery()
+                Finally
+                    komut.Connection.Close()
+                End Try
 
                 ' satırları güncelleme
                 fisaltbasliklariguncelle()
@@ -141,8 +144,11 @@ Partial Public Class frmhrkirsaliyecikis
                 komut.Parameters.Add("@stokhareket_id", SqlDbType.Int).Value = txt_int_stokhareket_id.Text
 
                 komut.Connection.Open()
-                komut.ExecuteNonQuery()
-                komut.Connection.Close()
+                Try
+                    komut.ExecuteNonQuery()
+                Finally
+                    komut.Connection.Close()
+                End Try
                 ' baslık düzeltme
                 fisaltbasliklariguncelle()
             End If
@@ -220,7 +226,7 @@ Partial Public Class frmhrkirsaliyecikis
             ' Only one row is expected; if there were more, the last one would fill the boxes.
             For Each row As DataRow In StockTable.Rows
 
-                txt_int_stokhareket_id.Text = row("siparisdetay_id").ToString
+                txt_int_stokhareket_id.Text = "-1"
                 txt_int_siparis_id.Text = row("siparisbaslik_id")
                 txt_int_stok_id.Text = row("stok_id").ToString
                 txt_nva_stokkodu.Text = row("stokkodu")

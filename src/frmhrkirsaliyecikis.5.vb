@@ -351,8 +351,11 @@ Partial Public Class frmhrkirsaliyecikis
             komut.Parameters.Add("@irsaliye_id", SqlDbType.Int).Value = Me.txt_int_irsaliye_id.Text
 
             komut.Connection.Open()
-            komut.ExecuteNonQuery()
-            komut.Connection.Close()
+            Try
+                komut.ExecuteNonQuery()
+            Finally
+                komut.Connection.Close()
+            End Try
             ' Only the first stock line's siparis_id is used to find the order whose header is
             ' marked done.
             sql = "set dateformat dmy select siparis_id from tbl_stokhareket  where irsaliye_id=@irsaliye_id"
@@ -424,8 +427,11 @@ Partial Public Class frmhrkirsaliyecikis
             komut.Parameters.Add("@geneltoplam", SqlDbType.Money).Value = txt_mny_geneltoplam.Text
             komut.Parameters.Add("@irsaliye_id", SqlDbType.Int).Value = txt_int_irsaliye_id.Text
             komut.Connection.Open()
-            komut.ExecuteNonQuery()
-            komut.Connection.Close()
+            Try
+                komut.ExecuteNonQuery()
+            Finally
+                komut.Connection.Close()
+            End Try
             ' Runs only if the header update succeeded.
             fisaltbasliklariguncelle()
 

@@ -79,8 +79,11 @@ Partial Public Class frmhrkirsaliyegiris
                 dorguyap.Connection.Open()
                 ' Writing the new key back switches the form to update mode. If the insert fails,
                 ' the id stays -1 and the next save tries an insert again.
-                Me.txt_int_irsaliye_id.Text = CInt(dorguyap.ExecuteScalar())
-                dorguyap.Connection.Close()
+                Try
+                    Me.txt_int_irsaliye_id.Text = CInt(dorguyap.ExecuteScalar())
+                Finally
+                    dorguyap.Connection.Close()
+                End Try
 
             Else
                 lbluyari.Text = ""
@@ -107,8 +110,11 @@ Partial Public Class frmhrkirsaliyegiris
                 ' If no row has this id, zero rows are updated and no message is shown.
                 guncelle.Parameters.Add("@irsaliye_id", SqlDbType.Int).Value = txt_int_irsaliye_id.Text
                 guncelle.Connection.Open()
-                guncelle.ExecuteNonQuery()
-                guncelle.Connection.Close()
+                Try
+                    guncelle.ExecuteNonQuery()
+                Finally
+                    guncelle.Connection.Close()
+                End Try
             End If
         Catch ex As Exception
             ' Errors are only shown, never rethrown, so a caller cannot tell whether the save
@@ -125,10 +131,10 @@ Partial Public Class frmhrkirsaliyegiris
         ' when the note has no movements.
         _itemRow = _itemTable.Rows(0)
         Dim stokmiktar As Decimal
-        ' A NULL sum means the note has no stored movements; the quantity total text is returned
+        ' A NULL sum means the note has no stored movements; zero is returned
         ' in that case.
         If IsDBNull(_itemRow("ToplamGeneltutar")) Then
-            stokmiktar = txt_int_toplammiktar.Text
+            stokmiktar = 0
         Else
             For Each _itemRow In _itemTable.Rows
                 stokmiktar = _itemRow("ToplamGeneltutar")
@@ -146,9 +152,9 @@ Partial Public Class frmhrkirsaliyegiris
         ' Each helper is called again here, so each call reads the database once more.
         txt_mny_toplamaratoplam.Text = toplamtutarhesapla() - toplamindirimhesapla()
         txt_mny_toplamkdvtutari.Text = toplamkdvhesapla()
-        ' tr-TR uses '.' for thousands and ',' for decimals, so 1234.5 shows as "1.234,50". This
+        ' N2 uses the current culture's separators, the same culture the text is read back with. This
         ' text is what @geneltoplam later saves.
-        txt_mny_geneltoplam.Text = toplamgeneltutarhesapla.ToString("N2", System.Globalization.CultureInfo.GetCultureInfo("tr-TR"))
+        txt_mny_geneltoplam.Text = toplamgeneltutarhesapla.ToString("N2", System.Globalization.CultureInfo.CurrentCulture)
     End Sub
 
 

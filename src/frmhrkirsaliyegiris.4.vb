@@ -60,8 +60,11 @@ Partial Public Class frmhrkirsaliyegiris
                     cmd.Parameters.Add("@geneltutar", SqlDbType.Float).Value = tutarihesapla() - indirimhesapla()
                 End If
                 cmd.Connection.Open()
-                cmd.ExecuteNonQuery()
-                cmd.Connection.Close()
+                Try
+                    cmd.ExecuteNonQuery()
+                Finally
+                    cmd.Connection.Close()
+                End Try
                 ' This must run after the write, because the totals are summed from the saved
                 ' rows.
                 fisaltbasliklariguncelle() 'toplam tutarı ve miktarı vs. güncelle
@@ -108,8 +111,11 @@ Partial Public Class frmhrkirsaliyegiris
                     cmd.Parameters.Add("@geneltutar", SqlDbType.Float).Value = tutarihesapla() - indirimhesapla()
                 End If
                 cmd.Connection.Open()
-                cmd.ExecuteNonQuery()
-                cmd.Connection.Close()
+                Try
+                    cmd.ExecuteNonQuery()
+                Finally
+                    cmd.Connection.Close()
+                End Try
                 fisaltbasliklariguncelle() 'toplam tutarı ve miktarı vs. güncelle
             End If
         Catch ex As Exception
@@ -127,8 +133,11 @@ Partial Public Class frmhrkirsaliyegiris
             ' add path, totals are not refreshed after a delete.
             cmd.Parameters.Add("@stokhareket_id", SqlDbType.Int).Value = dgv_tbl_stokhareket.CurrentRow.Cells("stokhareket_id").Value
             cmd.Connection.Open()
-            cmd.ExecuteNonQuery()
-            cmd.Connection.Close()
+            Try
+                cmd.ExecuteNonQuery()
+            Finally
+                cmd.Connection.Close()
+            End Try
         Catch ex As Exception
             lbluyari.Text = ex.Message
         End Try

@@ -266,10 +266,13 @@ Partial Public Class frmhrkirsaliyegiris
 
     End Sub
     Private Sub btnfaturalandir_Click(sender As Object, e As EventArgs) Handles btnfaturalandir.Click
+        lbluyari.Text = ""
         faturayaaktar()
-        ' The form closes whether or not faturayaaktar succeeded, so any message it wrote to
-        ' lbluyari is not seen.
-        Me.Close()
+        ' The form closes only when faturayaaktar succeeded, so any message it wrote to
+        ' lbluyari stays visible.
+        If lbluyari.Text = "" Then
+            Me.Close()
+        End If
     End Sub
 
     Sub stokfisguncelle()
@@ -302,8 +305,11 @@ Partial Public Class frmhrkirsaliyegiris
             sekgun.Parameters.Add("@irsaliye_id", SqlDbType.Int).Value = txt_int_irsaliye_id.Text
 
             sekgun.Connection.Open()
-            sekgun.ExecuteNonQuery()
-            sekgun.Connection.Close()
+            Try
+                sekgun.ExecuteNonQuery()
+            Finally
+                sekgun.Connection.Close()
+            End Try
             ' This runs only after the header update succeeded.
             fisaltbasliklariguncelle()
         Catch ex As Exception
@@ -312,6 +318,7 @@ Partial Public Class frmhrkirsaliyegiris
     End Sub
     Private Sub btnfisguncelle_Click(sender As Object, e As EventArgs) Handles btnfisguncelle.Click
         stokfisguncelle()
+        If lbluyari.Text <> "" Then Exit Sub
         frmlstirsaliye.baslikgoster()
         frmlstirsaliye.Show()
         Me.Close()

@@ -54,10 +54,10 @@ Partial Public Class frmhrkirsaliyegiris
                     ' This raises the barcode handler, which writes the same stok_id back. A
                     ' TextBox raises no TextChanged when its text is unchanged, so the two
                     ' handlers stop there.
-                    txt_nva_barkod.Text = _itemRow("barkod")
-                    txt_nva_stokkodu.Text = _itemRow("stokkodu")
-                    txt_nva_stokadi.Text = _itemRow("stokadi")
-                    txt_int_kdv.Text = _itemRow("kdv")
+                    txt_nva_barkod.Text = _itemRow("barkod").ToString()
+                    txt_nva_stokkodu.Text = _itemRow("stokkodu").ToString()
+                    txt_nva_stokadi.Text = _itemRow("stokadi").ToString()
+                    txt_int_kdv.Text = _itemRow("kdv").ToString()
                     ddl_int_birim_id.SelectedValue = _itemRow("birim_id")
                     ' Type 2 takes alisfiyati and alisparabirimi_id, and type 3 takes satisfiyati
                     ' and satisparabirimi_id. Type 1 clears the price but keeps the currency, and
@@ -65,10 +65,10 @@ Partial Public Class frmhrkirsaliyegiris
                     Dim islemturu = ddl_int_fisislemturu_id.SelectedValue
 
                     If islemturu = 2 Then
-                        txt_mny_birimfiyat.Text = _itemRow("alisfiyati")
+                        txt_mny_birimfiyat.Text = _itemRow("alisfiyati").ToString()
                         ddl_int_parabirimi_id.SelectedValue = _itemRow("alisparabirimi_id")
                     ElseIf islemturu = 3 Then
-                        txt_mny_birimfiyat.Text = _itemRow("satisfiyati")
+                        txt_mny_birimfiyat.Text = _itemRow("satisfiyati").ToString()
                         ddl_int_parabirimi_id.SelectedValue = _itemRow("satisparabirimi_id")
                     ElseIf islemturu = 1 Then
                         txt_mny_birimfiyat.Text = ""
@@ -146,8 +146,11 @@ Partial Public Class frmhrkirsaliyegiris
                 lbldoviz.Text = $"{CurrencyCode} → TRY : {RateNode.InnerText.Trim()} TL"
                 ' The feed uses "." as its decimal mark. CDec parses with the current culture, so
                 ' under a comma-decimal culture "32.1234" becomes 32,1234.
-                dolarkuru = CDec(RateNode.InnerText.Replace(".", ",").Trim())
-                eurokuru = CDec(RateNode.InnerText.Replace(".", ",").Trim())
+                If CurrencyIso = "USD" Then
+                    dolarkuru = CDec(RateNode.InnerText.Replace(".", ",").Trim())
+                Else
+                    eurokuru = CDec(RateNode.InnerText.Replace(".", ",").Trim())
+                End If
             Else
                 lbluyari.Text = "Kur bulunamadı"
             End If

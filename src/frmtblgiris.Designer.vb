@@ -282,7 +282,7 @@ Partial Class frmtblgiris
         Me.txtpassword.AcceptsReturn = True
         Me.txtpassword.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
         Me.txtpassword.Location = New System.Drawing.Point(88, 87)
-        Me.txtpassword.Multiline = True
+        Me.txtpassword.Multiline = False
         Me.txtpassword.Name = "txtpassword"
         Me.txtpassword.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
         Me.txtpassword.Size = New System.Drawing.Size(100, 20)

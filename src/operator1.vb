@@ -351,13 +351,13 @@ Public Class operator1
                     ' Only the first returned row is used, and if no row has this ID, Rows(0)
                     ' throws. A pic control's column is read too, so that column must exist in the
                     ' row even though no value is shown for it.
-                    Deger = DB.Rows(0).Item(DP)
+                    If IsDBNull(DB.Rows(0).Item(DP)) Then Deger = "" Else Deger = DB.Rows(0).Item(DP)
                     If Parcalar(0) = "txt" Then
                         txt = CType(con, TextBox)
                         If Parcalar(1) = "dat" Then
                             ' Dates on or before 1 January 1900 show as an empty box. Later dates
                             ' are shown without their time part.
-                            If CDate(Deger) > CDate("01.01.1900") Then
+                            If IsDate(Deger) AndAlso CDate(Deger) > CDate("01.01.1900") Then
                                 txt.Text = CDate(Deger).Date
                             Else
                                 txt.Text = ""
@@ -377,7 +377,7 @@ Public Class operator1
                                 ' stays as it was.
                                 For Each dr In ddl.Items
                                     index += 1
-                                    If Val(dr.Value) = Val(Deger) Then
+                                    If Val(If(TypeOf dr Is DataRowView, CType(dr, DataRowView)(ddl.ValueMember), dr.Value)) = Val(Deger) Then
                                         ddl.SelectedIndex = index
                                     End If
                                 Next
@@ -433,8 +433,8 @@ Public Class operator1
     ''' </summary>
     Function komut_calistir(ByVal Islem As String, ByVal IDDegeri As Integer, ByVal IDAlaniAdi As String, ByVal tarih As String, ByVal tarih2 As String, ByVal Pnl As Control) As DataTable
         Dim sonuc As New DataTable
+        Dim Cmd As New SqlCommand
         Try
-            Dim Cmd As New SqlCommand
             Cmd.Connection = vtb.CreateConnectionFromSettings()
             Dim Parca_Kontrolün() As String
             Dim Parca_SQL(9) As String
@@ -551,10 +551,7 @@ Public Class operator1
                                         If Alan_Degeri = "tarih" Then
                                             Parca_SQL(5) = Parca_SQL(5) & " and a." & Alan_Degeri & " between " & Alan_Parametre & " and @sorgu_tarih"
                                             Cmd.Parameters.Add("@sorgu_tarih", SqlDbType.NVarChar).Value = tarih.ToString
-                                        Else
-                                            Parca_SQL(5) = Parca_SQL(5) & " and a." & Alan_Degeri & " like " & Alan_Parametre
-                                        End If
-                                        If Alan_Degeri = "tarih2" Then
+                                        ElseIf Alan_Degeri = "tarih2" Then
                                             Parca_SQL(5) = Parca_SQL(5) & " and a." & Alan_Degeri & " between " & Alan_Parametre & " and @sorgu_tarih2"
                                             Cmd.Parameters.Add("@sorgu_tarih2", SqlDbType.NVarChar).Value = tarih2.ToString
                                         Else
@@ -665,6 +662,7 @@ Public Class operator1
                 sonuc.Rows.Add(dr)
             End If
         Catch ex As Exception
+            If Cmd.Connection IsNot Nothing Then Cmd.Connection.Close()
             ' Errors are returned, not thrown. The caller gets one row in a "hata" column instead
             ' of "sonuc", so it must check which column is present.
             sonuc.Columns.Add("hata", Type.GetType("System.String"))

@@ -48,9 +48,12 @@ Public Class veritabani
         Dim adaptör As SqlDataAdapter
         Dim baglanti As SqlConnection = CreateConnectionFromSettings()
         adaptör = New SqlDataAdapter(komut, baglanti)
-        baglanti.Open()
-        adaptör.Fill(tb)
-        baglanti.Close()
+        Try
+            baglanti.Open()
+            adaptör.Fill(tb)
+        Finally
+            baglanti.Close()
+        End Try
         Return tb
     End Function
     ' oku_tabloya'nın parametreli hali: değerler komuta parametre olarak gider.
@@ -69,9 +72,14 @@ Public Class veritabani
         ' CreateRemoteConnection.
         Dim baglanti As SqlConnection = CreateRemoteConnection()
         adaptör = New SqlDataAdapter(komut, baglanti)
-        baglanti.Open()
-        adaptör.Fill(tb)
-        baglanti.Close()
+        Try
+            baglanti.Open()
+            adaptör.Fill(tb)
+        Finally
+            baglanti.Close()
+            baglanti.Dispose()
+            adaptör.Dispose()
+        End Try
         Return tb
     End Function
 
@@ -83,10 +91,13 @@ Public Class veritabani
         Dim baglanti As SqlConnection = CreateConnectionFromSettings()
         baglanti.Open()
         Dim kom As New SqlCommand(komut, baglanti)
-        kom.ExecuteNonQuery()
-        baglanti.Close()
-        baglanti.Dispose()
-        kom.Dispose()
+        Try
+            kom.ExecuteNonQuery()
+        Finally
+            baglanti.Close()
+            baglanti.Dispose()
+            kom.Dispose()
+        End Try
         Return komut
     End Function
     Public Sub altagecir(ByVal cnt As Control, ByVal e As System.Windows.Forms.KeyPressEventArgs)

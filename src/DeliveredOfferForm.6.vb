@@ -173,12 +173,11 @@ Partial Public Class DeliveredOfferForm
             If Not node Is Nothing AndAlso Not String.IsNullOrWhiteSpace(node.InnerText) Then
                 ' Shows the rate as published, with a dot as the decimal separator.
                 lbldoviz.Text = String.Format("{0} → TRY : {1} TL", selectedCurrency, node.InnerText.Trim())
-                ' Swaps the dot for a comma so comma-decimal cultures can parse it, for example
-                ' "34.5678" becomes "34,5678".
+                ' The feed writes decimals with a dot, so the rate is read with the invariant culture.
                 If rates = "USD" Then
-                    dolarkuru = node.InnerText.Replace(".", ",").Trim()
+                    dolarkuru = Decimal.Parse(node.InnerText.Trim(), Globalization.CultureInfo.InvariantCulture)
                 Else
-                    eurokuru = node.InnerText.Replace(".", ",").Trim()
+                    eurokuru = Decimal.Parse(node.InnerText.Trim(), Globalization.CultureInfo.InvariantCulture)
                 End If
             Else
                 lbluyari.Text = "Kur bulunamadı"

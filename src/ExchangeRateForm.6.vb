@@ -63,11 +63,11 @@ Partial Public Class ExchangeRateForm
 
             If selNode IsNot Nothing AndAlso Not String.IsNullOrWhiteSpace(selNode.InnerText) Then
                 lbldoviz.Text = $"{dovizadi} → TRY : {selNode.InnerText.Trim()} TL"
-                ' The feed uses a dot as decimal separator; the stored rate uses a comma.
+                ' The feed writes decimals with a dot, so the rate is read with the invariant culture.
                 If dovizkodu = "USD" Then
-                    dolarkuru = selNode.InnerText.Replace(".", ",").Trim()
+                    dolarkuru = Decimal.Parse(selNode.InnerText.Trim(), Globalization.CultureInfo.InvariantCulture)
                 Else
-                    eurokuru = selNode.InnerText.Replace(".", ",").Trim()
+                    eurokuru = Decimal.Parse(selNode.InnerText.Trim(), Globalization.CultureInfo.InvariantCulture)
                 End If
             Else
                 lbluyari.Text = "Kur bulunamadı"

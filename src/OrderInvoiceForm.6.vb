@@ -218,13 +218,11 @@ Partial Public Class OrderInvoiceForm
             ' ForexSelling değeri bulunursa
             If RateNode IsNot Nothing AndAlso Not String.IsNullOrWhiteSpace(RateNode.InnerText) Then
                 lbldoviz.Text = $"{CurrencyName} → TRY : {RateNode.InnerText.Trim()} TL"
-                ' The feed writes decimals with ".". Replacing it with "," lets CDec parse the
-                ' value under a culture with a comma decimal separator, so "32.1234" becomes
-                ' "32,1234".
+                ' The feed writes decimals with a dot, so the rate is read with the invariant culture.
                 If CurrencyCode = "USD" Then
-                    dolarkuru = CDec(RateNode.InnerText.Replace(".", ",").Trim())
+                    dolarkuru = Decimal.Parse(RateNode.InnerText.Trim(), Globalization.CultureInfo.InvariantCulture)
                 Else
-                    eurokuru = CDec(RateNode.InnerText.Replace(".", ",").Trim())
+                    eurokuru = Decimal.Parse(RateNode.InnerText.Trim(), Globalization.CultureInfo.InvariantCulture)
                 End If
             Else
                 ' When the node is missing or empty, the stored rates keep their previous values.

@@ -154,10 +154,9 @@ Partial Public Class PurchaseInvoiceForm
 
             If node IsNot Nothing AndAlso Not String.IsNullOrWhiteSpace(node.InnerText) Then
                 lbldoviz.Text = $"{seciliSembol} → TRY : {node.InnerText.Trim()} TL"
-                ' The feed uses a dot as the decimal separator. Swapping it for a comma turns
-                ' "32.1234" into "32,1234".
-                If hedefKod = "USD" Then dolarkuru = node.InnerText.Replace(".", ",").Trim
-                If hedefKod = "EUR" Then eurokuru = node.InnerText.Replace(".", ",").Trim
+                ' The feed writes decimals with a dot, so the rate is read with the invariant culture.
+                If hedefKod = "USD" Then dolarkuru = Decimal.Parse(node.InnerText.Trim(), Globalization.CultureInfo.InvariantCulture)
+                If hedefKod = "EUR" Then eurokuru = Decimal.Parse(node.InnerText.Trim(), Globalization.CultureInfo.InvariantCulture)
             Else
                 lbluyari.Text = "Kur bulunamadı"
             End If

@@ -58,12 +58,11 @@ Partial Public Class RetailInvoiceForm
 
             If SellingNode IsNot Nothing AndAlso Not String.IsNullOrWhiteSpace(SellingNode.InnerText) Then
                 lbldoviz.Text = $"{CurrencyText} → TRY : {SellingNode.InnerText.Trim()} TL"
-                ' The feed uses a dot decimal, e.g. "38.1234"; it becomes "38,1234" before
-                ' CDec, which parses with the current culture.
+                ' The feed writes decimals with a dot, so the rate is read with the invariant culture.
                 If CurrencyCode = "USD" Then
-                    dolarkuru = CDec(SellingNode.InnerText.Replace(".", ",").Trim())
+                    dolarkuru = Decimal.Parse(SellingNode.InnerText.Trim(), Globalization.CultureInfo.InvariantCulture)
                 Else
-                    eurokuru = CDec(SellingNode.InnerText.Replace(".", ",").Trim())
+                    eurokuru = Decimal.Parse(SellingNode.InnerText.Trim(), Globalization.CultureInfo.InvariantCulture)
                 End If
             Else
                 lbluyari.Text = "Kur bulunamadı"

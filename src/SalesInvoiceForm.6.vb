@@ -230,10 +230,9 @@ Partial Public Class SalesInvoiceForm
 
             If kurNode IsNot Nothing AndAlso Not String.IsNullOrWhiteSpace(kurNode.InnerText) Then
                 lbldoviz.Text = $"{paraBirimi} → TRY : {kurNode.InnerText.Trim()} TL"
-                ' The feed uses a dot as decimal separator; it is switched to a comma, so 32.5
-                ' becomes 32,5.
-                If dovizKodu = "USD" Then dolarkuru = kurNode.InnerText.Replace(".", ",").Trim
-                If dovizKodu = "EUR" Then eurokuru = kurNode.InnerText.Replace(".", ",").Trim
+                ' The feed writes decimals with a dot, so the rate is read with the invariant culture.
+                If dovizKodu = "USD" Then dolarkuru = Decimal.Parse(kurNode.InnerText.Trim(), Globalization.CultureInfo.InvariantCulture)
+                If dovizKodu = "EUR" Then eurokuru = Decimal.Parse(kurNode.InnerText.Trim(), Globalization.CultureInfo.InvariantCulture)
             Else
                 lbluyari.Text = "Kur bulunamadı"
             End If

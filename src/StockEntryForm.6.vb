@@ -235,13 +235,11 @@ Partial Public Class StockEntryForm
 
             If dugum IsNot Nothing AndAlso Not String.IsNullOrWhiteSpace(dugum.InnerText) Then
                 lbldoviz.Text = String.Format("{0} → TRY : {1} TL", secilenBirim, dugum.InnerText.Trim())
-                ' The feed writes rates with a dot, such as 32.1234. CDec parses with the current
-                ' culture, so the dot is swapped for a comma and the value reads correctly where
-                ' the comma is the decimal separator.
+                ' The feed writes decimals with a dot, so the rate is read with the invariant culture.
                 If kurKodu = "USD" Then
-                    dolarkuru = CDec(dugum.InnerText.Replace(".", ",").Trim())
+                    dolarkuru = Decimal.Parse(dugum.InnerText.Trim(), Globalization.CultureInfo.InvariantCulture)
                 Else
-                    eurokuru = CDec(dugum.InnerText.Replace(".", ",").Trim())
+                    eurokuru = Decimal.Parse(dugum.InnerText.Trim(), Globalization.CultureInfo.InvariantCulture)
                 End If
             Else
                 lbluyari.Text = "Kur bulunamadı"

@@ -143,13 +143,11 @@ Partial Public Class StockExitForm
 
             If RateNode IsNot Nothing AndAlso Not String.IsNullOrWhiteSpace(RateNode.InnerText) Then
                 lbldoviz.Text = $"{CurrencySymbol} → TRY : {RateNode.InnerText.Trim} TL"
-                ' The feed writes decimals with a dot, and the dot is swapped for a comma
-                ' before CDec, so this assumes the current culture uses a comma as its decimal
-                ' separator: "34.1234" becomes "34,1234", which parses as 34.1234.
+                ' The feed writes decimals with a dot, so the rate is read with the invariant culture.
                 If CurrencyCode = "USD" Then
-                    dolarkuru = CDec(RateNode.InnerText.Replace(".", ",").Trim)
+                    dolarkuru = Decimal.Parse(RateNode.InnerText.Trim(), Globalization.CultureInfo.InvariantCulture)
                 Else
-                    eurokuru = CDec(RateNode.InnerText.Replace(".", ",").Trim)
+                    eurokuru = Decimal.Parse(RateNode.InnerText.Trim(), Globalization.CultureInfo.InvariantCulture)
                 End If
             Else
                 lbluyari.Text = "Kur bulunamadı"

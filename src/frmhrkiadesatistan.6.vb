@@ -57,9 +57,9 @@ Partial Public Class frmhrkiadesatistan
                 lbldoviz.Text = $"{secilen} → TRY : {node.InnerText.Trim()} TL"
 
                 If kod = "USD" Then
-                    dolarkuru = CDec(node.InnerText.Replace(".", ",").Trim())
+                    dolarkuru = Decimal.Parse(node.InnerText.Trim(), Globalization.CultureInfo.InvariantCulture)
                 Else
-                    eurokuru = CDec(node.InnerText.Replace(".", ",").Trim())
+                    eurokuru = Decimal.Parse(node.InnerText.Trim(), Globalization.CultureInfo.InvariantCulture)
                 End If
             Else
                 lbluyari.Text = "Kur bulunamadı"

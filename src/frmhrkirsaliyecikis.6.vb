@@ -246,10 +246,12 @@ Partial Public Class frmhrkirsaliyecikis
 
             If _rateNode IsNot Nothing AndAlso Not String.IsNullOrWhiteSpace(_rateNode.InnerText) Then
                 lbldoviz.Text = $"{_selectedCurrencyText} → TRY : {_rateNode.InnerText.Trim} TL"
-                ' Both rate fields get the rate of the currency just picked, with the decimal
-                ' point made a comma, e.g. 38.1234 becomes 38,1234.
-                dolarkuru = _rateNode.InnerText.Replace(".", ",").Trim
-                eurokuru = _rateNode.InnerText.Replace(".", ",").Trim
+                ' The picked currency's rate field gets the rate. The feed writes decimals with a dot, so the rate is read with the invariant culture.
+                If _currencyCode = "USD" Then
+                    dolarkuru = Decimal.Parse(_rateNode.InnerText.Trim(), Globalization.CultureInfo.InvariantCulture)
+                Else
+                    eurokuru = Decimal.Parse(_rateNode.InnerText.Trim(), Globalization.CultureInfo.InvariantCulture)
+                End If
             Else
                 lbluyari.Text = "Kur bulunamadı"
             End If

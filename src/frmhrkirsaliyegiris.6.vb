@@ -144,12 +144,11 @@ Partial Public Class frmhrkirsaliyegiris
 
             If RateNode IsNot Nothing AndAlso Not String.IsNullOrWhiteSpace(RateNode.InnerText) Then
                 lbldoviz.Text = $"{CurrencyCode} → TRY : {RateNode.InnerText.Trim()} TL"
-                ' The feed uses "." as its decimal mark. CDec parses with the current culture, so
-                ' under a comma-decimal culture "32.1234" becomes 32,1234.
+                ' The feed writes decimals with a dot, so the rate is read with the invariant culture.
                 If CurrencyIso = "USD" Then
-                    dolarkuru = CDec(RateNode.InnerText.Replace(".", ",").Trim())
+                    dolarkuru = Decimal.Parse(RateNode.InnerText.Trim(), Globalization.CultureInfo.InvariantCulture)
                 Else
-                    eurokuru = CDec(RateNode.InnerText.Replace(".", ",").Trim())
+                    eurokuru = Decimal.Parse(RateNode.InnerText.Trim(), Globalization.CultureInfo.InvariantCulture)
                 End If
             Else
                 lbluyari.Text = "Kur bulunamadı"

@@ -592,12 +592,12 @@ Public Class frmhrkstokacilis
 
             If node IsNot Nothing AndAlso Not String.IsNullOrWhiteSpace(node.InnerText) Then
                 lbldoviz.Text = $"{paraBirimi} → TRY : {node.InnerText.Trim()} TL"
-                ' The feed uses a dot as the decimal separator. Replacing it with a comma lets the
-                ' implicit conversion read it under a comma-decimal culture such as tr-TR.
-                dolarkuru = node.InnerText.Replace(".", ",").Trim()
-                ' Both fields receive the rate of the currently selected currency. Price
-                ' conversion reads only the field that matches the selected symbol.
-                eurokuru = node.InnerText.Replace(".", ",").Trim()
+                ' The feed writes decimals with a dot, so the rate is read with the invariant culture.
+                If doviz = "USD" Then
+                    dolarkuru = Decimal.Parse(node.InnerText.Trim(), Globalization.CultureInfo.InvariantCulture)
+                Else
+                    eurokuru = Decimal.Parse(node.InnerText.Trim(), Globalization.CultureInfo.InvariantCulture)
+                End If
             Else
                 lbluyari.Text = "Kur bulunamadı"
             End If

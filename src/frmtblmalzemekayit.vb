@@ -247,10 +247,9 @@ Public Class frmtblmalzemekayit
             ' The rates are read back by fixed row and cell position. The grid must be bound
             ' first, and the feed's row order decides which currency each field gets.
             grddovizkuru.DataSource = ds1.Tables("Currency")
-            ' The dot is swapped for a comma before the string becomes a Decimal. The conversion
-            ' therefore expects a culture whose decimal separator is a comma.
-            dolarkuru = grddovizkuru.Rows(0).Cells(4).Value.ToString().Replace(".", ",")
-            eurokuru = grddovizkuru.Rows(3).Cells(4).Value.ToString().Replace(".", ",")
+            ' The feed writes decimals with a dot, so the rates are read with the invariant culture.
+            dolarkuru = Decimal.Parse(grddovizkuru.Rows(0).Cells(4).Value.ToString(), Globalization.CultureInfo.InvariantCulture)
+            eurokuru = Decimal.Parse(grddovizkuru.Rows(3).Cells(4).Value.ToString(), Globalization.CultureInfo.InvariantCulture)
         Catch ex As Exception
             lbluyari.Text = ex.Message
         End Try

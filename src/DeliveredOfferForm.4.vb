@@ -404,8 +404,8 @@ Partial Public Class DeliveredOfferForm
         txt_mny_toplamaratoplam.Text = toplamtutarhesapla() - toplamindirimhesapla()
         txt_mny_toplamkdvtutari.Text = toplamkdvhesapla()
         ' Only the grand total is formatted with thousands separators and two decimals in
-        ' Turkish culture. The other boxes get the plain conversion of the number.
-        txt_mny_geneltoplam.Text = toplamgeneltutarhesapla().ToString("N2", CultureInfo.GetCultureInfo("tr-TR"))
+        ' the current culture. The other boxes get the plain conversion of the number.
+        txt_mny_geneltoplam.Text = toplamgeneltutarhesapla().ToString("N2")
     End Sub
 
 End Class

@@ -303,7 +303,7 @@ Partial Class ExchangeRateForm
         ' siparisdetay tablosunda geneltutar sütununda herhangi bir kayıt yoksa
         ' geneltutar textboxına veritabanında yazanruşan miktar atanacak
         If (IsDBNull(_currentRow("ToplamGeneltutar"))) Then
-            sonuc = txt_int_toplammiktar.Text
+            sonuc = txt_mny_geneltoplam.Text
         Else
             ' siparisdetay tablosunda geneltutar sütununda kayıt varsa toplam geneltutar toplanarak textbox'a
             ' yazılacak.
@@ -328,10 +328,9 @@ Partial Class ExchangeRateForm
         ' discount. For example, 1000 - 100 gives 900.
         txt_mny_toplamaratoplam.Text = toplamtutarhesapla() - toplamindirimhesapla()
         txt_mny_toplamkdvtutari.Text = toplamkdvhesapla()
-        ' Only the general total is formatted in tr-TR N2; the other totals keep the default
+        ' Only the general total is formatted in N2; the other totals keep the default
         ' conversion to text.
-        txt_mny_geneltoplam.Text = toplamgeneltutarhesapla().ToString("N2",
-System.Globalization.CultureInfo.GetCultureInfo("tr-TR"))
+        txt_mny_geneltoplam.Text = toplamgeneltutarhesapla().ToString("N2")
 
     End Sub
     ''' <summary>

@@ -446,8 +446,8 @@ Partial Public Class OrderInvoiceForm
         txt_mny_toplamaratoplam.Text = toplamtutarhesapla() - toplamindirimhesapla()
         txt_mny_toplamkdvtutari.Text = toplamkdvhesapla()
         Dim toplamgeneltutar As Decimal = toplamgeneltutarhesapla()
-        ' Only the grand total is formatted with N2 in tr-TR. The other boxes get the default
+        ' Only the grand total is formatted with N2. The other boxes get the default
         ' conversion of the Decimal.
-        txt_mny_geneltoplam.Text = toplamgeneltutar.ToString("N2", CultureInfo.GetCultureInfo("tr-TR"))
+        txt_mny_geneltoplam.Text = toplamgeneltutar.ToString("N2")
     End Sub
 End Class

@@ -463,7 +463,7 @@ Partial Public Class PurchaseInvoiceForm
         dt = _database.oku_tabloya(sql)
         dr = dt.Rows(0)
         If IsDBNull(dr("ToplamGeneltutar")) Then
-            toplamgeneltutarhesapla = txt_int_toplammiktar.Text
+            toplamgeneltutarhesapla = txt_mny_geneltoplam.Text
 
         Else
             For Each dr In dt.Rows
@@ -481,9 +481,9 @@ Partial Public Class PurchaseInvoiceForm
         ' - 50 gives 950.
         txt_mny_toplamaratoplam.Text = toplamtutarhesapla() - toplamindirimhesapla()
         txt_mny_toplamkdvtutari.Text = toplamkdvhesapla()
-        ' Only this box is formatted with tr-TR N2, so 1234.5 shows as "1.234,50". The other boxes
-        ' use the default ToString of the current culture.
-        txt_mny_geneltoplam.Text = (toplamgeneltutarhesapla()).ToString("N2", CultureInfo.GetCultureInfo("tr-TR"))
+        ' Only this box is formatted with N2, so 1234.5 shows as "1.234,50" in Turkish. The other
+        ' boxes use the default ToString of the current culture.
+        txt_mny_geneltoplam.Text = (toplamgeneltutarhesapla()).ToString("N2")
     End Sub
 
 End Class

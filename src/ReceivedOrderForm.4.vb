@@ -260,9 +260,9 @@ Partial Public Class ReceivedOrderForm
         ' Each call here runs its own query again.
         txt_mny_toplamaratoplam.Text = toplamtutarhesapla() - toplamindirimhesapla()
         txt_mny_toplamkdvtutari.Text = toplamkdvhesapla()
-        ' Only this total is formatted as tr-TR N2. toplamgeneltutarhesapla reads this text back
+        ' Only this total is formatted as N2. toplamgeneltutarhesapla reads this text back
         ' when the order has no lines, so the text must convert under the current culture.
-        txt_mny_geneltoplam.Text = toplamgeneltutarhesapla().ToString("N2", CultureInfo.GetCultureInfo("tr-TR"))
+        txt_mny_geneltoplam.Text = toplamgeneltutarhesapla().ToString("N2")
     End Sub
 
     Sub stokhareketekle()

@@ -386,7 +386,7 @@ Partial Public Class RetailInvoiceForm
         _currentRow = _itemTable.Rows(0)
         Dim toplamgeneltutar As Decimal
         If IsDBNull(_currentRow("ToplamGeneltutar")) Then
-            toplamgeneltutar = Decimal.Parse(txt_mny_geneltoplam.Text, System.Globalization.CultureInfo.GetCultureInfo("tr-TR"))
+            toplamgeneltutar = txt_mny_geneltoplam.Text
         Else
             For Each _currentRow In _itemTable.Rows
                 toplamgeneltutar = _currentRow("ToplamGeneltutar")
@@ -404,8 +404,8 @@ Partial Public Class RetailInvoiceForm
         ' txt_mny_tutar.
         txt_mny_toplamaratoplam.Text = toplamtutarhesapla() - toplamindirimhesapla()
         txt_mny_toplamkdvtutari.Text = toplamkdvhesapla()
-        ' Only this total is formatted in tr-TR with two decimals, for example 1234.5 becomes
-        ' "1.234,50". The other boxes use default conversion.
-        txt_mny_geneltoplam.Text = (toplamgeneltutarhesapla()).ToString("N2", System.Globalization.CultureInfo.GetCultureInfo("tr-TR"))
+        ' Only this total is formatted with two decimals, for example 1234.5 becomes
+        ' "1.234,50" in Turkish. The other boxes use default conversion.
+        txt_mny_geneltoplam.Text = (toplamgeneltutarhesapla()).ToString("N2")
     End Sub
 End Class

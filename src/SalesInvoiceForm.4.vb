@@ -393,7 +393,7 @@ Partial Public Class SalesInvoiceForm
         dt = vtb.oku_tabloya(sql)
         dr = dt.Rows.Item(0)
         If IsDBNull(dr("ToplamGeneltutar")) Then
-            tdecimal = Decimal.Parse(txt_mny_geneltoplam.Text, NumberStyles.Number, CultureInfo.GetCultureInfo("tr-TR"))
+            tdecimal = CDec(txt_mny_geneltoplam.Text)
         Else
             For Each dr In dt.Rows
                 tdecimal = dr("ToplamGeneltutar")
@@ -418,10 +418,9 @@ Partial Public Class SalesInvoiceForm
 
         txt_mny_toplamkdvtutari.Text = toplamkdvhesapla()
         Dim geneltoplam As Decimal = toplamgeneltutarhesapla()
-        Dim turkceKulturu As CultureInfo = CultureInfo.GetCultureInfo("tr-TR")
-        ' Only the grand total is written with Turkish formatting, so 1234.5 shows as "1.234,50".
+        ' Only the grand total is written with N2, so 1234.5 shows as "1.234,50" in Turkish.
         ' The other boxes use the current culture's default text.
-        Dim formatliDeger As String = geneltoplam.ToString("N2", turkceKulturu)
+        Dim formatliDeger As String = geneltoplam.ToString("N2")
         txt_mny_geneltoplam.Text = formatliDeger
     End Sub
 

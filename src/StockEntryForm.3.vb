@@ -136,7 +136,7 @@ Partial Public Class StockEntryForm
         ' SUM with no GROUP BY always returns one row. Its value is NULL when the receipt has no
         ' stock lines, so that case is handled separately.
         If IsDBNull(_currentRow("ToplamGeneltutar")) Then
-            sonuc = txt_int_toplammiktar.Text
+            sonuc = 0
         Else
             ' There is only one row, so this loop reads the single sum.
             For Each _currentRow In _dataTable.Rows
@@ -146,8 +146,6 @@ Partial Public Class StockEntryForm
         Return sonuc
     End Function
     Public Sub fisaltbasliklariguncelle()
-        ' The quantity total is filled first because toplamgeneltutarhesapla reads
-        ' txt_int_toplammiktar when the receipt has no lines yet.
         txt_int_toplammiktar.Text = toplammiktarhesapla()
         txt_mny_tutar.Text = tutarihesapla()
         txt_mny_toplamtutar.Text = toplamtutarhesapla()

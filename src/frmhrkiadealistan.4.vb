@@ -205,7 +205,7 @@ Partial Public Class frmhrkiadealistan
         _dataRow = _dataTable.Rows(0)
         Dim toplam As Decimal
         If IsDBNull(_dataRow("ToplamGeneltutar")) Then
-            toplam = Decimal.Parse(txt_mny_geneltoplam.Text, NumberStyles.Number, CultureInfo.GetCultureInfo("tr-TR"))
+            toplam = txt_mny_geneltoplam.Text
         Else
             For Each _dataRow In _dataTable.Rows
                 toplam = _dataRow("ToplamGeneltutar")
@@ -226,9 +226,9 @@ Partial Public Class frmhrkiadealistan
         ' Subtotal is the total minus the total discount. For example, 1000 - 100 gives 900.
         txt_mny_toplamaratoplam.Text = toplamtutarhesapla() - toplamindirimhesapla()
         txt_mny_toplamkdvtutari.Text = toplamkdvhesapla()
-        ' Only the grand total is formatted with tr-TR N2. The other boxes take the default string
+        ' Only the grand total is formatted with N2. The other boxes take the default string
         ' conversion of their values.
-        txt_mny_geneltoplam.Text = toplamgeneltutarhesapla().ToString("N2", CultureInfo.GetCultureInfo("tr-TR"))
+        txt_mny_geneltoplam.Text = toplamgeneltutarhesapla().ToString("N2")
     End Sub
     Sub stokhareketekle()
         Try

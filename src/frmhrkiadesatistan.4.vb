@@ -267,9 +267,9 @@ Partial Public Class frmhrkiadesatistan
         ' Subtotal is total amount minus total discount: 500 - 50 = 450.
         txt_mny_toplamaratoplam.Text = toplamtutarhesapla() - toplamindirimhesapla()
         txt_mny_toplamkdvtutari.Text = toplamkdvhesapla()
-        ' Only the grand total is written with N2 and tr-TR; the other boxes take the default
+        ' Only the grand total is written with N2; the other boxes take the default
         ' string form of the Decimal.
-        txt_mny_geneltoplam.Text = toplamgeneltutarhesapla().ToString("N2", Globalization.CultureInfo.GetCultureInfo("tr-TR"))
+        txt_mny_geneltoplam.Text = toplamgeneltutarhesapla().ToString("N2")
 
 
     End Sub

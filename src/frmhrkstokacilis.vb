@@ -154,8 +154,8 @@ Public Class frmhrkstokacilis
                 cmd.Connection.Open()
                 cmd.ExecuteNonQuery()
                 cmd.Connection.Close()
-                ' Shown in Turkish format, so 1312,5 becomes "1.312,50".
-                txt_mny_tutar.Text = tutarihesapla().ToString("N2", CultureInfo.GetCultureInfo("tr-TR"))
+                ' Shown with two decimals, so 1312,5 becomes "1.312,50" in Turkish.
+                txt_mny_tutar.Text = tutarihesapla().ToString("N2")
                 txt_mny_toplamtutar.Text = toplamtutarhesapla()
                 txt_int_toplammiktar.Text = toplammiktarhesapla()
             Else

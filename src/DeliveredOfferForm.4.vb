@@ -25,7 +25,7 @@ Partial Public Class DeliveredOfferForm
                 ' The order date and the validity date are both today's date from the clock.
                 ' The date typed on this form is not used here.
                 cmstkbaslik.Parameters.Add("@siparistarihi", SqlDbType.Date).Value = Now.ToShortDateString()
-                cmstkbaslik.Parameters.Add("@siparissaati", SqlDbType.Time).Value = Now.ToLongTimeString
+                cmstkbaslik.Parameters.Add("@siparissaati", SqlDbType.Time).Value = Now.TimeOfDay
                 cmstkbaslik.Parameters.Add("@gecerliliktarihi", SqlDbType.Date).Value = Now.ToShortDateString()
                 cmstkbaslik.Parameters.Add("@depocikis_id", SqlDbType.Int).Value = ddl_int_depocikis_id.SelectedValue
                 cmstkbaslik.Parameters.Add("@cari_id", SqlDbType.Int).Value = txt_int_cari_id.Text

@@ -259,7 +259,7 @@ Partial Public Class ExchangeRateForm
                 cmd.Parameters.Add("@irsaliyeno", SqlDbType.NVarChar).Value = txt_nva_faturano.Text
                 cmd.Parameters.Add("@durumu", SqlDbType.NVarChar).Value = "Sip."
                 cmd.Parameters.Add("@irsaliyetarihi", SqlDbType.Date).Value = Now.ToShortDateString
-                cmd.Parameters.Add("@irsaliyesaati", SqlDbType.Time).Value = Now.ToLongTimeString()
+                cmd.Parameters.Add("@irsaliyesaati", SqlDbType.Time).Value = Now.TimeOfDay
                 cmd.Parameters.Add("@vadetarihi", SqlDbType.Date).Value = Now.ToShortDateString
                 cmd.Parameters.Add("@depogiris_id", SqlDbType.Int).Value = ddl_int_depogiris_id.SelectedValue
                 cmd.Parameters.Add("@cari_id", SqlDbType.Int).Value = txt_int_cari_id.Text

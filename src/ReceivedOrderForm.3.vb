@@ -29,7 +29,7 @@ Partial Public Class ReceivedOrderForm
                 kmt.Parameters.Add("@faturano", SqlDbType.NVarChar).Value = txt_nva_faturano.Text
                 kmt.Parameters.Add("@faturalanmadurumu", SqlDbType.NVarChar).Value = "Sip."
                 kmt.Parameters.Add("@faturatarihi", SqlDbType.Date).Value = Now.ToShortDateString
-                kmt.Parameters.Add("@faturasaati", SqlDbType.Time).Value = Now.ToLongTimeString
+                kmt.Parameters.Add("@faturasaati", SqlDbType.Time).Value = Now.TimeOfDay
                 kmt.Parameters.Add("@sevktarihi", SqlDbType.Date).Value = Now.ToShortDateString
                 kmt.Parameters.Add("@vadetarihi", SqlDbType.Date).Value = Now.ToShortDateString
                 kmt.Parameters.Add("@depocikis_id", SqlDbType.Int).Value = ddl_int_depocikis_id.SelectedValue
@@ -285,7 +285,7 @@ Partial Public Class ReceivedOrderForm
                 kmt.Parameters.Add("@irsaliyeno", SqlDbType.NVarChar).Value = txt_nva_faturano.Text
                 kmt.Parameters.Add("@durumu", SqlDbType.NVarChar).Value = "Sip."
                 kmt.Parameters.Add("@irsaliyetarihi", SqlDbType.Date).Value = Now.ToShortDateString
-                kmt.Parameters.Add("@irsaliyesaati", SqlDbType.Time).Value = Now.ToLongTimeString.ToString
+                kmt.Parameters.Add("@irsaliyesaati", SqlDbType.Time).Value = Now.TimeOfDay
                 kmt.Parameters.Add("@vadetarihi", SqlDbType.Date).Value = Now.ToShortDateString
                 kmt.Parameters.Add("@depocikis_id", SqlDbType.Int).Value = ddl_int_depocikis_id.SelectedValue
                 kmt.Parameters.Add("@cari_id", SqlDbType.Int).Value = txt_int_cari_id.Text

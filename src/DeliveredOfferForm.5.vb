@@ -356,8 +356,8 @@ Partial Public Class DeliveredOfferForm
                 adaptor.Fill(tablo)
             End Using
             dtmalzeme = tablo
-            ' With no matching stock, Rows.Item(0) throws. The empty catch swallows it, and
-            ' txt_int_stok_id keeps its previous value.
+            ' With no matching stock, Rows.Item(0) throws, and the catch empties
+            ' txt_int_stok_id, so the previous stock is not added.
             drmalzeme = dtmalzeme.Rows.Item(0)
             If drmalzeme.Item("stok_id") IsNot Nothing Then
                 ' If several stocks share the barcode, the last row's stok_id is kept.
@@ -366,7 +366,7 @@ Partial Public Class DeliveredOfferForm
                 Next
             End If
         Catch ex As Exception
-
+            txt_int_stok_id.Text = ""
         End Try
     End Sub
 End Class

@@ -210,8 +210,8 @@ IsDBNull(dgv_tbl_stokhareket.CurrentRow.Cells("siparisdetay_id").Value))) Then
         Try
             Dim sorgu As String
             ' This runs on every keystroke. A partial or non-numeric barcode makes Long.Parse
-            ' throw, and a barcode with no match makes Rows(0) throw. Either way the empty Catch
-            ' leaves every field as it was and shows no message.
+            ' throw, and a barcode with no match makes Rows(0) throw. Either way the Catch
+            ' empties the stock id and shows no message.
             sorgu = "select * from view_stok where barkod=" & Long.Parse(txt_nva_barkod.Text)
             dtmalzeme = _database.oku_tabloya(sorgu)
             drmalzeme = dtmalzeme.Rows(0)
@@ -224,7 +224,7 @@ IsDBNull(dgv_tbl_stokhareket.CurrentRow.Cells("siparisdetay_id").Value))) Then
                 Next
             End If
         Catch ex As Exception
-
+            txt_int_stok_id.Text = ""
         End Try
     End Sub
 

@@ -383,7 +383,7 @@ Partial Public Class PurchaseInvoiceForm
     Private Sub txt_nva_barkod_TextChanged(sender As Object, e As EventArgs) Handles txt_nva_barkod.TextChanged
         Try
             ' This event fires on every keystroke. A partial code with no match fails at Rows(0),
-            ' and the empty Catch hides that error. The digits-only check keeps the concatenated
+            ' and the Catch empties the stock id. The digits-only check keeps the concatenated
             ' query numeric.
             If txt_nva_barkod.Text.Trim() = "" OrElse Not txt_nva_barkod.Text.Trim().All(AddressOf Char.IsDigit) Then Exit Sub
             Dim sorgu As String = "select * from view_stok where barkod=" & txt_nva_barkod.Text
@@ -402,6 +402,7 @@ Partial Public Class PurchaseInvoiceForm
             End If
 
         Catch ex As Exception
+            txt_int_stok_id.Text = ""
         End Try
 
 

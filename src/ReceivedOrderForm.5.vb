@@ -244,7 +244,7 @@ Partial Public Class ReceivedOrderForm
 
         Try
             ' CLng puts the barcode into the SQL as a number. Empty or non-numeric text throws
-            ' here and is ignored, so partial typing does nothing.
+            ' here, and the Catch empties the stock id until a whole barcode is typed.
             Dim sql As String = "select * from view_stok where barkod=" & CLng(txt_nva_barkod.Text)
             dtmalzeme = _database.oku_tabloya(sql)
             drmalzeme = dtmalzeme.Rows(0)
@@ -259,7 +259,7 @@ Partial Public Class ReceivedOrderForm
 
             End If
         Catch ex As Exception
-
+            txt_int_stok_id.Text = ""
         End Try
     End Sub
 

@@ -414,8 +414,8 @@ Partial Public Class RetailInvoiceForm
 
             Sql = "select * from view_stok where barkod=" & barkod
             dtmalzeme = _database.oku_tabloya(Sql)
-            ' When no product has this barcode, Rows(0) throws and the empty Catch leaves the
-            ' fields unchanged. DBNull is not Nothing, so the check below passes for any row that
+            ' When no product has this barcode, Rows(0) throws and the Catch empties the
+            ' stock id. DBNull is not Nothing, so the check below passes for any row that
             ' is found.
             drmalzeme = dtmalzeme.Rows(0)
             If Not (drmalzeme("stok_id")) Is Nothing Then
@@ -428,6 +428,7 @@ Partial Public Class RetailInvoiceForm
                 Next
             End If
         Catch
+            txt_int_stok_id.Text = ""
         End Try
 
 

@@ -5,11 +5,10 @@ Partial Public Class SalesInvoiceForm
 
     Private Sub txt_nva_barkod_TextChanged(sender As Object, e As EventArgs) Handles txt_nva_barkod.TextChanged
         Try
-            ' Long.Parse throws on empty or non-numeric text, so partial input changes nothing.
+            ' Long.Parse throws on empty or non-numeric text; the catch then empties stok_id.
             Dim sorgu As String = "select * from view_stok where barkod=" & Long.Parse(txt_nva_barkod.Text)
             dtmalzeme = vtb.oku_tabloya(sorgu)
-            ' Rows(0) throws on an empty result and the catch absorbs it, so an unknown barcode
-            ' leaves stok_id unchanged.
+            ' Rows(0) throws on an empty result, so an unknown barcode chooses no stock.
             drmalzeme = dtmalzeme.Rows(0)
 
             If drmalzeme("stok_id") IsNot Nothing Then
@@ -19,7 +18,7 @@ Partial Public Class SalesInvoiceForm
                 Next
             End If
         Catch ex As Exception
-
+            txt_int_stok_id.Text = ""
         End Try
     End Sub
     Private Sub txt_int_stok_id_TextChanged(sender As Object, e As EventArgs) Handles txt_int_stok_id.TextChanged

@@ -14,7 +14,7 @@ Partial Public Class StockExitForm
             Dim sql As String = "select * from view_stok where barkod='" & txt_nva_barkod.Text.Replace("'", "''") & "'"
             _stockTable = _database.oku_tabloya(sql)
             ' Rows(0) throws when no stock matches, for example while a barcode is only partly
-            ' typed, and the empty Catch leaves the stock id as it was.
+            ' typed, and the Catch empties the stock id.
             _stockRow = _stockTable.Rows(0)
 
             If (_stockRow("stok_id") IsNot Nothing) Then
@@ -25,7 +25,7 @@ Partial Public Class StockExitForm
             End If
 
         Catch ex As Exception
-
+            txt_int_stok_id.Text = ""
         End Try
 
     End Sub

@@ -195,8 +195,8 @@ Partial Public Class frmhrkiadealistan
             If txt_nva_barkod.Text <> "" AndAlso txt_nva_barkod.Text.All(AddressOf Char.IsDigit) Then
                 str = "select * from view_stok where barkod=" & txt_nva_barkod.Text
                 dtmalzeme = _database.oku_tabloya(str)
-                ' An unknown barcode throws here on the empty table. The catch swallows it, so the
-                ' fields simply stay as they were.
+                ' An unknown barcode throws here on the empty table. The catch empties the stock
+                ' id, so the previous stock is not added.
                 drmalzeme = dtmalzeme.Rows(0)
                 If (drmalzeme("stok_id") Is Nothing = False) Then
                     For Each drmalzeme In dtmalzeme.Rows
@@ -208,7 +208,7 @@ Partial Public Class frmhrkiadealistan
             End If
 
         Catch ex As Exception
-
+            txt_int_stok_id.Text = ""
         End Try
 
     End Sub

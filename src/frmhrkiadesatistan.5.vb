@@ -181,8 +181,8 @@ Partial Public Class frmhrkiadesatistan
             If txt_nva_barkod.Text = "" OrElse _barkodaramasiz Then
             Else
                 ' Quotes are doubled so the barcode stays one SQL string literal. The lookup runs
-                ' on every text change. An unmatched barcode makes Rows(0) throw, the error is
-                ' swallowed, and the fields keep their values.
+                ' on every text change. An unmatched barcode makes Rows(0) throw, and the catch
+                ' empties the stock id.
                 barkod = "select * from view_stok where barkod='" & txt_nva_barkod.Text.Replace("'", "''") & "'"
                 dtmalzeme = _database.oku_tabloya(barkod)
                 drmalzeme = dtmalzeme.Rows(0)
@@ -196,7 +196,7 @@ Partial Public Class frmhrkiadesatistan
                 End If
             End If
         Catch ex As Exception
-
+            txt_int_stok_id.Text = ""
         End Try
     End Sub
 

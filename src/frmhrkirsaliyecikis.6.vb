@@ -116,8 +116,7 @@ Partial Public Class frmhrkirsaliyecikis
             ' becomes 'O''K'.
             sorgu = "select * from view_stok where barkod='" & txt_nva_barkod.Text.Replace("'", "''") & "'"
             StockTable = _database.oku_tabloya(sorgu)
-            ' With no matching barcode Rows(0) throws and the empty catch leaves the stock fields
-            ' unchanged.
+            ' With no matching barcode Rows(0) throws and the catch empties the stock id.
             CurrentRow = StockTable.Rows(0)
             If CurrentRow("stok_id") IsNot Nothing Then
                 For Each veri In StockTable.Rows
@@ -127,7 +126,7 @@ Partial Public Class frmhrkirsaliyecikis
                 Next
             End If
         Catch ex As Exception
-
+            txt_int_stok_id.Text = ""
         End Try
 
     End Sub

@@ -18,8 +18,7 @@ Partial Public Class frmhrkirsaliyegiris
         Try
             Dim sorgu As String = "select * from view_stok where barkod='" & txt_nva_barkod.Text.Replace("'", "''") & "'"
             _itemTable = _database.oku_tabloya(sorgu)
-            ' When no item has this barcode, Rows(0) throws and the empty Catch leaves every field
-            ' as it was.
+            ' When no item has this barcode, Rows(0) throws and the Catch empties the stock id.
             _itemRow = _itemTable.Rows(0)
             If Not _itemRow("stok_id") Is Nothing Then
                 ' With several matching rows the last stok_id wins. Writing it raises
@@ -29,7 +28,7 @@ Partial Public Class frmhrkirsaliyegiris
                 Next
             End If
         Catch ex As Exception
-
+            txt_int_stok_id.Text = ""
         End Try
     End Sub
 

@@ -484,7 +484,7 @@ Public Class frmhrkstokacilis
                 Next
             End If
         Catch ex As Exception
-
+            txt_int_stok_id.Text = ""
         End Try
     End Sub
     ''' <summary>

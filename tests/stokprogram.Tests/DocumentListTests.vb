@@ -83,8 +83,8 @@ Public Class DocumentListTests
 
     ''' <summary>
     ''' A document saved with one line and reopened from its list comes back with its line and
-    ''' customer, and takes a line typed by barcode as a new one does (issue 18): it shows in the
-    ''' grid and is stored on the document.
+    ''' customer, and takes a line typed by barcode as a new one does: it shows in the grid and is
+    ''' stored on the document. A barcode that no stock has adds nothing.
     ''' </summary>
     <Theory>
     <InlineData("FaturaListesiToolStripMenuItem", "btnalisfaturasi", "PurchaseInvoiceForm", "dgv_tbl_faturaliste", "fatura_id", "txt_int_fatura_id")>
@@ -123,6 +123,10 @@ Public Class DocumentListTests
                    Assert.Equal(id, K(Of TextBox)(f2, kutu).Text)
                    Assert.Equal(2, Satirlar(K(Of DataGridView)(f2, "dgv_tbl_stokhareket")))
                    Dim satirTablosu = If(kolon.StartsWith("siparis"), "tbl_siparisdetay", If(kolon.StartsWith("teklif"), "tbl_teklifdetay", "tbl_stokhareket"))
+                   Assert.Equal(5, CInt(Deger("select sum(miktar) from " & satirTablosu & " where " & kolon & "=@p0", CInt(id))))
+                   ' A barcode that no stock has chooses none, so Ekle adds no line of the stock before.
+                   K(Of TextBox)(f2, "txt_nva_barkod").Text = "9"
+                   K(Of Button)(f2, "btnstokekle").PerformClick()
                    Assert.Equal(5, CInt(Deger("select sum(miktar) from " & satirTablosu & " where " & kolon & "=@p0", CInt(id))))
                    f2.Close()
                End Sub)

@@ -133,6 +133,10 @@ Public Class StockSlipTests
                        Assert.Equal(If(tur = "acilis", 3, 2), Satirlar(K(f, "dgv_tbl_stokhareket")))
                        Assert.Equal(toplam, CInt(Deger("select sum(miktar) from tbl_stokhareket where fis_id=@p0", CInt(id))))
                        Assert.Equal(toplam, CInt(K(f, "txt_int_toplammiktar").Text))
+                       ' A barcode that no stock has chooses none, so Ekle adds no line of the stock before.
+                       K(f, "txt_nva_barkod").Text = "9"
+                       K(f, "btnstokekle").PerformClick()
+                       Assert.Equal(toplam, CInt(Deger("select sum(miktar) from tbl_stokhareket where fis_id=@p0", CInt(id))))
                        K(f, "btnfisliste").PerformClick()
                        Assert.False(f.Visible)
                        Assert.True(Forms.frmlststokfisleri.Visible)

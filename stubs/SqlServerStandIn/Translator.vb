@@ -547,6 +547,8 @@ Public Class Translator
                 Case TokKind.Word
                     If t.IsWord("CLUSTERED", "NONCLUSTERED") Then i += 1 : Continue While
                     If t.IsWord("COLLATE") Then i += 2 : Continue While
+                    ' SQL Server sorts NULL below every value
+                    If t.IsWord("ASC", "DESC") Then add(t.Text & If(t.IsWord("ASC"), " NULLS FIRST", " NULLS LAST"), TokKind.Word) : i += 1 : Continue While
                     If t.IsWord("LIKE") Then
                         add("ILIKE", TokKind.Word)
                         If nx IsNot Nothing AndAlso (nx.Kind = TokKind.Str OrElse nx.Kind = TokKind.Param) AndAlso

@@ -319,6 +319,7 @@ IsDBNull(dgv_tbl_stokhareket.CurrentRow.Cells("siparisdetay_id").Value))) Then
     Private Sub btnfaturaguncelle_Click(sender As Object, e As EventArgs) Handles btnfaturaguncelle.Click
         faturakaydet()
         faturaguncelle()
+        If lbluyari.Text <> "" Then Exit Sub
         stokhareketguncelle()
         frmlstsiparisliste.baslikgoster()
         frmlstsiparisliste.Show()

@@ -89,10 +89,10 @@ Partial Public Class PurchaseInvoiceForm
 
     Private Sub btnfaturaguncelle_Click(sender As Object, e As EventArgs) Handles btnfaturaguncelle.Click
         ' The steps run in this order: save, update the header, update the linked movements, then
-        ' return to the list. Errors inside these routines only set lbluyari, and the form closes
-        ' anyway, so such a message is not seen here.
+        ' return to the list. A header update error stays in lbluyari and the form stays open.
         faturakaydet()
         faturaguncelle()
+        If lbluyari.Text <> "" Then Exit Sub
         ' A value of -1 in txt_int_irsaliye_id skips stokhareketirsaliyeguncelle. The text is
         ' compared numerically, so it must hold a number.
         If txt_int_irsaliye_id.Text <> -1 Then stokhareketirsaliyeguncelle()

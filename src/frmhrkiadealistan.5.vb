@@ -337,6 +337,7 @@ Partial Public Class frmhrkiadealistan
         faturakaydet()
         If txt_int_iade_id.Text = -1 Then Exit Sub
         faturaguncelle()
+        If lbluyari.Text <> "" Then Exit Sub
         stokhareketguncelle()
         frmlstiade.baslikgoster()
         frmlstiade.Show()

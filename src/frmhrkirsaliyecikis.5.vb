@@ -387,12 +387,13 @@ Partial Public Class frmhrkirsaliyecikis
         End Try
     End Sub
     ''' <summary>
-    ''' The form closes even when the transfer failed, because faturayaaktar handles its own errors.
+    ''' The form closes only when the transfer succeeded; faturayaaktar shows its own errors.
     ''' </summary>
     Private Sub btnfaturalandir_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnfaturalandir.Click
 
+        StatusLabel.Text = ""
         faturayaaktar()
-        Close()
+        If StatusLabel.Text = "" Then Close()
 
 
     End Sub
@@ -440,10 +441,12 @@ Partial Public Class frmhrkirsaliyecikis
         End Try
     End Sub
     ''' <summary>
-    ''' The list is refreshed and this form closes whether or not the update succeeded.
+    ''' The list is refreshed and this form closes once the update succeeded.
     ''' </summary>
     Private Sub btnfisguncelle_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnfisguncelle.Click
+        StatusLabel.Text = ""
         stokfisguncelle()
+        If StatusLabel.Text <> "" Then Exit Sub
         frmlstirsaliye.baslikgoster()
         frmlstirsaliye.Show()
         Close()

@@ -8,7 +8,7 @@ Public Class DocumentListTests
     ''' <summary>Logs in and adds a customer and an item (price 10, VAT 18) of its own.</summary>
     Private Shared Function Hazirla(ByRef stok As Integer) As Integer
         Ui.LogIn()
-        Dim kod = DateTime.Now.Ticks.ToString().Substring(6)
+        Dim kod = "1" & DateTime.Now.Ticks.ToString().Substring(7)
         stok = Ekle("insert into tbl_stok(barkod,stokkodu,stokadi,birim_id,kdv,alisfiyati,satisfiyati) values(@b,@k,@a,1,18,10,10)",
                     New SqlParameter("@b", kod), New SqlParameter("@k", "T" & kod), New SqlParameter("@a", "Test Stok " & kod))
         Return Ekle("insert into tbl_cari(carikodu,cariadi) values(@k,@a)",

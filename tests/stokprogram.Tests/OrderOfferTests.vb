@@ -10,7 +10,7 @@ Public Class OrderOfferTests
     ''' <summary>Logs in and adds a customer and an item (price 10, VAT 18) with its own name and barcode.</summary>
     Private Shared Function Hazirla(ByRef stok As Integer, ByRef barkod As String) As Integer
         Ui.LogIn()
-        barkod = DateTime.Now.Ticks.ToString().Substring(6)
+        barkod = "1" & DateTime.Now.Ticks.ToString().Substring(7)
         stok = Ekle("insert into tbl_stok(barkod,stokkodu,stokadi,birim_id,kdv,alisfiyati,satisfiyati) values(@b,@k,@a,1,18,10,10)",
                     New SqlParameter("@b", barkod), New SqlParameter("@k", "S" & barkod), New SqlParameter("@a", "Sip Stok " & barkod))
         Return Ekle("insert into tbl_cari(carikodu,cariadi) values(@k,@a)",

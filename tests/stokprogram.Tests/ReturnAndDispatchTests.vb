@@ -9,7 +9,7 @@ Public Class ReturnAndDispatchTests
     ''' <summary>Logs in and adds a customer and an item (purchase 10, sales 20, VAT 18) of its own.</summary>
     Private Shared Function Hazirla(ByRef stok As Integer) As Integer
         Ui.LogIn()
-        Dim kod = DateTime.Now.Ticks.ToString().Substring(8)
+        Dim kod = "1" & DateTime.Now.Ticks.ToString().Substring(9)
         stok = CInt(Deger("insert into tbl_stok(barkod,stokkodu,stokadi,birim_id,kdv,alisfiyati,satisfiyati,alisparabirimi_id,satisparabirimi_id) values(@p0,@p1,@p2,1,18,10,20,1,1) select SCOPE_IDENTITY()",
                         kod, "T" & kod, "Test Stok " & kod))
         Return CInt(Deger("insert into tbl_cari(carikodu,cariadi) values(@p0,@p1) select SCOPE_IDENTITY()", "C" & kod, "Test Cari " & kod))

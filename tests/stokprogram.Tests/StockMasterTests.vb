@@ -158,7 +158,7 @@ Public Class StockMasterTests
                    Ui.LogIn()
                    Dim ad = YeniAd("Secim")
                    Dim id = CInt(Sorgu("insert into tbl_stok(barkod,stokadi,birim_id,stokgrubu_id,stokaltgrubu_id,depo_id,kdv) values(@b,@a,1,1,2,2,18) select SCOPE_IDENTITY()",
-                                     New SqlParameter("@b", ad.Substring(ad.Length - 6)), New SqlParameter("@a", ad)))
+                                     New SqlParameter("@b", "1" & ad.Substring(ad.Length - 5)), New SqlParameter("@a", ad)))
                    For Each hedef In Hedefler
                        For Each karttan In {False, True}
                            Dim liste As New StockEntryListForm

@@ -133,6 +133,7 @@ Partial Public Class DeliveredOfferForm
         Try
             If verikontrol() = True Then
                 faturakaydet()
+                If txt_int_teklifbaslik_id.Text = -1 Then Exit Sub
                 stokhareketekle()
                 ' Reset after saving so the next add inserts rather than updates.
                 txt_int_teklifdetay_id.Text = -1

@@ -475,6 +475,7 @@ Partial Class ExchangeRateForm
             If verikontrol() = True Then
 
                 faturakaydet()
+                If txt_int_siparis_id.Text = -1 Then Exit Sub
 
                 stokhareketekle()
                 ' The id goes back to -1 after each save, so the next press adds a new line

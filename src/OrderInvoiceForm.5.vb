@@ -142,6 +142,7 @@ Partial Public Class OrderInvoiceForm
             ' with the identity, and the line insert then uses that id as teklifbaslik_id.
             If verikontrol() = True Then
                 faturakaydet()
+                If txt_int_teklifbaslik_id.Text = -1 Then Exit Sub
                 stokhareketekle()
                 If lbluyari.Text = "" Then
                     ' Reset to -1 so the next add inserts a new line instead of overwriting the one

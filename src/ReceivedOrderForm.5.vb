@@ -8,6 +8,7 @@ Partial Public Class ReceivedOrderForm
                 ' The header is saved first so txt_int_siparis_id holds a real id, not -1, before
                 ' the line is added.
                 faturakaydet()
+                If txt_int_siparis_id.Text = -1 Then Exit Sub
                 stokhareketekle()
                 ' -1 clears the selected line id so the next add is not tied to the line that was
                 ' just added.

@@ -44,6 +44,7 @@ Partial Public Class StockEntryForm
         ' nothing is saved.
         If kontrol = True Then
             stokfiskaydet()
+            If txt_int_fis_id.Text = -1 Then Exit Sub
             stokfisdetayekle()
             ' -1 is the same value the new-line button sets, so the next add starts a fresh line
             ' instead of editing the one just saved.

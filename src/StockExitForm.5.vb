@@ -53,6 +53,7 @@ Partial Public Class StockExitForm
             ' The slip header is saved before the detail line is added. It is then saved again
             ' afterwards, once the line is in.
             stokfiskaydet()
+            If txt_int_fis_id.Text = -1 Then Exit Sub
             stokfisdetayekle()
             ' -1 marks the item fields as a new line, so the next add does not reuse the id of the
             ' line just stored.

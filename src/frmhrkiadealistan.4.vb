@@ -358,6 +358,7 @@ Partial Public Class frmhrkiadealistan
             ' just saved.
             If verikontrol() = True Then
                 faturakaydet()
+                If txt_int_iade_id.Text = -1 Then Exit Sub
                 stokhareketekle()
                 txt_int_stokhareket_id.Text = -1
                 faturakaydet()

@@ -423,6 +423,7 @@ Partial Public Class frmhrkiadesatistan
                 ' faturakaydet runs before the line is saved and again after the totals boxes have
                 ' been refreshed.
                 faturakaydet()
+                If txt_int_iade_id.Text = -1 Then Exit Sub
                 stokhareketekle()
 
 

@@ -167,6 +167,7 @@ Partial Public Class frmhrkirsaliyecikis
         If verikontrol() = True Then
 
             stokfiskaydet()
+            If txt_int_irsaliye_id.Text = -1 Then Exit Sub
             stokfisdetayekle()
             txt_int_stokhareket_id.Text = -1
             stokfiskaydet()

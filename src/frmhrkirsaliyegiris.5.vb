@@ -49,6 +49,7 @@ Partial Public Class frmhrkirsaliyegiris
         ' line.
         If verikontrol() = True Then
             stokfiskaydet()
+            If txt_int_irsaliye_id.Text = -1 Then Exit Sub
             stokfisdetayekle()
             txt_int_stokhareket_id.Text = -1
             stokfiskaydet()

@@ -403,6 +403,7 @@ Public Class frmhrkstokacilis
     Private Sub btnstokekle_Click(sender As Object, e As EventArgs) Handles btnstokekle.Click
         If verikontrol() = True Then
             stokfiskaydet()
+            If txt_int_fis_id.Text = -1 Then Exit Sub
             stokfisdetayekle()
             txt_int_stokhareket_id.Text = -1
             stokfiskaydet()

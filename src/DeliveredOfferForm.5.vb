@@ -177,6 +177,7 @@ Partial Public Class DeliveredOfferForm
     ''' </summary>
     Private Sub btnstokcikar_Click(sender As Object, e As EventArgs) Handles btnstokcikar.Click
         stokhareketcikar()
+        If lbluyari.Text <> "" Then Exit Sub
         faturaaltbasliklariguncelle()
         ' Reset so the next add inserts a new line.
         txt_int_teklifdetay_id.Text = -1

@@ -29,6 +29,7 @@ Partial Public Class ExchangeRateForm
     ''' </summary>
     Private Sub btnstokcikar_Click(sender As Object, e As EventArgs) Handles btnstokcikar.Click
         stokhareketcikar()
+        If lbluyari.Text <> "" Then Exit Sub
         faturaaltbasliklariguncelle()
         txt_int_stokhareket_id.Text = -1
         ' The totals are recalculated before the header is saved, so the saved totals already

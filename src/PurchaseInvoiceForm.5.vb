@@ -193,7 +193,9 @@ Partial Public Class PurchaseInvoiceForm
     ''' the removed line.
     ''' </summary>
     Private Sub btnstokcikar_Click(sender As Object, e As EventArgs) Handles btnstokcikar.Click
+        lbluyari.Text = ""
         stokhareketcikar()
+        If lbluyari.Text <> "" Then Exit Sub
         faturaaltbasliklariguncelle()
         txt_int_stokhareket_id.Text = -1
         faturakaydet()

@@ -49,9 +49,9 @@ Partial Public Class ReceivedOrderForm
     End Sub
 
     Private Sub btnstokcikar_Click(sender As Object, e As EventArgs) Handles btnstokcikar.Click
-        ' stokhareketcikar catches its own errors, so the steps below still run even when the
-        ' delete failed.
+        ' stokhareketcikar catches its own errors; a failed delete leaves its message and stops here.
         stokhareketcikar()
+        If lbluyari.Text <> "" Then Exit Sub
         faturaaltbasliklariguncelle()
         ' The line is reset to -1 and the header saved again, so the header row is rewritten after
         ' the delete.

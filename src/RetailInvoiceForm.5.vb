@@ -207,11 +207,12 @@ Partial Public Class RetailInvoiceForm
 
     ''' <summary>
     ''' Order matters. The line is deleted, the totals are refreshed, and the line id is reset so
-    ''' the next add inserts. Then the header is saved and the line grid is refreshed. Every step
-    ''' still runs if the delete failed, because stokhareketcikar catches its own errors.
+    ''' the next add inserts. Then the header is saved and the line grid is refreshed. A failed
+    ''' delete leaves its message in lbluyari and stops the click there.
     ''' </summary>
     Private Sub btnstokcikar_Click(sender As Object, e As EventArgs) Handles btnstokcikar.Click
         stokhareketcikar()
+        If lbluyari.Text <> "" Then Exit Sub
         faturaaltbasliklariguncelle()
         txt_int_stokhareket_id.Text = -1
         faturakaydet()

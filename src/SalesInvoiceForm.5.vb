@@ -172,6 +172,7 @@ Partial Public Class SalesInvoiceForm
 
     Private Sub btnstokcikar_Click(sender As Object, e As EventArgs) Handles btnstokcikar.Click
         stokhareketcikar()
+        If lbluyari.Text <> "" Then Exit Sub
         faturaaltbasliklariguncelle()
         ' The deleted line's id must not stay in the box, or the next save would try to update a
         ' row that no longer exists.

@@ -434,6 +434,7 @@ Partial Public Class StockEntryForm
         ' The line is removed and the totals refreshed before the receipt is saved again, so the
         ' saved header holds the new totals.
         stokfisdetaycikar()
+        If lbluyari.Text <> "" Then Exit Sub
         fisaltbasliklariguncelle()
         ' -1 is reset after removal so the next save does not refer to the deleted line.
         txt_int_stokhareket_id.Text = -1

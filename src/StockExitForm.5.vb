@@ -438,6 +438,7 @@ Partial Public Class StockExitForm
         ' The line is removed first, then the totals are recalculated, before the slip is saved
         ' and the grid reloaded.
         stokfisdetaycikar()
+        If lbluyari.Text <> "" Then Exit Sub
         fisaltbasliklariguncelle()
         txt_int_stokhareket_id.Text = -1
         stokfiskaydet()

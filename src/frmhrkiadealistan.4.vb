@@ -395,6 +395,7 @@ Partial Public Class frmhrkiadealistan
     ''' </summary>
     Private Sub btnstokcikar_Click(sender As Object, e As EventArgs) Handles btnstokcikar.Click
         stokhareketcikar()
+        If lbluyari.Text <> "" Then Exit Sub
         faturaaltbasliklariguncelle()
         txt_int_stokhareket_id.Text = -1
         faturakaydet()

@@ -466,6 +466,7 @@ Partial Public Class frmhrkiadesatistan
         ' The order matters: delete first, so the recomputed totals no longer include the removed
         ' line; then reset to insert mode, save and reload the grid.
         stokhareketcikar()
+        If lbluyari.Text <> "" Then Exit Sub
 
         faturaaltbasliklariguncelle()
 

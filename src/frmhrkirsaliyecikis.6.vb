@@ -50,7 +50,9 @@ Partial Public Class frmhrkirsaliyecikis
     ''' set to -1 before the save, and the note and the list form are refreshed last.
     ''' </summary>
     Private Sub btnstokcikar_Click(sender As Object, e As EventArgs) Handles btnstokcikar.Click
+        StatusLabel.Text = ""
         stokfisdetaycikar()
+        If StatusLabel.Text <> "" Then Exit Sub
         fisaltbasliklariguncelle()
         txt_int_stokhareket_id.Text = -1
         stokfiskaydet()

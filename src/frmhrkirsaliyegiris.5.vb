@@ -459,6 +459,7 @@ Partial Public Class frmhrkirsaliyegiris
         ' The totals are recomputed right after the line is removed. The header save then runs
         ' with no line selected (-1) before the grid and the list are refreshed.
         stokfisdetaycikar()
+        If lbluyari.Text <> "" Then Exit Sub
         fisaltbasliklariguncelle()
         txt_int_stokhareket_id.Text = -1
         stokfiskaydet()

@@ -425,6 +425,7 @@ Public Class frmhrkstokacilis
     ''' </summary>
     Private Sub btnstokcikar_Click(sender As Object, e As EventArgs) Handles btnstokcikar.Click
         stokfisdetaycikar()
+        If lbluyari.Text <> "" Then Exit Sub
         fisaltbasliklariguncelle()
         txt_int_stokhareket_id.Text = -1
         stokfiskaydet()

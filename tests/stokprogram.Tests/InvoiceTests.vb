@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Imports System.Reflection
 Imports stokprogram
 
-' Issue 11: the purchase, sales and retail invoices, opened with their "new" buttons in the
+' The purchase, sales and retail invoices, opened with their "new" buttons in the
 ' invoice list or made from a slip, a dispatch note or an order. The three forms name their
 ' controls alike, so a test reaches them by name.
 <Collection("ui")>

@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Imports System.Reflection
 Imports stokprogram
 
-' Issue 4: the customer list, the date picker and the four lookup editors, each reached through
+' The customer list, the date picker and the four lookup editors, each reached through
 ' the form that opens it in the program.
 <Collection("ui")>
 Public Class LookupFormsTests

@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Imports System.Reflection
 Imports stokprogram
 
-' Issue 12: the purchase and sales returns (from the returns list) and the incoming and outgoing
+' The purchase and sales returns (from the returns list) and the incoming and outgoing
 ' dispatch notes (from the dispatch note list), each driven through its list's buttons.
 <Collection("ui")>
 Public Class ReturnAndDispatchTests
@@ -429,7 +429,7 @@ Public Class ReturnAndDispatchTests
     End Sub
 
     ''' <summary>
-    ''' Issue 17: a document begun with the form's own "new" button (after one opened from its list)
+    ''' A document begun with the form's own "new" button (after one opened from its list)
     ''' takes the warehouse, customer and two lines as one document: the grid, the stored lines and,
     ''' once saved, the stored totals hold both, and no line is left under header id -1.
     ''' </summary>

@@ -1,4 +1,0 @@
-Partial Public Class SalesInvoiceForm
-    Inherits System.Windows.Forms.Form
-
-End Class

@@ -37,14 +37,15 @@ Partial Public Class DeliveredOfferForm
                 cmstkbaslik.Parameters.Add("@toplamaratoplam", SqlDbType.Money).Value = txt_mny_toplamaratoplam.Text
                 cmstkbaslik.Parameters.Add("@toplamkdvtutari", SqlDbType.Money).Value = txt_mny_toplamkdvtutari.Text
                 cmstkbaslik.Parameters.Add("@geneltoplam", SqlDbType.Money).Value = txt_mny_geneltoplam.Text
-                Using baslikbaglanti = cmstkbaslik.Connection
-                    baslikbaglanti.Open()
-                    ' SCOPE_IDENTITY returns the identity of the header just inserted. Storing it
-                    ' here lets the later steps link the copied lines to this header and reload
-                    ' it.
+                cmstkbaslik.Connection.Open()
+                ' SCOPE_IDENTITY returns the identity of the header just inserted. Storing it
+                ' here lets the later steps link the copied lines to this header and reload
+                ' it.
+                Try
                     txt_int_siparis_id.Text = CInt(cmstkbaslik.ExecuteScalar())
-                    baslikbaglanti.Close()
-                End Using
+                Finally
+                    cmstkbaslik.Connection.Close()
+                End Try
             Catch ex As Exception
                 lbluyari.Text = ex.Message
                 Exit Sub

@@ -69,7 +69,6 @@ Partial Public Class ExchangeRateForm
                 cmd.Parameters.Add("@geneltoplam", SqlDbType.Money).Value = txt_mny_geneltoplam.Text
                 cmd.Connection.Open()
                 txt_int_fatura_id.Text = CInt(cmd.ExecuteScalar())
-                cmd.Connection.Close()
 
             Catch ex As Exception
                 lbluyari.Text = ex.Message

@@ -87,6 +87,14 @@ Public Class ReturnAndDispatchTests
         Assert.Equal(id, K(Of TextBox)(form, "txt_int_" & kolon).Text)
         Assert.Single(Satirlar(K(Of DataGridView)(form, "dgv_tbl_stokhareket")))
         K(Of TextBox)(form, "txt_nva_aciklama").Text = "düzeltildi"
+        ' A due date that does not exist fails the update: the form stays open and nothing is stored.
+        Dim vade = K(Of MaskedTextBox)(form, "msk_dat_vadetarihi")
+        Dim gecerli = vade.Text
+        vade.Text = "31.02.2026"
+        K(Of Button)(form, kaydet).PerformClick()
+        Assert.True(form.Visible)
+        Assert.NotEqual("düzeltildi", Deger("select aciklama from " & tablo & " where " & kolon & "=@p0", CInt(id)))
+        vade.Text = gecerli
         K(Of Button)(form, kaydet).PerformClick()
         Assert.Equal("düzeltildi", Deger("select aciklama from " & tablo & " where " & kolon & "=@p0", CInt(id)))
 

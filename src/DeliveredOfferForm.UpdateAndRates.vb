@@ -80,11 +80,12 @@ Partial Public Class DeliveredOfferForm
             komut.Parameters.Add("@toplamkdvtutari", SqlDbType.Money).Value = Me.txt_mny_toplamkdvtutari.Text
             komut.Parameters.Add("@geneltoplam", SqlDbType.Money).Value = Me.txt_mny_geneltoplam.Text
             komut.Parameters.Add("@teklifbaslik_id", SqlDbType.Int).Value = Me.txt_int_teklifbaslik_id.Text
-            Using komut.Connection
-                komut.Connection.Open()
+            komut.Connection.Open()
+            Try
                 komut.ExecuteNonQuery()
+            Finally
                 komut.Connection.Close()
-            End Using
+            End Try
 
         Catch ex As Exception
             ' The error only reaches the label, which callers check before carrying on.

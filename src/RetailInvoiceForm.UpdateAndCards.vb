@@ -75,11 +75,12 @@ Partial Public Class RetailInvoiceForm
             com.Parameters.Add("@geneltoplam", SqlDbType.Money).Value = txt_mny_geneltoplam.Text
             com.Parameters.Add("@odeme_id", SqlDbType.Int).Value = ddl_int_odeme.SelectedValue
             com.Parameters.Add("@odemeturu_id", SqlDbType.Int).Value = ddl_int_odemeturu.SelectedValue
-            Using com.Connection
-                com.Connection.Open()
+            com.Connection.Open()
+            Try
                 com.ExecuteNonQuery()
+            Finally
                 com.Connection.Close()
-            End Using
+            End Try
         Catch ex As Exception
             lbluyari.Text = ex.Message
         End Try
@@ -245,11 +246,12 @@ Partial Public Class RetailInvoiceForm
                         If VatIncludedComboBox.SelectedValue = 3 Then
                             com.Parameters.Add("@geneltutar", SqlDbType.Float).Value = tutarihesapla() - indirimhesapla()
                         End If
-                        Using com.Connection
-                            com.Connection.Open()
+                        com.Connection.Open()
+                        Try
                             com.ExecuteNonQuery()
+                        Finally
                             com.Connection.Close()
-                        End Using
+                        End Try
                         ' Runs only after a successful write; a failure skips it through the
                         ' catch.
                         faturaaltbasliklariguncelle()
@@ -302,11 +304,12 @@ Partial Public Class RetailInvoiceForm
                         If VatIncludedComboBox.SelectedValue = 3 Then
                             com2.Parameters.Add("@geneltutar", SqlDbType.Float).Value = tutarihesapla() - indirimhesapla()
                         End If
-                        Using com2.Connection
-                            com2.Connection.Open()
+                        com2.Connection.Open()
+                        Try
                             com2.ExecuteNonQuery()
+                        Finally
                             com2.Connection.Close()
-                        End Using
+                        End Try
                         faturaaltbasliklariguncelle()
                     End If
 

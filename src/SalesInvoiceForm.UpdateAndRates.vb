@@ -125,7 +125,6 @@ Partial Public Class SalesInvoiceForm
                 kmt.ExecuteNonQuery()
             Finally
                 kmt.Connection.Close()
-                kmt.Dispose()
             End Try
         Catch ex As Exception
             lbluyari.Text = ex.Message
@@ -147,7 +146,6 @@ Partial Public Class SalesInvoiceForm
                 kmt.ExecuteNonQuery()
             Finally
                 kmt.Connection.Close()
-                kmt.Dispose()
             End Try
             faturaaltbasliklariguncelle()
         Catch ex As Exception

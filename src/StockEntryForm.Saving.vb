@@ -293,9 +293,7 @@ Partial Public Class StockEntryForm
 
         ' The update runs before the list reload, so the list shows the saved values.
         stokfisguncelle()
-        If lbluyari.Text <> "" Then
-            Exit Sub
-        End If
+        If lbluyari.Text <> "" Then Exit Sub
         frmlststokfisleri.baslikgoster()
         frmlststokfisleri.Show()
         Close()

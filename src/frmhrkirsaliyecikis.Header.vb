@@ -165,7 +165,7 @@ Partial Public Class frmhrkirsaliyecikis
         txt_mny_toplamkdvtutari.Text = toplamkdvhesapla()
         ' The N2 format uses the current culture's separators, so the save reads the same text
         ' back as the same amount.
-        txt_mny_geneltoplam.Text = toplamgeneltutarhesapla().ToString("N2", CultureInfo.CurrentCulture)
+        txt_mny_geneltoplam.Text = toplamgeneltutarhesapla().ToString("N2")
     End Sub
 
 End Class

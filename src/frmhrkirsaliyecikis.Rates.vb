@@ -247,7 +247,8 @@ Partial Public Class frmhrkirsaliyecikis
 
             If _rateNode IsNot Nothing AndAlso Not String.IsNullOrWhiteSpace(_rateNode.InnerText) Then
                 lbldoviz.Text = $"{_selectedCurrencyText} → TRY : {_rateNode.InnerText.Trim} TL"
-                ' The picked currency's rate field gets the rate. The feed writes decimals with a dot, so the rate is read with the invariant culture.
+                ' The picked currency's rate field gets the rate. The feed writes decimals with a
+                ' dot, so the rate is read with the invariant culture.
                 If _currencyCode = "USD" Then
                     dolarkuru = Decimal.Parse(_rateNode.InnerText.Trim(), Globalization.CultureInfo.InvariantCulture)
                 Else

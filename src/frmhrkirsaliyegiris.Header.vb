@@ -154,7 +154,7 @@ Partial Public Class frmhrkirsaliyegiris
         txt_mny_toplamkdvtutari.Text = toplamkdvhesapla()
         ' N2 uses the current culture's separators, the same culture the text is read back with. This
         ' text is what @geneltoplam later saves.
-        txt_mny_geneltoplam.Text = toplamgeneltutarhesapla.ToString("N2", System.Globalization.CultureInfo.CurrentCulture)
+        txt_mny_geneltoplam.Text = toplamgeneltutarhesapla.ToString("N2")
     End Sub
 
 

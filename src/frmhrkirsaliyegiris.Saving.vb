@@ -271,9 +271,7 @@ Partial Public Class frmhrkirsaliyegiris
         faturayaaktar()
         ' The form closes only when faturayaaktar succeeded, so any message it wrote to
         ' lbluyari stays visible.
-        If lbluyari.Text = "" Then
-            Me.Close()
-        End If
+        If lbluyari.Text = "" Then Me.Close()
     End Sub
 
     Sub stokfisguncelle()

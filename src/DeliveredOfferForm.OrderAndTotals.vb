@@ -307,15 +307,15 @@ Partial Public Class DeliveredOfferForm
         Return thesapla
     End Function
     ''' <summary>
-    ''' The VAT is a percentage of the value tutarihesapla returns. For example, 200 at 18 gives
-    ''' 36. An empty rate box returns 0, and non-numeric text throws.
+    ''' The VAT is a percentage of the amount less the discount. For example, 200 with 10 % off at
+    ''' 18 gives 32.4. An empty rate box returns 0, and non-numeric text throws.
     ''' </summary>
     Function kdvhesapla()
         Dim yuzdekdv As Decimal = 0
         Dim thesapla As Decimal = 0
         If txt_int_kdv.Text <> "" Then
             yuzdekdv = CType(txt_int_kdv.Text, Decimal)
-            thesapla = (tutarihesapla() * yuzdekdv) / 100
+            thesapla = ((tutarihesapla() - indirimhesapla()) * yuzdekdv) / 100
         End If
         Return thesapla
     End Function

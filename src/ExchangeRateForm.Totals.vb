@@ -179,9 +179,9 @@ Partial Class ExchangeRateForm
         Dim kdvtutari As Decimal = 0
         If txt_int_kdv.Text <> "" Then
             yüzde = txt_int_kdv.Text
-            ' VAT is taken from the undiscounted tutarihesapla() result, not from the amount left
-            ' after discount. For example, tutar 250 at 18% gives 45. An empty rate gives 0.
-            kdvtutari = (tutarihesapla() * yüzde) / 100
+            ' VAT is taken from the amount left after discount. For example, tutar 250 with 10%
+            ' off at 18% gives 40.5. An empty rate gives 0.
+            kdvtutari = ((tutarihesapla() - indirimhesapla()) * yüzde) / 100
 
         End If
         Return kdvtutari
@@ -192,7 +192,7 @@ Partial Class ExchangeRateForm
         Dim iskontotutar As Decimal = 0
         If txt_int_iskonto.Text <> "" Then
             yüzde = txt_int_iskonto.Text
-            ' The discount uses the same base. For example, tutar 250 at 10% gives 25. An empty
+            ' The discount uses the whole amount. For example, tutar 250 at 10% gives 25. An empty
             ' rate gives 0.
             iskontotutar = (tutarihesapla() * yüzde) / 100
         End If
@@ -393,8 +393,8 @@ Partial Class ExchangeRateForm
 
                 stokhareketi.Parameters.Add("@aratoplamtutari", SqlDbType.Float).Value = tutarihesapla() - indirimhesapla()
 
-                ' Example with tutar 1000, 10% discount and 20% VAT: discount 100, VAT 200,
-                ' geneltutar 1000 - 100 + 200 = 1100. Under value 3 it is 900.
+                ' Example with tutar 1000, 10% discount and 20% VAT: discount 100, VAT 180,
+                ' geneltutar 1000 - 100 + 180 = 1080. Under value 3 it is 900.
                 If VatInclusiveDropDown.SelectedValue = 2 Then
                     stokhareketi.Parameters.Add("@geneltutar", SqlDbType.Float).Value = tutarihesapla() - indirimhesapla() + kdvhesapla()
                 End If

@@ -327,15 +327,15 @@ Partial Public Class OrderInvoiceForm
     End Function
 
     ''' <summary>
-    ''' A blank VAT box gives 0. Otherwise the result is the line amount times the rate: if
-    ''' tutarihesapla returns 200 and the box holds 18, the result is 36.
+    ''' A blank VAT box gives 0. Otherwise the result is the line amount less the discount times
+    ''' the rate: if tutarihesapla returns 200, with no discount and 18 in the box, the result is 36.
     ''' </summary>
     Function CalculateVat()
         Dim kdv As Decimal = 0
         Dim kdvbedeli As Decimal = 0
         If txt_int_kdv.Text <> "" Then
             kdv = txt_int_kdv.Text
-            kdvbedeli = tutarihesapla() * kdv / 100
+            kdvbedeli = (tutarihesapla() - indirimhesapla()) * kdv / 100
 
 
         End If

@@ -311,9 +311,9 @@ Partial Public Class PurchaseInvoiceForm
 
         If txt_int_kdv.Text <> "" Then
             kdv = CDec(txt_int_kdv.Text)
-            ' VAT is taken on the amount from tutarihesapla, before any discount. For example, 900
-            ' at 18 gives 900 * 18 / 100 = 162.
-            kdvn = (tutarihesapla() * kdv) / 100
+            ' VAT is taken on the amount from tutarihesapla less the discount. For example, 900
+            ' with no discount at 18 gives 900 * 18 / 100 = 162.
+            kdvn = ((tutarihesapla() - indirimhesapla()) * kdv) / 100
         End If
 
         Return kdvn
@@ -325,7 +325,7 @@ Partial Public Class PurchaseInvoiceForm
 
         If txt_int_iskonto.Text <> "" Then
             indirim = CDec(txt_int_iskonto.Text)
-            ' The discount uses the same base as VAT. For example, 900 at 5 gives 45.
+            ' The discount is taken on the whole amount. For example, 900 at 5 gives 45.
             indirimn = (tutarihesapla() * indirim) / 100
         End If
 

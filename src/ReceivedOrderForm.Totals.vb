@@ -156,23 +156,23 @@ Partial Public Class ReceivedOrderForm
         Return toplamkdvtutari
     End Function
     ''' <summary>
-    ''' Returns a percent of tutarihesapla(), not of the discounted amount. For example, 200 at rate
-    ''' 18 gives 36. An empty rate gives 0.
+    ''' Returns a percent of the discounted amount. For example, 200 with 10 % off at rate 18 gives
+    ''' 32.4. An empty rate gives 0.
     ''' </summary>
     Function kdvhesapla()
         Dim kdv As Decimal = 0.0
         Dim kdvtutari As Decimal = 0.0
         If txt_int_kdv.Text <> "" Then
             kdv = txt_int_kdv.Text
-            kdvtutari = (tutarihesapla() * kdv) / 100
+            kdvtutari = ((tutarihesapla() - indirimhesapla()) * kdv) / 100
         End If
         Return kdvtutari
     End Function
 
 
     ''' <summary>
-    ''' The same percent rule as kdvhesapla. For example, 200 at 10 gives 20, so with VAT added the
-    ''' line total is 200 - 20 + 36 = 216.
+    ''' A percent of tutarihesapla(). For example, 200 at 10 gives 20, so with VAT added the line
+    ''' total is 200 - 20 + 32.4 = 212.4.
     ''' </summary>
     Function indirimhesapla()
         Dim iskonto As Decimal = 0.0

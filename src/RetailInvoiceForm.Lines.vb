@@ -59,7 +59,7 @@ Partial Public Class RetailInvoiceForm
                 cmd.Parameters.Add("@indirimtutari", SqlDbType.Float).Value = indirimhesapla()
 
                 ' The subtotal is amount minus discount. With 2 the grand total adds VAT, so 100 -
-                ' 10 + 18 gives 108; with 3 it stays at 90.
+                ' 10 + 16.2 gives 106.2; with 3 it stays at 90.
                 cmd.Parameters.Add("@aratoplamtutari", SqlDbType.Float).Value = tutarihesapla() - indirimhesapla()
                 If VatIncludedComboBox.SelectedValue = 2 Then
                     cmd.Parameters.Add("@geneltutar", SqlDbType.Float).Value = tutarihesapla() - indirimhesapla() + kdvhesapla()

@@ -273,9 +273,9 @@ Partial Public Class RetailInvoiceForm
         Dim kdvtutari As Decimal = 0
         If txt_int_kdv.Text <> "" Then
             kdv = txt_int_kdv.Text
-            ' VAT is worked out on the amount before discount. Example: amount 900 at 18 gives
-            ' 162.
-            kdvtutari = tutarihesapla() * kdv / 100
+            ' VAT is worked out on the amount less the discount. Example: amount 1000 with 100
+            ' off at 18 gives 162.
+            kdvtutari = (tutarihesapla() - indirimhesapla()) * kdv / 100
         End If
         Return kdvtutari
     End Function
@@ -284,7 +284,7 @@ Partial Public Class RetailInvoiceForm
         Dim indirimtutari As Decimal = 0
         If txt_int_iskonto.Text <> "" Then
             indirim = txt_int_iskonto.Text
-            ' Discount uses the same base as VAT. Example: amount 900 at 10 gives 90.
+            ' Discount uses the whole amount. Example: amount 900 at 10 gives 90.
             indirimtutari = tutarihesapla() * indirim / 100
         End If
         Return indirimtutari

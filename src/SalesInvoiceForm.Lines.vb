@@ -49,7 +49,7 @@ Partial Public Class SalesInvoiceForm
                 komut.Parameters.Add("@indirimtutari", SqlDbType.Float).Value = indirimhesapla()
                 ' Subtotal is amount minus discount, e.g. tutar 1000 and discount 100 give 900.
                 komut.Parameters.Add("@aratoplamtutari", SqlDbType.Float).Value = tutarihesapla() - indirimhesapla()
-                ' With value 2 the VAT is added, e.g. 900 + 180 = 1080; with value 3 the grand
+                ' With value 2 the VAT is added, e.g. 900 + 162 = 1062; with value 3 the grand
                 ' total equals the subtotal.
                 If ddl_int_kdvdahilharic_id.SelectedValue = 2 Then
                     komut.Parameters.Add("@geneltutar", SqlDbType.Float).Value = tutarihesapla() - indirimhesapla() + kdvhesapla()

@@ -281,21 +281,21 @@ Partial Public Class SalesInvoiceForm
         Return tdecimal
     End Function
     ''' <summary>
-    ''' VAT is a percentage of the converted line amount before any discount. For example, 800 at 18
-    ''' gives 144.
+    ''' VAT is a percentage of the converted line amount less the discount. For example, 800 with 40
+    ''' off at 18 gives 136.8.
     ''' </summary>
     Function kdvhesapla()
         Dim tmpyuzde As Decimal = 0
         Dim tutar As Decimal = 0
         If txt_int_kdv.Text <> "" Then
             tmpyuzde = txt_int_kdv.Text
-            tutar = tutarihesapla() * tmpyuzde / 100
+            tutar = (tutarihesapla() - indirimhesapla()) * tmpyuzde / 100
         End If
         Return tutar
     End Function
     ''' <summary>
-    ''' Discount is a percentage of the same gross line amount, not of the amount after VAT. For
-    ''' example, 800 at 5 gives 40.
+    ''' Discount is a percentage of the gross line amount, not of the amount after VAT. For example,
+    ''' 800 at 5 gives 40.
     ''' </summary>
     Function indirimhesapla()
         Dim tmpyuzde As Decimal = 0

@@ -55,8 +55,8 @@ Partial Public Class StockEntryForm
                 cmd.Parameters.Add("@aratoplamtutari", SqlDbType.Float).Value = tutarihesapla() - indirimhesapla()
 
                 If VatIncludedComboBox.SelectedValue = 2 Then
-                    ' VAT is taken from the full amount before the discount. For example, 750 with
-                    ' 10% discount and 20% VAT gives (750 - 75) + 150 = 825.
+                    ' VAT is taken from the amount after the discount. For example, 750 with 10%
+                    ' discount and 20% VAT gives (750 - 75) + 135 = 810.
                     cmd.Parameters.Add("@geneltutar", SqlDbType.Float).Value = (tutarihesapla() - indirimhesapla()) + kdvhesapla()
                 End If
                 If VatIncludedComboBox.SelectedValue = 3 Then
@@ -399,9 +399,9 @@ Partial Public Class StockEntryForm
 
         If txt_int_kdv.Text <> "" Then
             kdvor = txt_int_kdv.Text
-            ' The VAT is a percentage of the amount before discount. For example, 20 on 750 gives
-            ' 150. An empty rate gives 0.
-            kdvt = tutarihesapla() * kdvor / 100
+            ' The VAT is a percentage of the amount less the discount. For example, 20 on 750 with
+            ' 75 off gives 135. An empty rate gives 0.
+            kdvt = (tutarihesapla() - indirimhesapla()) * kdvor / 100
         End If
 
         Return kdvt

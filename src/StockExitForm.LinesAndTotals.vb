@@ -57,8 +57,8 @@ Partial Public Class StockExitForm
                 ' that is 1200 - 120 = 1080.
                 kmt.Parameters.Add("@aratoplamtutari", SqlDbType.Float).Value = tutarihesapla() - indirimhesapla()
                 If VatInclusiveComboBox.SelectedValue = 2 Then
-                    ' VAT is taken from the full amount, not the discounted subtotal. At rate 18
-                    ' that is 1080 + 216 = 1296.
+                    ' VAT is taken from the discounted subtotal. At rate 18 that is
+                    ' 1080 + 194.4 = 1274.4.
                     kmt.Parameters.Add("@geneltutar", SqlDbType.Float).Value = tutarihesapla() - indirimhesapla() + CalculateVat()
 
                 End If
@@ -460,7 +460,7 @@ Partial Public Class StockExitForm
         Dim netkdv As Decimal = 0
         If txt_int_kdv.Text <> "" Then
             oran = txt_int_kdv.Text
-            netkdv = tutarihesapla() * oran / 100
+            netkdv = (tutarihesapla() - indirimhesapla()) * oran / 100
         End If
 
         Return netkdv

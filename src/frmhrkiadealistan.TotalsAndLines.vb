@@ -105,15 +105,15 @@ Partial Public Class frmhrkiadealistan
         Return toplam
     End Function
     ''' <summary>
-    ''' Returns the VAT rate as a percentage of tutarihesapla(), before any discount. For example,
-    ''' 1000 at 18 gives 180. An empty rate box gives 0.
+    ''' Returns the VAT rate as a percentage of tutarihesapla() less the discount. For example,
+    ''' 1000 with 100 off at 18 gives 162. An empty rate box gives 0.
     ''' </summary>
     Function CalculateVat()
         Dim myKdv As Decimal = 0
         Dim kdv As Decimal = 0
         If txt_int_kdv.Text <> "" Then
             myKdv = txt_int_kdv.Text
-            kdv = (tutarihesapla() * myKdv) / 100
+            kdv = ((tutarihesapla() - indirimhesapla()) * myKdv) / 100
         End If
         Return kdv
     End Function
@@ -277,8 +277,8 @@ Partial Public Class frmhrkiadealistan
                 cmd.Parameters.Add("@aratoplamtutari", SqlDbType.Float).Value = tutarihesapla() - indirimhesapla()
                 If VatInclusionComboBox.SelectedValue = 2 Then
                     ' The VAT-included total is the discounted amount plus VAT, and the VAT is
-                    ' taken from the undiscounted amount. For example, a tutar of 1000 at 10%
-                    ' discount and 18% VAT gives 900 + 180 = 1080.
+                    ' taken from the discounted amount. For example, a tutar of 1000 at 10%
+                    ' discount and 18% VAT gives 900 + 162 = 1062.
                     cmd.Parameters.Add("@geneltutar", SqlDbType.Float).Value = (tutarihesapla() - indirimhesapla()) + CalculateVat()
                 End If
                 If VatInclusionComboBox.SelectedValue = 3 Then

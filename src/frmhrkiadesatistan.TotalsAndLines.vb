@@ -153,11 +153,11 @@ Partial Public Class frmhrkiadesatistan
     Public Function CalculateVat()
         Dim tutar As Decimal = 0
         Dim kdvTutari As Decimal = 0
-        ' Empty rate gives 0 VAT. The rate is a percentage of tutarihesapla(), the amount before
-        ' discount: 200 at 18 gives 36.
+        ' Empty rate gives 0 VAT. The rate is a percentage of tutarihesapla() less the discount:
+        ' 200 with 20 off at 18 gives 32.4.
         If Not txt_int_kdv.Text = "" Then
             tutar = txt_int_kdv.Text
-            kdvTutari = (tutarihesapla() * tutar) / 100
+            kdvTutari = ((tutarihesapla() - indirimhesapla()) * tutar) / 100
         End If
 
         Return kdvTutari
@@ -326,7 +326,7 @@ Partial Public Class frmhrkiadesatistan
                 cmd.Parameters.Add("@aratoplamtutari", SqlDbType.Float).Value = tutarihesapla() - indirimhesapla()
 
                 If ddl_int_kdvdahilharic_id.SelectedValue = 2 Then
-                    ' With value 2 the line total adds VAT to the subtotal: 180 + 36 = 216; with
+                    ' With value 2 the line total adds VAT to the subtotal: 180 + 32.4 = 212.4; with
                     ' value 3 it stays 180.
                     cmd.Parameters.Add("@geneltutar", SqlDbType.Float).Value = tutarihesapla() - indirimhesapla() + CalculateVat()
                 End If

@@ -63,15 +63,16 @@ Partial Public Class frmhrkirsaliyecikis
         toplamkdvhesapla = c
     End Function
     ''' <summary>
-    ''' Line VAT as a percentage of tutarihesapla(). For example, an amount of 200 at a rate of 18
-    ''' gives 36. An empty rate box gives 0, and non-numeric text makes Convert.ToDecimal throw.
+    ''' Line VAT as a percentage of tutarihesapla() less the discount. For example, an amount of 200
+    ''' with no discount at a rate of 18 gives 36. An empty rate box gives 0, and non-numeric text
+    ''' makes Convert.ToDecimal throw.
     ''' </summary>
     Public Function kdvhesapla()
         Dim yeniyuzde As Decimal = 0
         Dim sonucKdv As Decimal = 0
         If txt_int_kdv.Text <> "" Then
             yeniyuzde = Convert.ToDecimal(txt_int_kdv.Text)
-            sonucKdv = tutarihesapla() * yeniyuzde / 100
+            sonucKdv = (tutarihesapla() - indirimhesapla()) * yeniyuzde / 100
         End If
         kdvhesapla = sonucKdv
     End Function

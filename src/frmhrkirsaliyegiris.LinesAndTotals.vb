@@ -52,8 +52,8 @@ Partial Public Class frmhrkirsaliyegiris
                 ' is 1500 - 150 = 1350.
                 cmd.Parameters.Add("@aratoplamtutari", SqlDbType.Float).Value = tutarihesapla() - indirimhesapla()
                 If ddl_int_kdvdahilharic_id.SelectedValue = 2 Then
-                    ' VAT is added on top of the subtotal but is computed on the pre-discount
-                    ' amount. With 18%: 1350 + 270 = 1620.
+                    ' VAT is computed on the subtotal and added on top of it. With 18%:
+                    ' 1350 + 243 = 1593.
                     cmd.Parameters.Add("@geneltutar", SqlDbType.Float).Value = tutarihesapla() - indirimhesapla() + kdvhesapla()
                 End If
                 If ddl_int_kdvdahilharic_id.SelectedValue = 3 Then
@@ -357,15 +357,15 @@ Partial Public Class frmhrkirsaliyegiris
         Return ToplamKdv
     End Function
     ''' <summary>
-    ''' VAT on the pre-discount amount: 1500 at 18 gives 1500 * 18 / 100 = 270. An empty rate gives
-    ''' 0.
+    ''' VAT on the amount less the discount: 1500 with 150 off at 18 gives 1350 * 18 / 100 = 243. An
+    ''' empty rate gives 0.
     ''' </summary>
     Function kdvhesapla()
         Dim kdvoran As Decimal = 0
         Dim kdvtutar As Decimal = 0
         If txt_int_kdv.Text <> "" Then
             kdvoran = txt_int_kdv.Text
-            kdvtutar = tutarihesapla() * kdvoran / 100
+            kdvtutar = (tutarihesapla() - indirimhesapla()) * kdvoran / 100
         End If
         Return kdvtutar
     End Function

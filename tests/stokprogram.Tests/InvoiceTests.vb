@@ -269,8 +269,8 @@ Public Class InvoiceTests
     End Sub
     ''' <summary>
     ''' Line totals: 10 pieces at 100 with 10 % discount and 18 % VAT. VAT excluded (2) adds the
-    ''' VAT, which the program takes on the amount before the discount; VAT included (3) stores no
-    ''' VAT and the net amount as total. The invoice's totals are the sums of its lines.
+    ''' VAT, taken on the amount less the discount; VAT included (3) stores no VAT and the net
+    ''' amount as total. The invoice's totals are the sums of its lines.
     ''' </summary>
     <Fact>
     Public Sub SatirTutarlariIndirimVeKdvIleHesaplanir()
@@ -290,9 +290,9 @@ Public Class InvoiceTests
                        f.btnstokekle.PerformClick()
                    Next
                    Dim satir = Function(kdvdahil As Integer, kolon As String) CDec(Sorgu("select " & kolon & " from tbl_stokhareket where fatura_id=@f and kdvdahilharic_id=@k", P("@f", CInt(f.txt_int_fatura_id.Text)), P("@k", kdvdahil)))
-                   Assert.Equal({1000D, 100D, 900D, 180D, 1080D}, {"tutar", "indirimtutari", "aratoplamtutari", "kdvtutari", "geneltutar"}.Select(Function(k) satir(2, k)))
+                   Assert.Equal({1000D, 100D, 900D, 162D, 1062D}, {"tutar", "indirimtutari", "aratoplamtutari", "kdvtutari", "geneltutar"}.Select(Function(k) satir(2, k)))
                    Assert.Equal({1000D, 100D, 900D, 0D, 900D}, {"tutar", "indirimtutari", "aratoplamtutari", "kdvtutari", "geneltutar"}.Select(Function(k) satir(3, k)))
-                   Assert.Equal({20D, 2000D, 200D, 1800D, 180D, 1980D}, {f.txt_int_toplammiktar, f.txt_mny_toplamtutar, f.txt_mny_toplamiskonto, f.txt_mny_toplamaratoplam, f.txt_mny_toplamkdvtutari, f.txt_mny_geneltoplam}.Select(Function(t) CDec(t.Text)))
+                   Assert.Equal({20D, 2000D, 200D, 1800D, 162D, 1962D}, {f.txt_int_toplammiktar, f.txt_mny_toplamtutar, f.txt_mny_toplamiskonto, f.txt_mny_toplamaratoplam, f.txt_mny_toplamkdvtutari, f.txt_mny_geneltoplam}.Select(Function(t) CDec(t.Text)))
                    f.Close()
                End Sub)
     End Sub

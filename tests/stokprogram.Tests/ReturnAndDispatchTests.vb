@@ -355,7 +355,7 @@ Public Class ReturnAndDispatchTests
     End Sub
     ''' <summary>
     ''' Totals of each document: 10 x 20 with 10% discount and 18% VAT added ("KDV Hariç"; VAT on the
-    ''' amount before discount: 200 - 20 + 36 = 216), and 1 x 20 with VAT inside the price ("KDV Dahil": 20).
+    ''' amount less the discount: 200 - 20 + 32.4 = 212.4), and 1 x 20 with VAT inside the price ("KDV Dahil": 20).
     ''' </summary>
     <Fact>
     Public Sub Belgeler_IskontoVeKdvIleToplamlar()
@@ -388,13 +388,13 @@ Public Class ReturnAndDispatchTests
                        K(Of ComboBox)(form, "ddl_int_kdvdahilharic_id").SelectedValue = 3
                        K(Of Button)(form, "btnstokekle").PerformClick()
                        Dim grid = K(Of DataGridView)(form, "dgv_tbl_stokhareket")
-                       Assert.Equal({216D, 20D}, Satirlar(grid).Select(Function(r) CDec(r.Cells("geneltutar").Value)).OrderByDescending(Function(x) x).ToArray())
+                       Assert.Equal({212.4D, 20D}, Satirlar(grid).Select(Function(r) CDec(r.Cells("geneltutar").Value)).OrderByDescending(Function(x) x).ToArray())
                        Assert.Equal(11, CInt(K(Of TextBox)(form, "txt_int_toplammiktar").Text))
                        Assert.Equal(220D, CDec(K(Of TextBox)(form, "txt_mny_toplamtutar").Text))
                        Assert.Equal(20D, CDec(K(Of TextBox)(form, "txt_mny_toplamiskonto").Text))
                        Assert.Equal(200D, CDec(K(Of TextBox)(form, "txt_mny_toplamaratoplam").Text))
-                       Assert.Equal(36D, CDec(K(Of TextBox)(form, "txt_mny_toplamkdvtutari").Text))
-                       Assert.Equal(236D, CDec(K(Of TextBox)(form, "txt_mny_geneltoplam").Text))
+                       Assert.Equal(32.4D, CDec(K(Of TextBox)(form, "txt_mny_toplamkdvtutari").Text))
+                       Assert.Equal(232.4D, CDec(K(Of TextBox)(form, "txt_mny_geneltoplam").Text))
                        form.Close()
                    Next
                End Sub)

@@ -169,7 +169,7 @@ Public Class StockSlipTests
                End Sub)
     End Sub
 
-    ' Rules: a line's discount is a share of its amount, its VAT is taken on the amount before the
+    ' Rules: a line's discount is a share of its amount, its VAT is taken on the amount less the
     ' discount when VAT is added (2) and is 0 when it is included (3); the slip sums its lines.
     ' Numbers go on from the numeric highest of the slip's own type.
     <Fact>
@@ -181,9 +181,9 @@ Public Class StockSlipTests
                    Satir(f, stok, 3, 10, 2)
                    Satir(f, stok, 1, 10, 3)
                    Dim hat = Oku("select tutar,indirimtutari,kdvtutari,geneltutar from tbl_stokhareket where fis_id=@p0 order by stokhareket_id", K(f, "txt_int_fis_id").Text)
-                   Assert.Equal({30D, 3D, 5.4D, 32.4D}, hat.Rows(0).ItemArray.Select(Function(v) CDec(v)).ToArray())
+                   Assert.Equal({30D, 3D, 4.86D, 31.86D}, hat.Rows(0).ItemArray.Select(Function(v) CDec(v)).ToArray())
                    Assert.Equal({10D, 1D, 0D, 9D}, hat.Rows(1).ItemArray.Select(Function(v) CDec(v)).ToArray())
-                   Assert.Equal({40D, 4D, 36D, 5.4D, 41.4D}, {CDec(K(f, "txt_mny_toplamtutar").Text), CDec(K(f, "txt_mny_toplamiskonto").Text), CDec(K(f, "txt_mny_toplamaratoplam").Text), CDec(K(f, "txt_mny_toplamkdvtutari").Text), CDec(K(f, "txt_mny_geneltoplam").Text)})
+                   Assert.Equal({40D, 4D, 36D, 4.86D, 40.86D}, {CDec(K(f, "txt_mny_toplamtutar").Text), CDec(K(f, "txt_mny_toplamiskonto").Text), CDec(K(f, "txt_mny_toplamaratoplam").Text), CDec(K(f, "txt_mny_toplamkdvtutari").Text), CDec(K(f, "txt_mny_geneltoplam").Text)})
                    f.Close()
 
                    Oku("insert into tbl_fis(fisno,fisislemturu_id) values('9',4) insert into tbl_fis(fisno,fisislemturu_id) values('10',4) insert into tbl_fis(fisno,fisislemturu_id) values('500',2) select 1")

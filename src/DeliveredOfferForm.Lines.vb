@@ -135,6 +135,7 @@ Partial Public Class DeliveredOfferForm
                 faturakaydet()
                 If txt_int_teklifbaslik_id.Text = -1 Then Exit Sub
                 stokhareketekle()
+                If txt_int_teklifdetay_id.Text <> -1 And lbluyari.Text <> "" Then Exit Sub
                 ' Reset after saving so the next add inserts rather than updates.
                 txt_int_teklifdetay_id.Text = -1
                 faturakaydet()

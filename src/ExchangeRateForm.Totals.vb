@@ -478,6 +478,7 @@ Partial Class ExchangeRateForm
                 If txt_int_siparis_id.Text = -1 Then Exit Sub
 
                 stokhareketekle()
+                If txt_int_stokhareket_id.Text <> -1 And lbluyari.Text <> "" Then Exit Sub
                 ' The id goes back to -1 after each save, so the next press adds a new line
                 ' instead of overwriting the last one edited.
                 txt_int_stokhareket_id.Text = -1

@@ -150,6 +150,7 @@ Partial Public Class PurchaseInvoiceForm
                 faturakaydet()
                 If txt_int_fatura_id.Text = -1 Then Exit Sub
                 stokhareketekle()
+                If txt_int_stokhareket_id.Text <> -1 And lbluyari.Text <> "" Then Exit Sub
                 ' Going back to -1 makes the next add insert a new line instead of overwriting the
                 ' one just loaded for editing.
                 txt_int_stokhareket_id.Text = -1

@@ -10,6 +10,7 @@ Partial Public Class ReceivedOrderForm
                 faturakaydet()
                 If txt_int_siparis_id.Text = -1 Then Exit Sub
                 stokhareketekle()
+                If txt_int_stokhareket_id.Text <> -1 And lbluyari.Text <> "" Then Exit Sub
                 ' -1 clears the selected line id so the next add is not tied to the line that was
                 ' just added.
                 txt_int_stokhareket_id.Text = -1

@@ -163,6 +163,7 @@ Partial Public Class RetailInvoiceForm
                 faturakaydet()
                 If txt_int_fatura_id.Text <> -1 Then
                     stokhareketekle()
+                    If txt_int_stokhareket_id.Text <> -1 And lbluyari.Text <> "" Then Exit Sub
 
                     ' Resetting to -1 makes the next add insert a fresh line instead of overwriting
                     ' the one just saved.

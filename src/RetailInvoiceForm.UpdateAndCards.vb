@@ -316,8 +316,8 @@ Partial Public Class RetailInvoiceForm
                 Catch ex As Exception
                     lbluyari.Text = ex.Message.ToString
                 End Try
-                ' Runs whether the write succeeded or failed. After a failed update, the next
-                ' click therefore inserts instead of retrying the update.
+                ' A failed update keeps its line id and message, so the next click retries it.
+                If txt_int_stokhareket_id.Text <> -1 And lbluyari.Text <> "" Then Exit Sub
                 txt_int_stokhareket_id.Text = -1
                 faturakaydet()
                 stokhareketgösterkdv()

@@ -129,6 +129,7 @@ Partial Public Class SalesInvoiceForm
                 faturakaydet()
                 If txt_int_fatura_id.Text = -1 Then Exit Sub
                 stokhareketekle()
+                If txt_int_stokhareket_id.Text <> -1 And lbluyari.Text <> "" Then Exit Sub
                 ' Resets the line id so the next add inserts a new line instead of updating this
                 ' one.
                 txt_int_stokhareket_id.Text = -1

@@ -46,6 +46,7 @@ Partial Public Class StockEntryForm
             stokfiskaydet()
             If txt_int_fis_id.Text = -1 Then Exit Sub
             stokfisdetayekle()
+            If txt_int_stokhareket_id.Text <> -1 And lbluyari.Text <> "" Then Exit Sub
             ' -1 is the same value the new-line button sets, so the next add starts a fresh line
             ' instead of editing the one just saved.
             txt_int_stokhareket_id.Text = -1

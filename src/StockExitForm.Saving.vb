@@ -55,6 +55,7 @@ Partial Public Class StockExitForm
             stokfiskaydet()
             If txt_int_fis_id.Text = -1 Then Exit Sub
             stokfisdetayekle()
+            If txt_int_stokhareket_id.Text <> -1 And lbluyari.Text <> "" Then Exit Sub
             ' -1 marks the item fields as a new line, so the next add does not reuse the id of the
             ' line just stored.
             txt_int_stokhareket_id.Text = -1

@@ -360,6 +360,7 @@ Partial Public Class frmhrkiadealistan
                 faturakaydet()
                 If txt_int_iade_id.Text = -1 Then Exit Sub
                 stokhareketekle()
+                If txt_int_stokhareket_id.Text <> -1 And lbluyari.Text <> "" Then Exit Sub
                 txt_int_stokhareket_id.Text = -1
                 faturakaydet()
                 stokhareketgösterkdv()

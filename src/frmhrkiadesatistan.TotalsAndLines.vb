@@ -425,6 +425,7 @@ Partial Public Class frmhrkiadesatistan
                 faturakaydet()
                 If txt_int_iade_id.Text = -1 Then Exit Sub
                 stokhareketekle()
+                If txt_int_stokhareket_id.Text <> -1 And lbluyari.Text <> "" Then Exit Sub
 
 
                 ' Resets to -1 so the next add inserts a new line instead of updating this one.

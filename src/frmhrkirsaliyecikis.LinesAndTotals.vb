@@ -153,8 +153,7 @@ Partial Public Class frmhrkirsaliyecikis
                 fisaltbasliklariguncelle()
             End If
         Catch ex As Exception
-            ' Errors are shown on the status bar and not rethrown, so callers cannot tell whether
-            ' the save happened.
+            ' Errors are shown on the status bar and not rethrown; callers read them there.
             StatusLabel.Text = ex.Message.ToString
         End Try
     End Sub

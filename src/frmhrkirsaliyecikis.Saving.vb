@@ -166,10 +166,11 @@ Partial Public Class frmhrkirsaliyecikis
     ''' </summary>
     Private Sub btnstokekle_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnstokekle.Click
         If verikontrol() = True Then
-
+            StatusLabel.Text = ""
             stokfiskaydet()
             If txt_int_irsaliye_id.Text = -1 Then Exit Sub
             stokfisdetayekle()
+            If txt_int_stokhareket_id.Text <> -1 And StatusLabel.Text <> "" Then Exit Sub
             txt_int_stokhareket_id.Text = -1
             stokfiskaydet()
             stokfisdetaygöster()

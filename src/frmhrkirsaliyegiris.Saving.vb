@@ -51,6 +51,7 @@ Partial Public Class frmhrkirsaliyegiris
             stokfiskaydet()
             If txt_int_irsaliye_id.Text = -1 Then Exit Sub
             stokfisdetayekle()
+            If txt_int_stokhareket_id.Text <> -1 And lbluyari.Text <> "" Then Exit Sub
             txt_int_stokhareket_id.Text = -1
             stokfiskaydet()
             stokfisdetaygöster()

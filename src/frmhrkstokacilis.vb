@@ -405,6 +405,7 @@ Public Class frmhrkstokacilis
             stokfiskaydet()
             If txt_int_fis_id.Text = -1 Then Exit Sub
             stokfisdetayekle()
+            If txt_int_stokhareket_id.Text <> -1 And lbluyari.Text <> "" Then Exit Sub
             txt_int_stokhareket_id.Text = -1
             stokfiskaydet()
             stokfisdetaygöster()

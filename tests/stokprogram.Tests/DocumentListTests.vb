@@ -70,6 +70,8 @@ Public Class DocumentListTests
                    fatura.txt_int_cari_id.Text = cari
                    IkiSatir(fatura.txt_int_stok_id, fatura.txt_int_miktar, fatura.btnstokekle, stok)
                    Dim id = fatura.txt_int_fatura_id.Text
+                   SatirDuzelt(fatura, "3", 4)
+                   Assert.Equal({2, 6}, {CInt(Deger("select count(*) from tbl_stokhareket where fatura_id=@p0", CInt(id))), CInt(Deger("select sum(miktar) from tbl_stokhareket where fatura_id=@p0", CInt(id)))})
                    fatura.btnfaturaguncelle.PerformClick()
                    fatura.Close()
 
@@ -84,7 +86,8 @@ Public Class DocumentListTests
     ''' <summary>
     ''' A document saved with one line and reopened from its list comes back with its line and
     ''' customer, and takes a line typed by barcode as a new one does: it shows in the grid and is
-    ''' stored on the document. A barcode that no stock has adds nothing.
+    ''' stored on the document. A barcode that no stock has adds nothing, and a line edit that fails
+    ''' is retried on the same line.
     ''' </summary>
     <Theory>
     <InlineData("FaturaListesiToolStripMenuItem", "btnalisfaturasi", "PurchaseInvoiceForm", "dgv_tbl_faturaliste", "fatura_id", "txt_int_fatura_id")>
@@ -128,6 +131,9 @@ Public Class DocumentListTests
                    K(Of TextBox)(f2, "txt_nva_barkod").Text = "9"
                    K(Of Button)(f2, "btnstokekle").PerformClick()
                    Assert.Equal(5, CInt(Deger("select sum(miktar) from " & satirTablosu & " where " & kolon & "=@p0", CInt(id))))
+                   ' An edit that fails keeps its line, so the corrected edit changes it and adds none.
+                   SatirDuzelt(f2, "4", 6)
+                   Assert.Equal({2, 7}, {CInt(Deger("select count(*) from " & satirTablosu & " where " & kolon & "=@p0", CInt(id))), CInt(Deger("select sum(miktar) from " & satirTablosu & " where " & kolon & "=@p0", CInt(id)))})
                    f2.Close()
                End Sub)
     End Sub

@@ -137,6 +137,9 @@ Public Class StockSlipTests
                        K(f, "txt_nva_barkod").Text = "9"
                        K(f, "btnstokekle").PerformClick()
                        Assert.Equal(toplam, CInt(Deger("select sum(miktar) from tbl_stokhareket where fis_id=@p0", CInt(id))))
+                       ' An edit that fails keeps its line, so the corrected edit changes it and adds none.
+                       SatirDuzelt(f, "4", 5)
+                       Assert.Equal({If(tur = "acilis", 3, 2), toplam + 1}, {CInt(Deger("select count(*) from tbl_stokhareket where fis_id=@p0", CInt(id))), CInt(Deger("select sum(miktar) from tbl_stokhareket where fis_id=@p0", CInt(id)))})
                        K(f, "btnfisliste").PerformClick()
                        Assert.False(f.Visible)
                        Assert.True(Forms.frmlststokfisleri.Visible)

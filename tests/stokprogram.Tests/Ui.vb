@@ -145,6 +145,18 @@ Public Module Ui
         GetType(DataGridView).GetMethod(olay, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New DataGridViewCellEventArgs(hucre.ColumnIndex, satir.Index)})
     End Sub
 
+    ''' <summary>
+    ''' A user edits the grid line of this quantity: the first save, with a quantity the database
+    ''' refuses (2,5), fails; the corrected one goes to the same line.
+    ''' </summary>
+    Public Sub SatirDuzelt(f As Form, miktar As String, yeni As Integer)
+        Tikla(K(Of DataGridView)(f, "dgv_tbl_stokhareket"), "miktar", miktar)
+        K(Of TextBox)(f, "txt_int_miktar").Text = "2,5"
+        K(Of Button)(f, "btnstokekle").PerformClick()
+        K(Of TextBox)(f, "txt_int_miktar").Text = yeni
+        K(Of Button)(f, "btnstokekle").PerformClick()
+    End Sub
+
     ''' <summary>The grid's rows without the new-row line.</summary>
     Public Function Satirlar(grid As DataGridView) As List(Of DataGridViewRow)
         Return grid.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).ToList()

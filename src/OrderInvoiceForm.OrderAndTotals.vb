@@ -398,6 +398,9 @@ Partial Public Class OrderInvoiceForm
         ElseIf txt_mny_birimfiyat.Text = "" Then
             MessageBox.Show("Birim fiyatı giriniz")
             Return verikontrol
+        ElseIf (ddl_int_parabirimi_id.Text = "$" And dolarkuru = 0) Or (ddl_int_parabirimi_id.Text = "€" And eurokuru = 0) Then
+            MessageBox.Show("Kur bulunamadı")
+            Return verikontrol
         ElseIf ddl_int_depogiris_id.Text <> "" And txt_int_stok_id.Text <> "" And txt_int_cari_id.Text <> "" And txt_int_miktar.Text <> "" And txt_mny_birimfiyat.Text <> "" Then
             kayitDurumu = True
             Return kayitDurumu

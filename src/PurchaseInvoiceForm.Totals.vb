@@ -367,6 +367,8 @@ Partial Public Class PurchaseInvoiceForm
 
         ElseIf txt_mny_birimfiyat.Text = "" Then
             MessageBox.Show("Birim fiyatı giriniz")
+        ElseIf (ddl_int_parabirimi_id.Text = "$" And dolarkuru = 0) Or (ddl_int_parabirimi_id.Text = "€" And eurokuru = 0) Then
+            MessageBox.Show("Kur bulunamadı")
         ElseIf ddl_int_depogiris_id.Text <> "" And txt_int_stok_id.Text <> "" And txt_int_cari_id.Text <> "" And txt_int_miktar.Text <> "" And txt_mny_birimfiyat.Text <> "" Then
             sonuc = True
             verikontrol = sonuc

@@ -338,6 +338,8 @@ Partial Public Class SalesInvoiceForm
             MessageBox.Show("Miktarı giriniz")
         ElseIf txt_mny_birimfiyat.Text = "" Then
             MessageBox.Show("Birim fiyatı giriniz")
+        ElseIf (ddl_int_parabirimi_id.Text = "$" And dolarkuru = 0) Or (ddl_int_parabirimi_id.Text = "€" And eurokuru = 0) Then
+            MessageBox.Show("Kur bulunamadı")
         ElseIf ddl_int_depocikis_id.Text <> "" And txt_int_stok_id.Text <> "" And txt_int_cari_id.Text <> "" And txt_int_miktar.Text <> "" And txt_mny_birimfiyat.Text <> "" Then
             tmpkont = True
             verikontrol = tmpkont

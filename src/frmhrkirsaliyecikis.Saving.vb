@@ -145,6 +145,10 @@ Partial Public Class frmhrkirsaliyecikis
             MessageBox.Show("Birim fiyatı giriniz")
             Exit Function
         End If
+        If (ddl_int_parabirimi_id.Text = "$" And dolarkuru = 0) Or (ddl_int_parabirimi_id.Text = "€" And eurokuru = 0) Then
+            MessageBox.Show("Kur bulunamadı")
+            Exit Function
+        End If
 
 
 

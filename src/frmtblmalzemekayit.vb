@@ -108,6 +108,8 @@ Public Class frmtblmalzemekayit
             MessageBox.Show("Satış Fiyatını giriniz")
         ElseIf (txt_int_kdv.Text = "") Then
             MessageBox.Show("Kdv oranını giriniz")
+        ElseIf ((ddl_int_alisparabirimi_id.Text = "$" Or ddl_int_satisparabirimi_id.Text = "$") And dolarkuru = 0) Or ((ddl_int_alisparabirimi_id.Text = "€" Or ddl_int_satisparabirimi_id.Text = "€") And eurokuru = 0) Then
+            MessageBox.Show("Kur bulunamadı")
         Else
             hata = True
             Return hata

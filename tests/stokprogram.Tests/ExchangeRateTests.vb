@@ -1,7 +1,8 @@
 Imports stokprogram
 
 ' The day's rates come from the ExchangeRatesUrl setting, served from stubs/tcmb/kurlar/today.xml by
-' the test command; InvoiceTests prices a dollar line at its rate. Here the rates server is stopped.
+' the test command; InvoiceTests prices a dollar line at its rate. Here the rates server is stopped:
+' lira lines go on, and dollar prices are refused.
 <Collection("ui")>
 Public Class ExchangeRateTests
     <Fact>
@@ -25,11 +26,34 @@ Public Class ExchangeRateTests
                            Ui.Pump(100)
                        End While
                        Assert.Equal("Bağlantı hatası", fatura.lbluyari.Text)
+                       ' A dollar line has no rate to be priced at in lira, so it is refused.
+                       fatura.txt_mny_birimfiyat.Text = "10"
+                       Ui.Messages.Clear()
+                       fatura.btnstokekle.PerformClick()
+                       Assert.Equal({"Kur bulunamadı"}, Ui.Messages)
+                       Assert.Empty(Ui.Satirlar(fatura.dgv_tbl_stokhareket))
                        fatura.ddl_int_parabirimi_id.Text = "₺"
                        fatura.txt_mny_birimfiyat.Text = "10"
                        fatura.btnstokekle.PerformClick()
                        Assert.Equal(10D, CDec(fatura.dgv_tbl_stokhareket.Rows(0).Cells("tlbirimfiyat").Value))
                        fatura.Close()
+
+                       ' So is a stock card priced in dollars.
+                       Forms.onmuhasebe.StokKartlariToolStripMenuItem.PerformClick()
+                       Dim kart = Forms.frmtblmalzemekayit
+                       Dim ad = "Kart " & DateTime.Now.Ticks.ToString().Substring(8)
+                       kart.btnolustur.PerformClick()
+                       For Each kutu In {kart.ddl_int_stokgrubu_id, kart.ddl_int_stokaltgrubu_id, kart.ddl_int_birim_id, kart.ddl_int_depo_id}
+                           kutu.SelectedIndex = 0
+                       Next
+                       kart.txt_nva_stokadi.Text = ad
+                       kart.ddl_int_alisparabirimi_id.Text = "$"
+                       kart.txt_mny_alisfiyati.Text = "10"
+                       Ui.Messages.Clear()
+                       kart.btnkaydet.PerformClick()
+                       Assert.Equal({"Kur bulunamadı"}, Ui.Messages)
+                       Assert.Equal(0, CInt(Ui.Deger("select count(*) from tbl_stok where stokadi=@p0", ad)))
+                       kart.Close()
                    End Sub)
         Finally
             Process.Start("bash", IO.Path.Combine(stubs, "start-services.sh")).WaitForExit()

@@ -103,17 +103,20 @@ Public Class frmtblkullanici
     End Sub
 
     Private Sub btnsil_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnsil.Click
-        Dim cmd As New SqlCommand
-        cmd.Connection = vtb.CreateConnectionFromSettings()
-        cmd.CommandText = "delete from tbl_kullanicionmuhasebe where kullanici_id=@kullanici_id"
-        cmd.Parameters.Add("@kullanici_id", SqlDbType.Int).Value = Me.dgv_tbl_carikart.CurrentRow.Cells.Item("kullanici_id").Value
-        cmd.Connection.Open()
-        cmd.ExecuteNonQuery()
-        cmd.Connection.Close()
-        yeni()
-        sorgula()
-        CustomerListForm.caridoldur()
-
+        Try
+            Dim cmd As New SqlCommand
+            cmd.Connection = vtb.CreateConnectionFromSettings()
+            cmd.CommandText = "delete from tbl_kullanicionmuhasebe where kullanici_id=@kullanici_id"
+            cmd.Parameters.Add("@kullanici_id", SqlDbType.Int).Value = Me.dgv_tbl_carikart.CurrentRow.Cells.Item("kullanici_id").Value
+            cmd.Connection.Open()
+            cmd.ExecuteNonQuery()
+            cmd.Connection.Close()
+            yeni()
+            sorgula()
+            CustomerListForm.caridoldur()
+        Catch ex As Exception
+            lbluyari.Text = ex.Message
+        End Try
     End Sub
 
     Private Sub btnguncelle_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnguncelle.Click

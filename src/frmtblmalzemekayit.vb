@@ -654,7 +654,7 @@ Public Class frmtblmalzemekayit
 
     ''' <summary>
     ''' Opens the FastReport designer with the view_stok data registered, so a barcode label can be
-    ''' laid out. Failures close nothing and show nothing.
+    ''' laid out. Failures close nothing and show their message on the label.
     ''' </summary>
     Sub tasarla()
         Try
@@ -668,7 +668,7 @@ Public Class frmtblmalzemekayit
             fsr.RegisterData(ds)
             fsr.Design()
         Catch ex As Exception
-
+            lbluyari.Text = ex.Message
         End Try
     End Sub
 
@@ -677,18 +677,22 @@ Public Class frmtblmalzemekayit
     End Sub
 
     Private Sub btnrapor_Click(sender As Object, e As EventArgs) Handles btnrapor.Click
-        Dim da As New SqlDataAdapter(sorgula1, vtb.CreateConnectionFromSettings())
-        Dim ds As New DataSet
-        da.Fill(ds)
+        Try
+            Dim da As New SqlDataAdapter(sorgula1, vtb.CreateConnectionFromSettings())
+            Dim ds As New DataSet
+            da.Fill(ds)
 
-        Dim fsr As New FastReport.Report
-        fsr.RegisterData(ds)
-        ' The label layout is read from the raporlar folder beside the program. A missing file throws here, and this
-        ' handler has no Catch.
-        fsr.Load(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "raporlar", "barkodlazer.frx"))
+            Dim fsr As New FastReport.Report
+            fsr.RegisterData(ds)
+            ' The label layout is read from the raporlar folder beside the program. A missing file throws here, and
+            ' the Catch shows the message.
+            fsr.Load(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "raporlar", "barkodlazer.frx"))
 
-        fsr.AutoFillDataSet = True
-        fsr.Show()
+            fsr.AutoFillDataSet = True
+            fsr.Show()
+        Catch ex As Exception
+            lbluyari.Text = ex.Message
+        End Try
     End Sub
 
 End Class

@@ -126,6 +126,7 @@ Public Class rpstokliste
             ' Raporu tasarlamak için (Designer modu açılır)
             raporu.Design(True)
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -165,6 +166,7 @@ Public Class rpstokliste
             raporu.Show()
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 

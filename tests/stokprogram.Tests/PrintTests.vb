@@ -138,6 +138,10 @@ Public Class PrintTests
                    Dim rapor = Gosterilen("Barkod Lazer", "stok_id")
                    Assert.Contains(stok, rapor)
                    Assert.Equal(Idler("select stok_id from tbl_stok"), rapor)
+                   ' A search that finds nothing leaves no row to print from: the label says so.
+                   f.txtara.Text = Guid.NewGuid().ToString("N")
+                   f.btnrapor.PerformClick()
+                   Assert.NotEqual("", f.lbluyari.Text)
                    f.Close()
                End Sub)
     End Sub
@@ -154,6 +158,16 @@ Public Class PrintTests
                    f.txt_nva_stokadi.Text = ad
                    f.Button1.PerformClick()
                    Assert.Equal({a, b}, Gosterilen("Stok Listesi", "stok_id"))
+                   ' Without its layout file the report shows why.
+                   Dim dosya = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "raporlar", "stoklistesi.frx")
+                   IO.File.Move(dosya, dosya & ".yok")
+                   Try
+                       Ui.Messages.Clear()
+                       f.Button1.PerformClick()
+                       Assert.Single(Ui.Messages)
+                   Finally
+                       IO.File.Move(dosya & ".yok", dosya)
+                   End Try
                    f.Close()
                End Sub)
     End Sub

@@ -65,6 +65,11 @@ Public Class UserTests
                    k.btnsil.PerformClick()
                    Assert.Equal(0, CInt(Bul(kod)))
                    Assert.Equal(1, CInt(Bul("1")))
+                   ' With no row left to delete the label says so, and the form stays.
+                   k.txt_nva_kullanicikod.Text = kod
+                   k.btnara.PerformClick()
+                   k.btnsil.PerformClick()
+                   Assert.NotEqual("", k.lbluyari.Text)
                    k.Close()
                End Sub)
     End Sub

@@ -42,13 +42,7 @@ Public Class ExchangeRateTests
                        Forms.onmuhasebe.StokKartlariToolStripMenuItem.PerformClick()
                        Dim kart = Forms.frmtblmalzemekayit
                        Dim ad = "Kart " & DateTime.Now.Ticks.ToString().Substring(8)
-                       kart.btnolustur.PerformClick()
-                       For Each kutu In {kart.ddl_int_stokgrubu_id, kart.ddl_int_stokaltgrubu_id, kart.ddl_int_birim_id, kart.ddl_int_depo_id}
-                           kutu.SelectedIndex = 0
-                       Next
-                       kart.txt_nva_stokadi.Text = ad
-                       kart.ddl_int_alisparabirimi_id.Text = "$"
-                       kart.txt_mny_alisfiyati.Text = "10"
+                       StockCardTests.DolarKarti(kart, ad)
                        Ui.Messages.Clear()
                        kart.btnkaydet.PerformClick()
                        Assert.Equal({"Kur bulunamadı"}, Ui.Messages)

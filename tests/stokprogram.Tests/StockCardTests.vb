@@ -1,5 +1,17 @@
 <Collection("ui")>
 Public Class StockCardTests
+    ''' <summary>Fills a new card as a user does: the first group, sub-group, unit and warehouse, a name, and a purchase price of 10 dollars.</summary>
+    Friend Shared Sub DolarKarti(kart As frmtblmalzemekayit, ad As String)
+        kart.btnolustur.PerformClick()
+        kart.ddl_int_stokgrubu_id.SelectedIndex = 0
+        kart.ddl_int_stokaltgrubu_id.SelectedIndex = 0
+        kart.ddl_int_birim_id.SelectedIndex = 0
+        kart.ddl_int_depo_id.SelectedIndex = 0
+        kart.txt_nva_stokadi.Text = ad
+        kart.ddl_int_alisparabirimi_id.Text = "$"
+        kart.txt_mny_alisfiyati.Text = "10"
+    End Sub
+
     <Fact>
     Public Sub SavedStockCardIsFoundBySearchWithItsLiraPrice()
         Ui.Run(Sub()
@@ -7,14 +19,7 @@ Public Class StockCardTests
                    Forms.onmuhasebe.StokKartlariToolStripMenuItem.PerformClick()
                    Dim kart = Forms.frmtblmalzemekayit
                    Dim ad = "Kart " & DateTime.Now.Ticks.ToString().Substring(8)
-                   kart.btnolustur.PerformClick()
-                   kart.ddl_int_stokgrubu_id.SelectedIndex = 0
-                   kart.ddl_int_stokaltgrubu_id.SelectedIndex = 0
-                   kart.ddl_int_birim_id.SelectedIndex = 0
-                   kart.ddl_int_depo_id.SelectedIndex = 0
-                   kart.txt_nva_stokadi.Text = ad
-                   kart.ddl_int_alisparabirimi_id.Text = "$"
-                   kart.txt_mny_alisfiyati.Text = "10"
+                   DolarKarti(kart, ad)
                    kart.btnkaydet.PerformClick()
                    Assert.Equal("", kart.lbluyari.Text)
 
